@@ -1,0 +1,155 @@
+Public Class ClassJuminzeiSyukeiKobetu
+    Public _Error As Boolean = False
+
+    Public Sub New(ByVal SyoriYearMonth As Integer)
+
+        Dim DBは(1) As ADODB.Connection
+        DBは(0) = DB_KYUYO(0).KYUYO
+        DBは(1) = DB_KYUYO(1).KYUYO
+
+        Dim SQLStr As System.Text.StringBuilder
+        Dim tmpRecordset As ADODB.Recordset
+        Dim InsertRecordset As ADODB.Recordset
+        Dim InsertDB_NO As Integer = SyoriYearMonth
+
+        Dim tmp1年前の住民税見出し名 As String
+
+        ' Exits without setting _Error when the summary connection is closed.
+        If DB.State = 0 Then Exit Sub
+        For ix As Integer = 0 To DBは.Length - 1
+            If DBは(ix) IsNot Nothing AndAlso DBは(ix).State <> 0 Then
+
+                ' Called outside the Try, so an exception here leaves New and sets no _Error.
+                tmp1年前の住民税見出し名 = GetJuminZeiMeisaiNo(DBは(ix))
+
+                ' One transaction per source database. A failure rolls back only that database's
+                ' delete and inserts, and earlier commits stay.
+                DB.BeginTrans()
+                Try
+
+                    ' Only the first database clears the table, so the second one's rows are added
+                    ' after it. If index 0 is skipped, old rows stay.
+                    If ix = 0 Then
+                        DB.Execute("DELETE FROM R_住民税_集計")
+                    End If
+
+
+                    SQLStr = New System.Text.StringBuilder
+                    SQLStr.AppendLine("SELECT")
+                    SQLStr.AppendLine("  職員ID,")
+                    SQLStr.AppendLine("  計算月,")
+                    SQLStr.AppendLine(tmp1年前の住民税見出し名)
+                    SQLStr.AppendLine("FROM")
+                    SQLStr.AppendLine("  給与（月次）")
+
+                    tmpRecordset = New ADODB.Recordset
+                    tmpRecordset.Open(SQLStr.ToString, DBは(ix))
+
+                    SQLStr = New System.Text.StringBuilder
+                    SQLStr.AppendLine("SELECT")
+                    SQLStr.AppendLine("  *")
+                    SQLStr.AppendLine("FROM")
+                    SQLStr.AppendLine("  R_住民税_集計")
+
+                    InsertRecordset = New ADODB.Recordset
+                    ' AddNew needs an updatable cursor, hence keyset with pessimistic locking.
+                    InsertRecordset.Open(SQLStr.ToString, DB, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
+
+                    While tmpRecordset.EOF = False
+
+                        InsertRecordset.AddNew()
+                        InsertRecordset.Fields("職員ID").Value = tmpRecordset.Fields("職員ID").Value
+                        ' Year-month key: InsertDB_NO * 100 + 計算月, e.g. 2024 and month 4 give
+                        ' 202404.
+                        InsertRecordset.Fields("処理年月").Value = CInt(tmpRecordset.Fields("計算月").Value) + (InsertDB_NO * 100)
+                        InsertRecordset.Fields("金額").Value = tmpRecordset.Fields(tmp1年前の住民税見出し名).Value
+                        InsertRecordset.Update()
+                        tmpRecordset.MoveNext()
+
+                    End While
+
+                    DB.CommitTrans()
+                    System.Windows.Forms.Application.DoEvents()
+
+                Catch ex As Exception
+                    DB.RollbackTrans()
+                    Console.Write(ex.Message)
+                    _Error = True
+                End Try
+
+            End If
+
+            ' Decremented even when a database is skipped, so index 1 always uses one less than
+            ' SyoriYearMonth, e.g. 2023 after 2024.
+            InsertDB_NO -= 1
+
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' 住民税集計月次１年目の給与基本テーブル項目名を取得（前ゼロ無し）
+    ''' </summary>
+    Private Function GetJuminZeiMeisaiNo(ByVal DB As ADODB.Connection) As String
+
+        GetJuminZeiMeisaiNo = ""
+
+        Dim RecordSet As ADODB.Recordset
+        Dim SQLStr As New System.Text.StringBuilder
+        SQLStr.AppendLine("SELECT")
+        SQLStr.AppendLine("  給与明細テーブル.明細項目")
+        SQLStr.AppendLine("FROM")
+        SQLStr.AppendLine("  給与登録テーブル")
+        SQLStr.AppendLine("  LEFT JOIN 給与明細テーブル ON 給与登録テーブル.給与登録項目番号 = 給与明細テーブル.計算区分")
+        SQLStr.AppendLine("WHERE")
+        SQLStr.AppendLine("  給与登録テーブル.入力区分 = " & 8)
+
+        RecordSet = New ADODB.Recordset
+        RecordSet.Open(SQLStr.ToString, DB)
+        Try
+            If RecordSet.EOF = False Then
+                ' Column name is 控除 plus 明細項目 minus 24, e.g. 30 gives 控除6. Returns "" when no row
+                ' matches.
+                GetJuminZeiMeisaiNo = "控除" & (CInt(RecordSet.Fields("明細項目").Value) - 24)
+            End If
+        Finally
+            RecordSet.Close()
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' Retries with no delay until the link table opens, and returns only then.
+    ''' </summary>
+    Private Sub HasLINK_JUMINZEI_SYUKEI()
+
+        While True
+
+            Try
+
+                Dim RecordSet As ADODB.Recordset
+                Dim SQLStr As New System.Text.StringBuilder
+                SQLStr.AppendLine("SELECT")
+                SQLStr.AppendLine("  *")
+                SQLStr.AppendLine("FROM")
+                SQLStr.AppendLine("  LINK_給与月次_住民税集計")
+                RecordSet = New ADODB.Recordset
+                RecordSet.Open(SQLStr.ToString, DB)
+
+            Catch ex As Exception
+                Continue While
+            End Try
+
+            Exit While
+
+        End While
+
+    End Sub
+
+    Public ReadOnly Property ImportError() As Boolean
+        Get
+            Return _Error
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class FormMas_Jigyosyo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents LabelKenko_5 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_5_J As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelKenko_4 As System.Windows.Forms.Label
+    Friend WithEvents LabelKenko_3 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_4_J As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxKenko_3_J As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_4_K As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_3_K As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelKenko_2 As System.Windows.Forms.Label
+    Friend WithEvents LabelKenko_1 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_2_J As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxKenko_1_J As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_2_K As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenko_1_K As System.Windows.Forms.TextBox
+    Friend WithEvents Panel12 As System.Windows.Forms.Panel
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenkoMonth As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKenkoYear As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Private WithEvents ButtonKenkoAdd As System.Windows.Forms.Button
+    Private WithEvents ButtonKenkoDel As System.Windows.Forms.Button
+    Private WithEvents ButtonKenkoCancel As System.Windows.Forms.Button
+    Private WithEvents ButtonKenkoSave As System.Windows.Forms.Button
+    Friend WithEvents gridKenkoHoken As System.Windows.Forms.DataGridView
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+End Class

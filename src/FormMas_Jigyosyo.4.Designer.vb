@@ -1,0 +1,49 @@
+Partial Class FormMas_Jigyosyo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TextBoxK_SeiriKigou_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxK_SeiriKigou_1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxK_JigyosyoNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents tabKoseiNenkin As System.Windows.Forms.TabPage
+    Friend WithEvents Panel20 As System.Windows.Forms.Panel
+    Friend WithEvents Panel21 As System.Windows.Forms.Panel
+    Private WithEvents ButtonKouseiAdd As System.Windows.Forms.Button
+    Friend WithEvents GroupBox19 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox21 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelKousei_2 As System.Windows.Forms.Label
+    Friend WithEvents LabelKousei_1 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKousei_2_J As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxKousei_1_J As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKousei_2_K As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKousei_1_K As System.Windows.Forms.TextBox
+    Friend WithEvents Panel22 As System.Windows.Forms.Panel
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKouseiMonth As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKouseiYear As System.Windows.Forms.TextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Private WithEvents ButtonKouseiDel As System.Windows.Forms.Button
+    Private WithEvents ButtonKouseiCancel As System.Windows.Forms.Button
+    Private WithEvents ButtonKouseiSave As System.Windows.Forms.Button
+    Friend WithEvents gridKouseiNenkin As System.Windows.Forms.DataGridView
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBoxN_SeiriKigou_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxN_SeiriKigou_1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxN_JigyosyoNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class FormMas_Jigyosyo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabRoudouHoken As System.Windows.Forms.TabPage
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Private WithEvents ButtonRoudouAdd As System.Windows.Forms.Button
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox20 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents LabelRoudou_3 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRoudou_3_J As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelRoudou_2 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRoudou_2_J As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox39 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelRoudou_1 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRoudou_1_J As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxRoudou_1_K As System.Windows.Forms.TextBox
+    Friend WithEvents Panel25 As System.Windows.Forms.Panel
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents Panel26 As System.Windows.Forms.Panel
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRoudouMonth As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRoudouYear As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Private WithEvents ButtonRoudouDel As System.Windows.Forms.Button
+    Private WithEvents ButtonRoudouCancel As System.Windows.Forms.Button
+    Private WithEvents ButtonRoudouSave As System.Windows.Forms.Button
+    Friend WithEvents gridRoudouHoken As System.Windows.Forms.DataGridView
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBoxR_No_5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxR_No_4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxR_No_3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxR_No_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxR_No_1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+End Class

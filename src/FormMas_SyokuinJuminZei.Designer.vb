@@ -1,0 +1,333 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FormMas_SyokuinJuminZei
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormMas_SyokuinJuminZei))
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle11 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle12 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.LabelCount = New System.Windows.Forms.Label()
+        Me.ComboBoxHaizoku = New System.Windows.Forms.ComboBox()
+        Me.ComboBoxSyozoku = New System.Windows.Forms.ComboBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.ButtonSearch = New System.Windows.Forms.Button()
+        Me.ButtonClose = New System.Windows.Forms.Button()
+        Me.PanelGrid = New System.Windows.Forms.Panel()
+        Me.GridSyokuin = New AldaZo.DataGridViewEx()
+        Me.ID = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.SyokuinName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column6 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column7 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column5 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column4 = New System.Windows.Forms.DataGridViewButtonColumn()
+        Me.Panel3.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.PanelGrid.SuspendLayout()
+        CType(Me.GridSyokuin, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.Color.Transparent
+        Me.Panel3.Controls.Add(Me.Panel2)
+        Me.Panel3.Controls.Add(Me.LabelCount)
+        Me.Panel3.Controls.Add(Me.ComboBoxHaizoku)
+        Me.Panel3.Controls.Add(Me.ComboBoxSyozoku)
+        Me.Panel3.Controls.Add(Me.Label2)
+        Me.Panel3.Controls.Add(Me.Label1)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel3.Location = New System.Drawing.Point(0, 0)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(927, 43)
+        Me.Panel3.TabIndex = 3
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.Label6)
+        Me.Panel2.Location = New System.Drawing.Point(12, 11)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(73, 20)
+        Me.Panel2.TabIndex = 11
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.RoyalBlue
+        Me.Label6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Label6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label6.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.Label6.ForeColor = System.Drawing.Color.White
+        Me.Label6.Location = New System.Drawing.Point(0, 0)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(73, 20)
+        Me.Label6.TabIndex = 0
+        Me.Label6.Text = "住民税"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'LabelCount
+        '
+        Me.LabelCount.ForeColor = System.Drawing.Color.MediumBlue
+        Me.LabelCount.Location = New System.Drawing.Point(656, 11)
+        Me.LabelCount.Name = "LabelCount"
+        Me.LabelCount.Size = New System.Drawing.Size(180, 20)
+        Me.LabelCount.TabIndex = 8
+        Me.LabelCount.Text = "表示人数 100人"
+        Me.LabelCount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ComboBoxHaizoku
+        '
+        Me.ComboBoxHaizoku.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxHaizoku.FormattingEnabled = True
+        Me.ComboBoxHaizoku.Location = New System.Drawing.Point(380, 11)
+        Me.ComboBoxHaizoku.Name = "ComboBoxHaizoku"
+        Me.ComboBoxHaizoku.Size = New System.Drawing.Size(156, 20)
+        Me.ComboBoxHaizoku.TabIndex = 3
+        Me.ComboBoxHaizoku.TabStop = False
+        '
+        'ComboBoxSyozoku
+        '
+        Me.ComboBoxSyozoku.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxSyozoku.FormattingEnabled = True
+        Me.ComboBoxSyozoku.Location = New System.Drawing.Point(159, 11)
+        Me.ComboBoxSyozoku.Name = "ComboBoxSyozoku"
+        Me.ComboBoxSyozoku.Size = New System.Drawing.Size(156, 20)
+        Me.ComboBoxSyozoku.TabIndex = 2
+        Me.ComboBoxSyozoku.TabStop = False
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(333, 11)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(41, 20)
+        Me.Label2.TabIndex = 1
+        Me.Label2.Text = "配属"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(115, 11)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(38, 20)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "所属"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.Transparent
+        Me.Panel1.Controls.Add(Me.ButtonSearch)
+        Me.Panel1.Controls.Add(Me.ButtonClose)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 572)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(927, 46)
+        Me.Panel1.TabIndex = 4
+        '
+        'ButtonSearch
+        '
+        Me.ButtonSearch.BackColor = System.Drawing.SystemColors.Control
+        Me.ButtonSearch.Image = CType(resources.GetObject("ButtonSearch.Image"), System.Drawing.Image)
+        Me.ButtonSearch.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ButtonSearch.Location = New System.Drawing.Point(12, 7)
+        Me.ButtonSearch.Name = "ButtonSearch"
+        Me.ButtonSearch.Padding = New System.Windows.Forms.Padding(8, 0, 0, 0)
+        Me.ButtonSearch.Size = New System.Drawing.Size(85, 32)
+        Me.ButtonSearch.TabIndex = 21
+        Me.ButtonSearch.TabStop = False
+        Me.ButtonSearch.Text = "絞込(F3)"
+        Me.ButtonSearch.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.ButtonSearch.UseVisualStyleBackColor = True
+        '
+        'ButtonClose
+        '
+        Me.ButtonClose.BackColor = System.Drawing.SystemColors.Control
+        Me.ButtonClose.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ButtonClose.Location = New System.Drawing.Point(821, 7)
+        Me.ButtonClose.Name = "ButtonClose"
+        Me.ButtonClose.Size = New System.Drawing.Size(85, 32)
+        Me.ButtonClose.TabIndex = 3
+        Me.ButtonClose.Text = "閉じる(&X)"
+        Me.ButtonClose.UseVisualStyleBackColor = True
+        '
+        'PanelGrid
+        '
+        Me.PanelGrid.Controls.Add(Me.GridSyokuin)
+        Me.PanelGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelGrid.Location = New System.Drawing.Point(0, 43)
+        Me.PanelGrid.Name = "PanelGrid"
+        Me.PanelGrid.Padding = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.PanelGrid.Size = New System.Drawing.Size(927, 529)
+        Me.PanelGrid.TabIndex = 5
+        '
+        'GridSyokuin
+        '
+        Me.GridSyokuin.AllowUserToAddRows = False
+        Me.GridSyokuin.AllowUserToDeleteRows = False
+        Me.GridSyokuin.AllowUserToResizeRows = False
+        Me.GridSyokuin.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.GridSyokuin.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ID, Me.Column2, Me.Column3, Me.SyokuinName, Me.Column6, Me.Column7, Me.Column5, Me.Column1, Me.Column4})
+        Me.GridSyokuin.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GridSyokuin.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
+        Me.GridSyokuin.Location = New System.Drawing.Point(8, 0)
+        Me.GridSyokuin.Name = "GridSyokuin"
+        Me.GridSyokuin.RowHeadersVisible = False
+        Me.GridSyokuin.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.GridSyokuin.RowTemplate.Height = 21
+        Me.GridSyokuin.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
+        Me.GridSyokuin.Size = New System.Drawing.Size(911, 529)
+        Me.GridSyokuin.TabIndex = 0
+        '
+        'ID
+        '
+        DataGridViewCellStyle6.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.ID.DefaultCellStyle = DataGridViewCellStyle6
+        Me.ID.HeaderText = "職員ID"
+        Me.ID.Name = "ID"
+        Me.ID.ReadOnly = True
+        Me.ID.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.ID.Width = 60
+        '
+        'Column2
+        '
+        DataGridViewCellStyle7.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.Column2.DefaultCellStyle = DataGridViewCellStyle7
+        Me.Column2.HeaderText = "所属名"
+        Me.Column2.Name = "Column2"
+        Me.Column2.ReadOnly = True
+        Me.Column2.Width = 124
+        '
+        'Column3
+        '
+        DataGridViewCellStyle8.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.Column3.DefaultCellStyle = DataGridViewCellStyle8
+        Me.Column3.HeaderText = "配属名"
+        Me.Column3.Name = "Column3"
+        Me.Column3.ReadOnly = True
+        '
+        'SyokuinName
+        '
+        DataGridViewCellStyle9.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.SyokuinName.DefaultCellStyle = DataGridViewCellStyle9
+        Me.SyokuinName.HeaderText = "氏名"
+        Me.SyokuinName.Name = "SyokuinName"
+        Me.SyokuinName.ReadOnly = True
+        Me.SyokuinName.Width = 124
+        '
+        'Column6
+        '
+        DataGridViewCellStyle10.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.Column6.DefaultCellStyle = DataGridViewCellStyle10
+        Me.Column6.HeaderText = "郵便番号"
+        Me.Column6.Name = "Column6"
+        Me.Column6.ReadOnly = True
+        Me.Column6.Width = 70
+        '
+        'Column7
+        '
+        DataGridViewCellStyle11.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.Column7.DefaultCellStyle = DataGridViewCellStyle11
+        Me.Column7.HeaderText = "住所"
+        Me.Column7.Name = "Column7"
+        Me.Column7.ReadOnly = True
+        Me.Column7.Width = 210
+        '
+        'Column5
+        '
+        Me.Column5.HeaderText = "自治体コード"
+        Me.Column5.Name = "Column5"
+        Me.Column5.Visible = False
+        '
+        'Column1
+        '
+        DataGridViewCellStyle12.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Column1.DefaultCellStyle = DataGridViewCellStyle12
+        Me.Column1.HeaderText = "住民税納付先"
+        Me.Column1.MaxInputLength = 10
+        Me.Column1.Name = "Column1"
+        '
+        'Column4
+        '
+        Me.Column4.HeaderText = "検索"
+        Me.Column4.Name = "Column4"
+        Me.Column4.ReadOnly = True
+        Me.Column4.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Column4.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.Column4.Text = "検索"
+        Me.Column4.ToolTipText = "自治体の検索をします"
+        Me.Column4.Width = 40
+        '
+        'FormMas_SyokuinJuminZei
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.LightCyan
+        Me.ClientSize = New System.Drawing.Size(927, 618)
+        Me.Controls.Add(Me.PanelGrid)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Panel3)
+        Me.Name = "FormMas_SyokuinJuminZei"
+        Me.ShowInTaskbar = False
+        Me.Text = "職員情報 - 住民税"
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.PanelGrid.ResumeLayout(False)
+        CType(Me.GridSyokuin, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents LabelCount As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxHaizoku As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxSyozoku As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ButtonClose As System.Windows.Forms.Button
+    Friend WithEvents PanelGrid As System.Windows.Forms.Panel
+    Friend WithEvents GridSyokuin As AldaZo.DataGridViewEx
+    Friend WithEvents ID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SyokuinName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column4 As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents ButtonSearch As System.Windows.Forms.Button
+End Class

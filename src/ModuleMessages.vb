@@ -1,0 +1,20 @@
+Imports VB = Microsoft.VisualBasic
+
+Module ModuleMessages
+
+    ''' <summary>
+    ''' Messages from WM_USER up are free for the application; each offset must stay unique.
+    ''' </summary>
+    Public WM_USER As Integer = &H400
+    Public WM_USER_SEARCH As Integer = WM_USER
+    Public WM_USER_SYAHO_MENU As Integer = WM_USER + 1
+    Public WM_USER_YUKYU_MENU As Integer = WM_USER + 2
+
+    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Object) As Integer
+
+    Public Sub SetRedraw(ByVal hwnd As IntPtr, ByVal value As Integer)
+        ' &HB is WM_SETREDRAW: 0 stops the window redrawing, nonzero lets it redraw again.
+        SendMessage(hwnd, &HB, value, 0)
+    End Sub
+
+End Module
