@@ -1,0 +1,19 @@
+Public Class RoundTests
+    ' Premiums and taxes are rounded with these rules: each sign rounds the way its comment says.
+    <Fact>
+    Public Sub RoundingRulesMirrorAboutZero()
+        Assert.Equal(-1.2, RoundDown(-1.25, 1), 6)
+        Assert.Equal(1.2, RoundDown(1.29, 1), 6)
+        Assert.Equal(3.0, RoundHalf(2.5, 0), 6)
+        Assert.Equal(-3.0, RoundHalf(-2.5, 0), 6)
+        Assert.Equal(2.0, RoundUp(1.01, 0), 6)
+        Assert.Equal(1230.0, RoundDown(1234, -1), 6)
+    End Sub
+
+    <Fact>
+    Public Sub AttendanceMonthIsThePayMonthBefore()
+        Assert.Equal(200512, GetKintaiSyoriMonth(200601))
+        Assert.Equal(200611, GetKintaiSyoriMonth(200612))
+        Assert.Equal("≪勤怠処理１２月≫", StrKintaiSyoriMonth(200512))
+    End Sub
+End Class
