@@ -56,12 +56,6 @@ Module ModuleIniFile
     Public Const SEC_SYOKUIN As String = "SYOKUIN"
     Public Const KEY_ZENNEN_TAISYOKU As String = "ZENNEN_TAISYOKU_VIEW"
 
-    ''' <summary>
-    ''' The ANSI (A) entry points convert strings to the system code page.
-    ''' </summary>
-    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
-    Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Int32
-
     Public Function GetiniFile(ByVal lpszSection As String, _
                                ByVal lpszKey As String, ByVal Optional Defaults As String = "") As String
 

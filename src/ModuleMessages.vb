@@ -10,8 +10,6 @@ Module ModuleMessages
     Public WM_USER_SYAHO_MENU As Integer = WM_USER + 1
     Public WM_USER_YUKYU_MENU As Integer = WM_USER + 2
 
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Object) As Integer
-
     Public Sub SetRedraw(ByVal hwnd As IntPtr, ByVal value As Integer)
         ' &HB is WM_SETREDRAW: 0 stops the window redrawing, nonzero lets it redraw again.
         SendMessage(hwnd, &HB, value, 0)

@@ -1,7 +1,5 @@
 Imports System.Runtime.InteropServices
 Module ModuleSearch
-    Public Declare Function SetWindowPos Lib "user32.dll" Alias "SetWindowPos" (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer, ByVal flags As Integer) As UInteger
-
     Public HWND_TOP As IntPtr
     Public HWND_BOTTOM As IntPtr
     Public HWND_TOPMOST As IntPtr
@@ -37,27 +35,6 @@ Module ModuleSearch
     ''' Private message number above WM_USER; sender and receiving window must use the same value.
     ''' </summary>
     Public Const WM_SEARCH As Integer = WM_USER + 1
-
-    Declare Function FindWindow Lib "user32.dll" _
-        Alias "FindWindowA" _
-        (ByVal lpClassName As String, _
-         ByVal lpWindowName As String) As IntPtr
-    ''' <summary>
-    ''' Two overloads: a plain integer lParam for simple messages, and a COPYDATASTRUCT by reference
-    ''' for WM_COPYDATA.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32.dll" _
-            Alias "SendMessageA" _
-            (ByVal hWnd As IntPtr, _
-             ByVal wMsg As Integer, _
-             ByVal wParam As Integer, _
-             ByVal lParam As Integer) As Integer
-    Declare Function SendMessage Lib "user32.dll" _
-        Alias "SendMessageA" _
-        (ByVal hWnd As IntPtr, _
-         ByVal wMsg As Integer, _
-         ByVal wParam As Integer, _
-         ByRef lParam As COPYDATASTRUCT) As Integer
 
     ''' <summary>
     ''' Returns the first open FormSyokuin_Search, or Nothing when none is open.
