@@ -8,7 +8,10 @@ out=tests/AldaZo.Tests/bin/Debug/net48
 run=()
 [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a)
 set +e
-MONO_IOMAP=all "${run[@]}" mono "$out/xunit.console.exe" "$out/AldaZo.Tests.dll" -noshadow -xml "$out/results.xml" "$@"
+# One test at a time (forms share one UI), and a fresh user folder for the ini file (coop.ini).
+export XDG_CONFIG_HOME=$(mktemp -d)
+trap 'rm -rf "$XDG_CONFIG_HOME"' EXIT
+MONO_IOMAP=all "${run[@]}" mono "$out/xunit.console.exe" "$out/AldaZo.Tests.dll" -noshadow -parallel none -xml "$out/results.xml" "$@"
 rc=$?
 set -e
 if [ -f "$out/results.xml" ]; then

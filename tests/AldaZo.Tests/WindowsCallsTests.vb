@@ -13,7 +13,15 @@ Public Class WindowsCallsTests
             End If
             MyBase.WndProc(m)
         End Sub
-    End Class
+        ' A form whose designer loads a picture from its resources builds with the placeholder.
+    <Fact>
+    Public Sub DesignerPictureComesFromTheFormResources()
+        Using f As New FormHoken_Menu
+            Assert.Equal(16, f.PictureBox1.Image.Width)
+        End Using
+    End Sub
+
+End Class
 
     ' The staff search sends its text to the form whose handle it was given, and 解除 sends "".
     <Fact>
@@ -27,6 +35,14 @@ Public Class WindowsCallsTests
             search.ButtonExec.PerformClick()
             search.ButtonKaijo.PerformClick()
             Assert.Equal({"ヤマダ", ""}, recv.Received.ToArray())
+        End Using
+    End Sub
+
+    ' A form whose designer loads a picture from its resources builds with the placeholder.
+    <Fact>
+    Public Sub DesignerPictureComesFromTheFormResources()
+        Using f As New FormHoken_Menu
+            Assert.Equal(16, f.PictureBox1.Image.Width)
         End Using
     End Sub
 
