@@ -2,8 +2,8 @@
 -- masters, monthly pay and bonuses. The office's 処理年 and the latest 計算月 of 給与（月次） give
 -- the processing month. Pay layout: 30 items (明細24 off, 明細数 30); 控除n is 明細項目 24+n.
 CREATE TABLE 事業所データ (
-  事業所名 VARCHAR(50), 処理年 INTEGER, 郵便番号 VARCHAR(10), 住所１ VARCHAR(100), 住所２ VARCHAR(100), 電話番号 VARCHAR(20),
-  給与支給日 INTEGER, 賞与支給日１（月） INTEGER, 賞与支給日１（日） INTEGER, 賞与支給日２（月） INTEGER, 賞与支給日２（日） INTEGER, 賞与支給日３（月） INTEGER, 賞与支給日３（日） INTEGER, 賞与支給日４（月） INTEGER, 賞与支給日４（日） INTEGER, 賞与支給日５（月） INTEGER, 賞与支給日５（日） INTEGER, 賞与支給日６（月） INTEGER, 賞与支給日６（日） INTEGER,
+  事業所名 VARCHAR(50), 処理年 INTEGER, 郵便番号 VARCHAR(10), 住所1 VARCHAR(100), 住所2 VARCHAR(100), 電話番号 VARCHAR(20),
+  給与支給日 INTEGER, 賞与支給日1（月） INTEGER, 賞与支給日1（日） INTEGER, 賞与支給日2（月） INTEGER, 賞与支給日2（日） INTEGER, 賞与支給日3（月） INTEGER, 賞与支給日3（日） INTEGER, 賞与支給日4（月） INTEGER, 賞与支給日4（日） INTEGER, 賞与支給日5（月） INTEGER, 賞与支給日5（日） INTEGER, 賞与支給日6（月） INTEGER, 賞与支給日6（日） INTEGER,
   明細24 YESNO, 明細数 INTEGER, 社保保険料上限額 LONG, 年金上限額 LONG
 );
 CREATE TABLE 勤怠登録テーブル (勤怠項目番号 INTEGER, 勤怠項目名 VARCHAR(50));
@@ -33,8 +33,8 @@ CREATE TABLE 賞与 (
   社会保険計 LONG, 労働保険料 LONG, 所得税 LONG
 );
 
-INSERT INTO 事業所データ (事業所名, 処理年, 郵便番号, 住所１, 住所２, 電話番号, 給与支給日,
-  賞与支給日１（月）, 賞与支給日１（日）, 賞与支給日２（月）, 賞与支給日２（日）, 明細24, 明細数, 社保保険料上限額, 年金上限額)
+INSERT INTO 事業所データ (事業所名, 処理年, 郵便番号, 住所1, 住所2, 電話番号, 給与支給日,
+  賞与支給日1（月）, 賞与支給日1（日）, 賞与支給日2（月）, 賞与支給日2（日）, 明細24, 明細数, 社保保険料上限額, 年金上限額)
   SELECT '社会福祉法人 さくら会', 年, '160-0023', '東京都新宿区西新宿1-1-1', 'さくらビル3階', '03-1234-5678', 25,
          6, 30, 12, 10, 0, 30, 5730000, 1500000 FROM 年度;
 INSERT INTO 勤怠登録テーブル VALUES (1, '出勤日数'), (2, '欠勤日数'), (3, '有給日数'), (4, '残業時間');

@@ -1,7 +1,7 @@
 -- Stand-in for the payroll product's SYOKUIN file of one year: staff and their calculation kinds.
 CREATE TABLE 基本情報 (
   職員ID LONG, 名字 VARCHAR(20), 名前 VARCHAR(20), ﾌﾘｶﾞﾅ VARCHAR(40), 所属名 VARCHAR(50), 配属名 VARCHAR(50),
-  性別 INTEGER, 生年月日 DATE, 郵便番号 VARCHAR(10), 住所１ VARCHAR(100), 住所２ VARCHAR(100),
+  性別 INTEGER, 生年月日 DATE, 郵便番号 VARCHAR(10), 住所1 VARCHAR(100), 住所2 VARCHAR(100),
   入職年月日 DATE, 退職年月日 DATE, 勤務種別 INTEGER, 勤務形態 INTEGER
 );
 CREATE TABLE 計算区分 (
@@ -11,7 +11,7 @@ CREATE TABLE 計算区分 (
 CREATE TABLE 本人区分 (職員ID LONG, 障害者 INTEGER, 寡婦 INTEGER);
 CREATE TABLE 家族区分 (職員ID LONG, 扶養人数 INTEGER);
 INSERT INTO 基本情報
-  SELECT 職員ID, 名字, 名前, ﾌﾘｶﾞﾅ, 所属名, 配属名, 性別, 生年月日, 郵便番号, 住所１, 住所２,
+  SELECT 職員ID, 名字, 名前, ﾌﾘｶﾞﾅ, 所属名, 配属名, 性別, 生年月日, 郵便番号, 住所1, 住所2,
          入職年月日, 退職年月日, 勤務種別, 勤務形態 FROM 職員;
 -- 介護保険 from 40 years of age; 在職状況 2 for those who left.
 INSERT INTO 計算区分

@@ -2,6 +2,8 @@
 # Stand-in for the payroll product's data: makes the sample year folders 2022, 2023 and 2024 (each
 # with KYUYO.MDB, SYOKUIN.MDB and KIHON.MDB as SQLite files) in the folder given, which is the
 # folder of the linkage database. 2024 is the processing year, paid up to July.
+# Names are written with ASCII digits (住所1): the ADO stand-in folds full-width digits in names,
+# as Jet did not tell them apart.
 # Usage: make_years.sh FOLDER
 set -euo pipefail
 here="$(cd "$(dirname "$0")" && pwd)"

@@ -3,7 +3,7 @@
 -- first, after a temporary table 年度(年, 月数) that names the year and its months of pay.
 CREATE TEMP TABLE 職員 (
   職員ID INTEGER, 名字 TEXT, 名前 TEXT, ﾌﾘｶﾞﾅ TEXT, 所属名 TEXT, 配属名 TEXT, 性別 INTEGER,
-  生年月日 TEXT, 郵便番号 TEXT, 住所１ TEXT, 住所２ TEXT, 入職年月日 TEXT, 退職年月日 TEXT,
+  生年月日 TEXT, 郵便番号 TEXT, 住所1 TEXT, 住所2 TEXT, 入職年月日 TEXT, 退職年月日 TEXT,
   勤務種別 INTEGER, 勤務形態 INTEGER, 給与計算 INTEGER, 基本給 INTEGER, 手当 INTEGER, 通勤 INTEGER
 );
 INSERT INTO 職員 VALUES
