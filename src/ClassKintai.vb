@@ -68,6 +68,20 @@ Public Class ClassKintai
     End Enum
 
     ''' <summary>
+    ''' 有給管理で出勤日数を計算する勤務種別(それ以外は公休を計算する)
+    ''' </summary>
+    Public Enum enumKinmu
+        SyukkinKanri = ModuleKyuyoDefine.enumKinmuSyubetu.HiJokin
+    End Enum
+
+    ''' <summary>
+    ''' 有給管理表の勤怠の並び
+    ''' </summary>
+    Public Enum enumPattern
+        SyukkinKanriYukyuKanriKiso
+    End Enum
+
+    ''' <summary>
     ''' 勤怠履歴テーブル(R_勤怠)の次にインサートするIDを返します
     ''' </summary>
     ''' <param name="SyoriMonth">処理月</param>

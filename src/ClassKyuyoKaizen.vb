@@ -225,7 +225,7 @@ Public Class ClassKyuyoKaizen
         sql.AppendLine("FROM")
         sql.AppendLine("  M_明細項目設定")
         sql.AppendLine("WHERE")
-        sql.AppendLine("  明細項目種類 = " & ClassEnumerate.enumKoumokuSyurui.ITEM_SIKYU)
+        sql.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO)
         ' Limits the scan to the payment items numbered 2000 to 2999.
         sql.AppendLine("  AND 項目ID >= " & 2000 & " AND 項目ID <= " & 2999)
 

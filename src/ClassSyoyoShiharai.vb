@@ -19,7 +19,7 @@ Public Class ClassSyoyoShiharai
 		Dim KomokuNo As Integer
 		Dim count As Integer = 0
 		
-		Dim Nenkin As String = ModuleSyoyoDefine.SyouyoNenkinItemNo(ClassDatabase.DB_KYUYO(0).KYUYO)
+		ModuleSyoyoDefine.SyouyoNenkinItemNo(ClassDatabase.DB_KYUYO(0).KYUYO)
 		
 		'控除科目項目取得
 		With SQL

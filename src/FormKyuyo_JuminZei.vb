@@ -818,6 +818,25 @@ Public Class FormKyuyo_JuminZei
 
         '2013
     End Function
+
+    ''' <summary>
+    ''' R_住民税に職員ID・処理年月の行があればTrue
+    ''' </summary>
+    Private Function Check_R_JuminzeiID(ByVal ID As Integer, ByVal SyoriYearMonth As Integer) As Boolean
+        Dim comm As New ADODB.Command()
+        comm.ActiveConnection = DB
+        comm.CommandText = "SELECT 職員ID FROM R_住民税 WHERE 職員ID = @職員ID AND 処理年月 = @処理年月"
+        comm.CreateParameter("@職員ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput)
+        comm.CreateParameter("@処理年月", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput)
+        comm.Parameters("@職員ID").Value = ID
+        comm.Parameters("@処理年月").Value = SyoriYearMonth
+        Dim RS As ADODB.Recordset = comm.Execute()
+        Try
+            Return Not RS.EOF
+        Finally
+            RS.Close()
+        End Try
+    End Function
     ''' <summary>
     ''' Nothing or blank text yields DBNull, which clears the column. Any other text is trimmed and
     ''' must parse as Decimal.

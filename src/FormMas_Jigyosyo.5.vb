@@ -387,7 +387,7 @@ Partial Public Class FormMas_Jigyosyo
             TextBoxRoudou_1_J.KeyPress, TextBoxRoudou_2_J.KeyPress, TextBoxRoudou_3_J.KeyPress
         ' This filters typed keys only. Pasted text does not go through KeyPress, so the Leave
         ' handlers still have to guard Single.Parse.
-        If IsKeyNumericWithDecimal(e.KeyChar) = False Then
+        If IsKeyNumericWithDecimal(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -548,7 +548,7 @@ Partial Public Class FormMas_Jigyosyo
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKenkoYear.KeyPress
         ' Year and month accept whole numbers only, so this uses IsKeyNumeric without the decimal
         ' allowance used for rate boxes.
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -560,7 +560,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKenkoMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKenkoMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -572,7 +572,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKouseiYear_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKouseiYear.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -584,7 +584,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKouseiMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKouseiMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -596,7 +596,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxRoudouYear_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxRoudouYear.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -608,7 +608,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxRoudouMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxRoudouMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub

@@ -33,6 +33,10 @@ Partial Public Class FormMas_Jigyosyo
     ''' Each tab keeps its own mode, so changing one tab's mode leaves the other two tabs
     ''' unaffected.
     ''' </summary>
+    Private Enum enumMode
+        Edit
+        Add
+    End Enum
     Dim KenkoEditMode As enumMode
     Dim KouseiEditMode As enumMode
     Dim RoudouEditMode As enumMode

@@ -3,7 +3,8 @@ Partial Public Class FormMas_SyokuinEdit
 
     Private WithEvents ButtonPrint As System.Windows.Forms.Button
 
-    Public Property SyokuinID() As Integer
+    ''' <summary>現在フォームに表示されている職員ID</summary>
+    Public Property SyokuinID() As Integer = 341
 
     Public Property CallForm As Form
         Get

@@ -1,8 +1,6 @@
 Partial Public Class FormMas_SyokuinEdit
     Inherits System.Windows.Forms.Form
 
-    Public Property SyokuinID() As Integer
-
     Private Sub LoadSyokuin()
 
         ' IDs of zero or less load nothing and leave the form as it is.

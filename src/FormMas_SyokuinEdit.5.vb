@@ -253,10 +253,10 @@ Partial Public Class FormMas_SyokuinEdit
         Try
 
             '処理年度(4月～翌年3月)
-            SyoriNendo = SyoriYear()
+            SyoriNendo = SyoriYear
             ' The fiscal year runs from April to March, so January to March belong to the year
             ' before. For example, processing month 2 of year Y gives fiscal year Y-1.
-            If SyoriMonth() >= 1 AndAlso SyoriMonth() <= 3 Then
+            If SyoriMonth >= 1 AndAlso SyoriMonth <= 3 Then
                 SyoriNendo -= 1
             End If
 

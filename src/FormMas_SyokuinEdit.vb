@@ -70,9 +70,6 @@ Partial Public Class FormMas_SyokuinEdit
 
     End Sub
 
-    ''' <summary>現在フォームに表示されている職員ID</summary>
-    Private _SyokuinID As Integer = 341
-
     ''' <summary>処理対象の年度</summary>
     Private SyoriNendo As Integer
 

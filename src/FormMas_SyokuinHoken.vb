@@ -713,7 +713,7 @@ Public Class FormMas_SyokuinHoken
 
 					' The amount passed here is already in yen; only the health insurance grade
 					' from the result is used.
-					Dim ret As ClassSyakaiHoken.stSyakaiHokenGaku = Syaho.GetHousyuGetugaku(intNenkinRyo, intKenpoRyo, Getugaku, intTekiyou)
+					Dim ret As ClassSyakaiHoken.stHousyuGetugaku = Syaho.GetHousyuGetugaku(intNenkinRyo, intKenpoRyo, Getugaku, intTekiyou)
 
 					' Setting the grade cell raises CellValueChanged again for the KenpoToukyu
 					' column, so the looked-up grade is also saved to 決定等級（健保）.
@@ -733,7 +733,7 @@ Public Class FormMas_SyokuinHoken
 					Dim intNenkinRyo As Integer = If(IsNumeric(Grid(enumGrid.Nenkin, e.RowIndex).Value), CInt(Grid(enumGrid.Nenkin, e.RowIndex).Value), 0)
 					Dim intKenpoRyo As Integer = If(IsNumeric(Grid(enumGrid.Kenpo, e.RowIndex).Value), CInt(Grid(enumGrid.Kenpo, e.RowIndex).Value), 0)
 
-					Dim ret As ClassSyakaiHoken.stSyakaiHokenGaku = Syaho.GetHousyuGetugaku(intNenkinRyo, intKenpoRyo, Getugaku, intTekiyou)
+					Dim ret As ClassSyakaiHoken.stHousyuGetugaku = Syaho.GetHousyuGetugaku(intNenkinRyo, intKenpoRyo, Getugaku, intTekiyou)
 
 					' As in the health insurance branch, this assignment raises CellValueChanged
 					' for NenkinToukyu, which saves 決定等級（厚年）.

@@ -655,7 +655,7 @@ Public Class FormMas_SyokuinJuminZei
         ' to the base class.
         Select Case m.Msg
 
-            Case ModuleMessages.WM_COPYDATA
+            Case ModuleSearch.WM_COPYDATA
 
                 Dim st As New ModuleSearch.COPYDATASTRUCT
 

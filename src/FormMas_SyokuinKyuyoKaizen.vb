@@ -77,7 +77,7 @@ Public Class FormMas_SyokuinKyuyoKaizen
     Select Case m.Msg
       ' The search form sends WM_COPYDATA to this handle. The filters are reset to "all" and
       ' lpData is used as the name prefix for the reload.
-      Case WM.WM_COPYDATA                                         '（再取得）
+      Case ModuleSearch.WM_COPYDATA                                         '（再取得）
 
         '構造体変数を宣言
         Dim CD As New ModuleSearch.COPYDATASTRUCT

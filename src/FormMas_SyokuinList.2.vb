@@ -38,7 +38,7 @@ Partial Public Class FormMas_SyokuinList
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
         Select Case m.Msg
-            Case ModuleMessages.WM_COPYDATA '処理中のデータ
+            Case ModuleSearch.WM_COPYDATA '処理中のデータ
 
                 Dim cds As ModuleSearch.COPYDATASTRUCT
                 cds = CType(m.GetLParam(GetType(ModuleSearch.COPYDATASTRUCT)), _

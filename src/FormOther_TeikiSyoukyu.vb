@@ -62,7 +62,7 @@ Public Class FormOther_TeikiSyoukyu
         Select Case m.Msg
             ' The employee search form sends its result here. RecvHandle is set to this form's
             ' handle in ButtonSearch_Click.
-            Case Messages.WM_COPYDATA
+            Case ModuleSearch.WM_COPYDATA
                 'メッセージを取得
                 Dim Data As ModuleSearch.COPYDATASTRUCT = Nothing
                 ' Copies the unmanaged COPYDATASTRUCT pointed to by LParam into a managed
@@ -73,7 +73,7 @@ Public Class FormOther_TeikiSyoukyu
                 '型毎に切り分け処理
                 '---------------------------------------------------------------
                 Select Case (Data.dwData)
-                    Case SEARCH_SYOKUIN_FORM_KEY
+                    Case ModuleSearch.WM_SEARCH
                         '職員検索リスト
                         Dim cmbSyozoku As ModuleComboListBox.ComboItem
                         Dim cmbHaizoku As ModuleComboListBox.ComboItem
@@ -499,7 +499,7 @@ Public Class FormOther_TeikiSyoukyu
 
             sb.AppendLine("WHERE")
             ' Only full-time staff are seeded.
-            sb.AppendLine("  LINK_職員マスター.勤務種別 = " & ClassKyuyo.enumKinmuSyubetu.JyokinKinmu)    '職種 = 常勤(0)
+            sb.AppendLine("  LINK_職員マスター.勤務種別 = " & enumKinmuSyubetu.Jokin)    '職種 = 常勤(0)
             sb.AppendLine("  AND (LINK_職員マスター.退職年月日 IS NULL OR LINK_職員マスター.退職年月日 >= #" & taisyokuDate & "#)")
             sb.AppendLine("GROUP BY")
             sb.AppendLine("  LINK_職員マスター.職員ID")

@@ -120,12 +120,12 @@ Public Class FormOther_YukyuKanriEdit
                     row.CreateCells(gridKintai)
                     row.Cells(0).Value = fKintai.KintaiNo
                     row.Cells(1).Value = fKintai.KintaiName
-                    If fKintai.KintaiNo <> ClassKintai.enumKintai.SyukkinDays OrElse Syokuin.KinmuSyubetu <> ClassKintai.enumKinmu.SyukkinKanri Then
+                    If fKintai.KintaiNo <> ClassKintai.enumKoteiKintaiNo.SyukkinNissuu OrElse Syokuin.KinmuSyubetu <> ClassKintai.enumKinmu.SyukkinKanri Then
                         ' For every work type except SyukkinKanri, the 公休 row is calculated rather
                         ' than typed. Its month cells start at 0 and become read-only, and the
                         ' name cell takes the auto-calculation colour. In SyukkinKanri mode no row
                         ' is locked here.
-                        If fKintai.KintaiNo = ClassKintai.enumKintai.KoukyuDays AndAlso Me.Syokuin.KinmuSyubetu <> ClassKintai.enumKinmu.SyukkinKanri Then
+                        If fKintai.KintaiNo = ClassKintai.enumKoteiKintaiNo.Koukyu AndAlso Me.Syokuin.KinmuSyubetu <> ClassKintai.enumKinmu.SyukkinKanri Then
                             row.Cells(1).Style.BackColor = ModuleControlColor.CellAutoCalcColor
 
                             For i As Integer = 0 To Syokuin.NendoList.Count - 1
@@ -138,9 +138,9 @@ Public Class FormOther_YukyuKanriEdit
 
                     ' idx equals the grid row because rows are added in KoteiKintai order. If
                     ' either item is absent, the matching field keeps its default of 0.
-                    If fKintai.KintaiNo = ClassKintai.enumKintai.SyukkinDays Then
+                    If fKintai.KintaiNo = ClassKintai.enumKoteiKintaiNo.SyukkinNissuu Then
                         SyuKinDaysRow = idx
-                    ElseIf fKintai.KintaiNo = ClassKintai.enumKintai.KoukyuDays Then
+                    ElseIf fKintai.KintaiNo = ClassKintai.enumKoteiKintaiNo.Koukyu Then
                         KoukyuDaysRow = idx
                     End If
                     idx += 1

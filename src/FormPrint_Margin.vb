@@ -99,15 +99,15 @@ Public Class FormPrint_Margin
     '（備考）
     '----------------------------------------------------------------------
     Private Sub TextBoxLeft_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxLeft.KeyPress
-        Dim key As Char = IsKeyNumeric(e.KeyChar)
+        Dim key As Char = ChrW(IsKeyNumeric(e.KeyChar))
         ' A carriage-return result is swallowed here, because the form's KeyPress has already
         ' moved focus.
         If key = vbCr Then
             e.Handled = True
             Return
         End If
-        ' A null-char result means the key is rejected.
-        If IsMaxLength(TextBoxLeft, e.KeyChar) = vbNullChar Then
+        ' A zero result means the key is rejected.
+        If IsMaxLength(TextBoxLeft, e.KeyChar) = 0 Then
             e.Handled = True
             Return
         End If
@@ -122,12 +122,12 @@ Public Class FormPrint_Margin
     '（備考）
     '----------------------------------------------------------------------
     Private Sub TextBoxTop_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxTop.KeyPress
-        Dim key As Char = IsKeyNumeric(e.KeyChar)
+        Dim key As Char = ChrW(IsKeyNumeric(e.KeyChar))
         If key = vbCr Then
             e.Handled = True
             Return
         End If
-        If IsMaxLength(TextBoxTop, e.KeyChar) = vbNullChar Then
+        If IsMaxLength(TextBoxTop, e.KeyChar) = 0 Then
             e.Handled = True
             Return
         End If

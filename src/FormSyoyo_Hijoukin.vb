@@ -29,8 +29,8 @@ Public Class FormSyoyo_Hijoukin
     '----------------------------------------------------------------------
 #Region "フォーム変数定義"
     Private FormLoaded As Boolean = False
-    Private KeiyakuJikanName As String = "固定勤怠" & CStr(KoteiKintaiNo.KeiyakuJikan)            '契約時間
-    Private Zangyo100Name As String = "固定勤怠" & CStr(KoteiKintaiNo.Zangyo100)
+    Private KeiyakuJikanName As String = "固定勤怠" & CStr(enumKoteiKintaiNo.KeiyakuKinmuJikan)            '契約時間
+    Private Zangyo100Name As String = "固定勤怠" & CStr(enumKoteiKintaiNo.Zangyou100)
     Private keiyakuKintaiFormat As stKetaFormat
     Private kintai As New ClassKintai
 
@@ -243,9 +243,9 @@ Public Class FormSyoyo_Hijoukin
             ' hours in them. The conditions on LINK_計算区分 also drop staff who have no 計算区分 row,
             ' despite the LEFT JOIN.
             SQL.AppendLine("  AND (NOT R_勤怠①." & KeiyakuJikanName & " IS NULL AND R_勤怠①." & KeiyakuJikanName & " <> 0)")
-            SQL.AppendLine("  AND LINK_計算区分.賞与支給 <> " & CStr(enumShoyoShikyu.Masyou))
-            SQL.AppendLine("  AND LINK_職員マスター.勤務種別 <> " & CStr(enumKinmuSyubetu.Teikiyou))
-            SQL.AppendLine("  AND LINK_計算区分.給与計算 <> " & CStr(enumKeisanKubun.Syukei))
+            SQL.AppendLine("  AND LINK_計算区分.賞与支給 <> " & CStr(enumSyouyo.None))
+            SQL.AppendLine("  AND LINK_職員マスター.勤務種別 <> " & CStr(enumKinmuSyubetu.Jokin))
+            SQL.AppendLine("  AND LINK_計算区分.給与計算 <> " & CStr(ClassKyuyo.enumKyuyoKeisan.Teiji))
             SQL.AppendLine("GROUP BY")
             SQL.AppendLine("  LINK_職員マスター.職員ID")
 
@@ -316,8 +316,8 @@ Public Class FormSyoyo_Hijoukin
             Dim NameSql = "(LINK_職員マスター.名字 + LINK_職員マスター.名前 LIKE '" & SafeName & "%' OR LINK_職員マスター.ﾌﾘｶﾞﾅ LIKE '" & SafeName & "%')"
             WhereAl.Add(NameSql)
         End If
-        WhereAl.Add("LINK_職員マスター.勤務種別 <> " & CStr(enumKinmuSyubetu.Teikiyou))
-        WhereAl.Add("LINK_計算区分.給与計算 <> " & CStr(enumKeisanKubun.Syukei))
+        WhereAl.Add("LINK_職員マスター.勤務種別 <> " & CStr(enumKinmuSyubetu.Jokin))
+        WhereAl.Add("LINK_計算区分.給与計算 <> " & CStr(ClassKyuyo.enumKyuyoKeisan.Teiji))
 
 
         SQL = New System.Text.StringBuilder()
@@ -372,7 +372,7 @@ Public Class FormSyoyo_Hijoukin
         SQL.AppendLine("  LEFT JOIN LINK_所属マスター ON LINK_職員マスター.所属名 = LINK_所属マスター.所属名)")
         SQL.AppendLine("  LEFT JOIN LINK_配属マスター ON LINK_職員マスター.配属名 = LINK_配属マスター.配属名")
         SQL.AppendLine("WHERE")
-        SQL.AppendLine("  LINK_計算区分.賞与支給 <> " & CStr(enumShoyoShikyu.Masyou))
+        SQL.AppendLine("  LINK_計算区分.賞与支給 <> " & CStr(enumSyouyo.None))
         ' This month condition means only staff who already have an R_賞与非常勤 row for the
         ' calculation month are listed, despite the LEFT JOIN. That is why SetGridSyouyo runs
         ' SetSyoyoGetuji before this query.
@@ -467,12 +467,12 @@ Public Class FormSyoyo_Hijoukin
                         End If
 
                         Select Case CInt(rsSyouyou.Fields("勤務種別").Value)
-                            Case CInt(enumKinmuSyubetu.Teikiyou)
-                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.Teikiyou).Name
-                            Case CInt(enumKinmuSyubetu.Hijoukin)
-                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin).Name
-                            Case CInt(enumKinmuSyubetu.Hijoukin_copy)
-                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin_copy).Name
+                            Case CInt(enumKinmuSyubetu.Jokin)
+                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.Jokin).Name
+                            Case CInt(enumKinmuSyubetu.HiJokin)
+                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.HiJokin).Name
+                            Case CInt(enumKinmuSyubetu.Syokutaku)
+                                row.Cells(4).Value = KinmuSyubetuArray(enumKinmuSyubetu.Syokutaku).Name
                             Case Else
                                 row.Cells(4).Value = ""
                         End Select
@@ -1155,12 +1155,12 @@ Public Class FormSyoyo_Hijoukin
                 XlsReport.Cell("**氏名", 0, LineCount).Value = RS.Fields("職員氏名").Value.ToString
 
                 Select Case CInt(RS.Fields("勤務種別").Value)
-                    Case CInt(enumKinmuSyubetu.Teikiyou)
-                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.Teikiyou).Name
-                    Case CInt(enumKinmuSyubetu.Hijoukin)
-                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin).Name
-                    Case CInt(enumKinmuSyubetu.Hijoukin_copy)
-                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin_copy).Name
+                    Case CInt(enumKinmuSyubetu.Jokin)
+                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.Jokin).Name
+                    Case CInt(enumKinmuSyubetu.HiJokin)
+                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.HiJokin).Name
+                    Case CInt(enumKinmuSyubetu.Syokutaku)
+                        XlsReport.Cell("**区分", 0, LineCount).Value = KinmuSyubetuArray(enumKinmuSyubetu.Syokutaku).Name
                     Case Else
                         XlsReport.Cell("**区分", 0, LineCount).Value = ""
                 End Select
@@ -1420,12 +1420,12 @@ Public Class FormSyoyo_Hijoukin
             Row("氏名") = RS.Fields("職員氏名").Value.ToString
 
             Select Case CInt(RS.Fields("勤務種別").Value)
-                Case CInt(enumKinmuSyubetu.Teikiyou)
-                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.Teikiyou).Name
-                Case CInt(enumKinmuSyubetu.Hijoukin)
-                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin).Name
-                Case CInt(enumKinmuSyubetu.Hijoukin_copy)
-                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.Hijoukin_copy).Name
+                Case CInt(enumKinmuSyubetu.Jokin)
+                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.Jokin).Name
+                Case CInt(enumKinmuSyubetu.HiJokin)
+                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.HiJokin).Name
+                Case CInt(enumKinmuSyubetu.Syokutaku)
+                    Row("区分") = KinmuSyubetuArray(enumKinmuSyubetu.Syokutaku).Name
                 Case Else
                     Row("区分") = ""
             End Select

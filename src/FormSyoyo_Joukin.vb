@@ -362,8 +362,8 @@ Public Class FormSyoyo_Joukin
             sql.AppendLine("WHERE")
             ' Because these conditions on LINK_計算区分 sit in WHERE, employees with no 計算区分 row are
             ' dropped, since a null never satisfies <>.
-            sql.AppendLine("  LINK_職員マスター.勤務種別 = " & ClassCalcBase.KinmuSyubetu.Syokutakutekiyou)
-            sql.AppendLine("  AND LINK_計算区分.賞与支給 <> " & ClassCalcBase.enumAreaSyoyo.SystemCannot)
+            sql.AppendLine("  LINK_職員マスター.勤務種別 = " & enumKinmuSyubetu.Jokin)
+            sql.AppendLine("  AND LINK_計算区分.賞与支給 <> " & enumSyouyo.None)
             sql.AppendLine("GROUP BY")
             sql.AppendLine("  LINK_職員マスター.職員ID")
 
@@ -424,8 +424,8 @@ Public Class FormSyoyo_Joukin
             tmp = "(LINK_職員マスター.名字 + LINK_職員マスター.名前 LIKE '" & safeName & "%' OR " & "LINK_職員マスター.ﾌﾘｶﾞﾅ LIKE '" & safeName & "%')"
             SQLWhere.Add(tmp)
         End If
-        SQLWhere.Add("LINK_職員マスター.勤務種別 = " & ClassCalcBase.KinmuSyubetu.Syokutakutekiyou)
-        SQLWhere.Add("LINK_計算区分.給与計算 <> " & ClassCalcBase.enumAreaSyoyo.Non)
+        SQLWhere.Add("LINK_職員マスター.勤務種別 = " & enumKinmuSyubetu.Jokin)
+        SQLWhere.Add("LINK_計算区分.給与計算 <> " & enumSyouyo.None)
         'SQL文章を作る
         sql = New System.Text.StringBuilder
         sql.AppendLine("SELECT")
@@ -452,8 +452,8 @@ Public Class FormSyoyo_Joukin
         ' first day of the payment month. For 2012 summer, someone who retired on 31 May 2012 is
         ' left out.
         sql.AppendLine("  AND (NOT ISDATE(LINK_職員マスター.退職年月日) OR LINK_職員マスター.退職年月日 >= #" & New Date(SyoriYear, SikyuType.KeisanMonth, 1) & "#)")
-        sql.AppendLine("  AND LINK_計算区分.賞与支給 <> " & ClassCalcBase.enumAreaSyoyo.SystemCannot)
-        sql.AppendLine("  AND LINK_計算区分.給与計算 = " & ClassCalcBase.enumAreaCalc.SystemIncilude)
+        sql.AppendLine("  AND LINK_計算区分.賞与支給 <> " & enumSyouyo.None)
+        sql.AppendLine("  AND LINK_計算区分.給与計算 = " & enumKyuyoKeisan.Gekyu)
         If SQLWhere.Count > 0 Then
             For i As Integer = 0 To SQLWhere.Count - 1
                 sql.AppendLine("  AND " & SQLWhere(i).ToString)
@@ -557,7 +557,7 @@ Public Class FormSyoyo_Joukin
     ''' <remarks></remarks>
     Private Function checkJoukinSyouyo(ByRef RS As ADODB.Recordset) As Boolean
         checkJoukinSyouyo = True
-        If CInt(RS.Fields("勤務種別").Value) = ClassCalcBase.KinmuSyubetu.Syokutakutekiyou Then
+        If CInt(RS.Fields("勤務種別").Value) = enumKinmuSyubetu.Jokin Then
             If IsDate(RS.Fields("生年月日").Value) Then
                 Dim BirthDay As ModuleDateTime.stBirthDay
                 Dim GetAge As DateTime = SyoriYear.ToString & "/4/1"

@@ -17,4 +17,7 @@ Module ModuleMessages
         SendMessage(hwnd, &HB, value, 0)
     End Sub
 
+    Public Const fTRUE As Integer = 1
+    Public Const fFALSE As Integer = 0
+
 End Module
