@@ -109,27 +109,27 @@ Partial Public Class FormMas_Jigyosyo
 
         ' These calls sit outside the Try, so an exception here reaches the caller without the
         ' error message below.
-        cmd.CreateParameter("@事業所名", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@事業主名", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@郵便番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@所在地", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@電話番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@健康保険_整理記号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@健康保険_整理記号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@健康保険_整理記号_漢字", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@健康保険_事業所番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@厚生年金_整理記号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@厚生年金_整理記号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@厚生年金_整理記号_漢字", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@厚生年金_事業所番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@雇用保険_事業所番号1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@雇用保険_事業所番号2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@雇用保険_事業所番号3", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@労働保険番号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@労働保険番号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@労働保険番号_3", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@労働保険番号_4", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
-        cmd.CreateParameter("@労働保険番号_5", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0)
+        cmd.Parameters.Append(cmd.CreateParameter("@事業所名", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@事業主名", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@郵便番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@所在地", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@電話番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@健康保険_整理記号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@健康保険_整理記号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@健康保険_整理記号_漢字", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@健康保険_事業所番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@厚生年金_整理記号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@厚生年金_整理記号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@厚生年金_整理記号_漢字", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@厚生年金_事業所番号", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@雇用保険_事業所番号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@雇用保険_事業所番号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@雇用保険_事業所番号_3", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@労働保険番号_1", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@労働保険番号_2", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@労働保険番号_3", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@労働保険番号_4", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
+        cmd.Parameters.Append(cmd.CreateParameter("@労働保険番号_5", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 0))
 
         ' Any failure while filling values or executing shows the message and returns False, which
         ' keeps the form open with the user's input.
@@ -372,7 +372,8 @@ Partial Public Class FormMas_Jigyosyo
 
     End Sub
 
-    Private Sub TextBox_MaxLength_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox_MaxLength_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+            Handles TextBoxJigyousyo.KeyPress, TextBoxJigyouNushiName.KeyPress, TextBoxPostNo.KeyPress, TextBoxAddress.KeyPress, TextBoxTelNo.KeyPress
 
         ' A 0 result from IsMaxLength rejects the keystroke for the TextBox that raised the event.
         If ClassShare.IsMaxLength(CType(sender, TextBox), e.KeyChar) = 0 Then e.Handled = True

@@ -522,7 +522,7 @@ Partial Public Class FormMas_Jigyosyo
 
 #Region "Text Box Enter & Lef"
     ''' <summary>
-    ''' One handler sets the focus colour for every rate, year and month box. The matching lost
+    ''' One handler sets the focus colour for every rate, year, month, office and code box. The matching lost
     ''' colour is set in each box's own Leave handler.
     ''' </summary>
     Private Sub TextBoxFutan_Enter(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -534,7 +534,12 @@ Partial Public Class FormMas_Jigyosyo
             TextBoxKouseiYear.Enter, TextBoxKouseiMonth.Enter, _
             TextBoxRoudou_1_K.Enter, _
             TextBoxRoudou_1_J.Enter, TextBoxRoudou_2_J.Enter, TextBoxRoudou_3_J.Enter, _
-            TextBoxRoudouYear.Enter, TextBoxRoudouMonth.Enter
+            TextBoxRoudouYear.Enter, TextBoxRoudouMonth.Enter, _
+            TextBoxJigyousyo.Enter, TextBoxJigyouNushiName.Enter, TextBoxPostNo.Enter, TextBoxAddress.Enter, TextBoxTelNo.Enter, _
+            TextBoxK_SeiriKigou_1.Enter, TextBoxK_SeiriKigou_2.Enter, TextBoxK_SeiriKigou_3.Enter, TextBoxK_JigyosyoNo.Enter, _
+            TextBoxN_SeiriKigou_1.Enter, TextBoxN_SeiriKigou_2.Enter, TextBoxN_SeiriKigou_3.Enter, TextBoxN_JigyosyoNo.Enter, _
+            TextBoxKY_JigyosyoNo_1.Enter, TextBoxKY_JigyosyoNo_2.Enter, TextBoxKY_JigyosyoNo_3.Enter, _
+            TextBoxR_No_1.Enter, TextBoxR_No_2.Enter, TextBoxR_No_3.Enter, TextBoxR_No_4.Enter, TextBoxR_No_5.Enter
         ModuleControlColor.SetFocusColor(sender)
     End Sub
 
