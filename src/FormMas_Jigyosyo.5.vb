@@ -387,7 +387,7 @@ Partial Public Class FormMas_Jigyosyo
             TextBoxRoudou_1_J.KeyPress, TextBoxRoudou_2_J.KeyPress, TextBoxRoudou_3_J.KeyPress
         ' This filters typed keys only. Pasted text does not go through KeyPress, so the Leave
         ' handlers still have to guard Single.Parse.
-        If IsKeyNumericWithDecimal(e.KeyChar) = False Then
+        If IsKeyNumericWithDecimal(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -522,7 +522,7 @@ Partial Public Class FormMas_Jigyosyo
 
 #Region "Text Box Enter & Lef"
     ''' <summary>
-    ''' One handler sets the focus colour for every rate, year and month box. The matching lost
+    ''' One handler sets the focus colour for every rate, year, month, office and code box. The matching lost
     ''' colour is set in each box's own Leave handler.
     ''' </summary>
     Private Sub TextBoxFutan_Enter(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -534,7 +534,12 @@ Partial Public Class FormMas_Jigyosyo
             TextBoxKouseiYear.Enter, TextBoxKouseiMonth.Enter, _
             TextBoxRoudou_1_K.Enter, _
             TextBoxRoudou_1_J.Enter, TextBoxRoudou_2_J.Enter, TextBoxRoudou_3_J.Enter, _
-            TextBoxRoudouYear.Enter, TextBoxRoudouMonth.Enter
+            TextBoxRoudouYear.Enter, TextBoxRoudouMonth.Enter, _
+            TextBoxJigyousyo.Enter, TextBoxJigyouNushiName.Enter, TextBoxPostNo.Enter, TextBoxAddress.Enter, TextBoxTelNo.Enter, _
+            TextBoxK_SeiriKigou_1.Enter, TextBoxK_SeiriKigou_2.Enter, TextBoxK_SeiriKigou_3.Enter, TextBoxK_JigyosyoNo.Enter, _
+            TextBoxN_SeiriKigou_1.Enter, TextBoxN_SeiriKigou_2.Enter, TextBoxN_SeiriKigou_3.Enter, TextBoxN_JigyosyoNo.Enter, _
+            TextBoxKY_JigyosyoNo_1.Enter, TextBoxKY_JigyosyoNo_2.Enter, TextBoxKY_JigyosyoNo_3.Enter, _
+            TextBoxR_No_1.Enter, TextBoxR_No_2.Enter, TextBoxR_No_3.Enter, TextBoxR_No_4.Enter, TextBoxR_No_5.Enter
         ModuleControlColor.SetFocusColor(sender)
     End Sub
 
@@ -548,7 +553,7 @@ Partial Public Class FormMas_Jigyosyo
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKenkoYear.KeyPress
         ' Year and month accept whole numbers only, so this uses IsKeyNumeric without the decimal
         ' allowance used for rate boxes.
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -560,7 +565,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKenkoMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKenkoMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -572,7 +577,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKouseiYear_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKouseiYear.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -584,7 +589,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxKouseiMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxKouseiMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -596,7 +601,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxRoudouYear_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxRoudouYear.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -608,7 +613,7 @@ Partial Public Class FormMas_Jigyosyo
 
     Private Sub TextBoxRoudouMonth_KeyPress(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxRoudouMonth.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = 0 Then
             e.Handled = True
         End If
     End Sub
