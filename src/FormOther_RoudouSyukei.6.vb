@@ -268,5 +268,45 @@ Partial Public Class FormOther_RoudouSyukei
 
     End Sub
 
+    ''' <summary>
+    ''' 支給額の内訳: 雇用保険ありの対象額(対象外の項目を除く)を高年齢者(雇用保険 = 2)とそれ以外に分け、高年齢者の人数と、
+    ''' 雇用保険なしの対象額を続ける。行ごとに改ページを判定する。
+    ''' </summary>
+    Private Sub TinginTaisyoUtiwakePrint(ByVal RS As ADODB.Recordset, ByVal Sikyu As stGokei, ByVal EvverelGai As stTingin, _
+                                         ByVal EvverelGaiNashi As stTingin, ByVal Roujin As stRoujin, ByRef y As Integer, _
+                                         ByVal maxLines As Integer, ByRef PageCount As Integer, ByVal SyozokuName As String)
+        y = TinginGokeiPrint("うち高年齢者以外", 0, TinginSa(TinginSa(Sikyu.EvverelSikyu, EvverelGai), Roujin.EvverelSikyu), "#,##0", y)
+        If CheckMaxLines(RS, y, maxLines, PageCount, SyozokuName) = False Then Exit Sub
+        y = TinginGokeiPrint("うち高年齢者", 0, Roujin.EvverelSikyu, "#,##0", y)
+        If CheckMaxLines(RS, y, maxLines, PageCount, SyozokuName) = False Then Exit Sub
+        y = TinginGokeiPrint("高年齢者人数", 0, Roujin.EvverelNinzu, "#,##0", y)
+        If CheckMaxLines(RS, y, maxLines, PageCount, SyozokuName) = False Then Exit Sub
+        y = TinginGokeiPrint("雇用保険なし", 1, TinginSa(Sikyu.EvverelGaiSikyu, EvverelGaiNashi), "#,##0", y)
+    End Sub
+
+    ''' <summary>
+    ''' TinginTaisyoUtiwakePrintのCSV版(同じ行を同じ順に追加する)
+    ''' </summary>
+    Private Sub TinginTaisyoUtiwakeCsv(ByVal dtTbl As DataTable, ByVal RS As ADODB.Recordset, ByVal Sikyu As stGokei, ByVal EvverelGai As stTingin, _
+                                       ByVal EvverelGaiNashi As stTingin, ByVal Roujin As stRoujin, ByVal SyozokuName As String)
+        TinginGokeiCsv(dtTbl, "うち高年齢者以外", 0, TinginSa(TinginSa(Sikyu.EvverelSikyu, EvverelGai), Roujin.EvverelSikyu), "#,##0")
+        TinginGokeiCsv(dtTbl, "うち高年齢者", 0, Roujin.EvverelSikyu, "#,##0")
+        TinginGokeiCsv(dtTbl, "高年齢者人数", 0, Roujin.EvverelNinzu, "#,##0")
+        TinginGokeiCsv(dtTbl, "雇用保険なし", 1, TinginSa(Sikyu.EvverelGaiSikyu, EvverelGaiNashi), "#,##0")
+    End Sub
+
+    ''' <summary>
+    ''' 列ごとの差 a - b
+    ''' </summary>
+    Private Function TinginSa(ByVal a As stTingin, ByVal b As stTingin) As stTingin
+        Dim r As stTingin
+        r.Kyuyo_4 = a.Kyuyo_4 - b.Kyuyo_4 : r.Kyuyo_5 = a.Kyuyo_5 - b.Kyuyo_5 : r.Kyuyo_6 = a.Kyuyo_6 - b.Kyuyo_6
+        r.Kyuyo_7 = a.Kyuyo_7 - b.Kyuyo_7 : r.Kyuyo_8 = a.Kyuyo_8 - b.Kyuyo_8 : r.Kyuyo_9 = a.Kyuyo_9 - b.Kyuyo_9
+        r.Kyuyo_10 = a.Kyuyo_10 - b.Kyuyo_10 : r.Kyuyo_11 = a.Kyuyo_11 - b.Kyuyo_11 : r.Kyuyo_12 = a.Kyuyo_12 - b.Kyuyo_12
+        r.Kyuyo_1 = a.Kyuyo_1 - b.Kyuyo_1 : r.Kyuyo_2 = a.Kyuyo_2 - b.Kyuyo_2 : r.Kyuyo_3 = a.Kyuyo_3 - b.Kyuyo_3
+        r.Syouyo_1 = a.Syouyo_1 - b.Syouyo_1 : r.Syouyo_2 = a.Syouyo_2 - b.Syouyo_2 : r.Syouyo_3 = a.Syouyo_3 - b.Syouyo_3
+        r.Gokei = a.Gokei - b.Gokei
+        Return r
+    End Function
 
 End Class
