@@ -107,7 +107,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
                 sb.AppendLine("WHERE")
                 ' M_明細項目設定 holds several kinds of item. This screen reads and writes only rows of
                 ' the Syogu kind.
-                sb.AppendLine("  明細項目種類 = " & enumKihonKisoKoumoku.Syogu)
+                sb.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO_MASTER)
 
                 rs = New ADODB.Recordset
                 rs.Open(sb.ToString(), ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -268,7 +268,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
         sb.AppendLine("FROM")
         sb.AppendLine("  M_明細項目設定")
         sb.AppendLine("WHERE")
-        sb.AppendLine("  明細項目種類 = " & enumKihonKisoKoumoku.Syogu)
+        sb.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO_MASTER)
         sb.AppendLine("ORDER BY")
         sb.AppendLine("  項目ID")
         Dim rs As New ADODB.Recordset
@@ -635,7 +635,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
                     XlsReport.Cell("**所属", 0, CurrentPageNo).Value = rsSakunen.Fields("所属名").Value.ToString
                     XlsReport.Cell("**配属", 0, CurrentPageNo).Value = rsSakunen.Fields("配属名").Value.ToString
                     ' 勤務形態が常勤の場合は"常勤"を印刷し，給与データがあればその給与データ
-                    If CType(rsSakunen.Fields("勤務種別").Value, Integer) = enumKinmuKeitai.Fulltime Then
+                    If CType(rsSakunen.Fields("勤務種別").Value, Integer) = enumKinmuSyubetu.Jokin Then
                         ' Only full-time staff get the salary table and qualification columns.
                         ' Part-time rows still receive the monthly amounts further down.
                         XlsReport.Cell("**勤務形態", 0, CurrentPageNo).Value = "常勤"
@@ -688,7 +688,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
                             XlsReport.Cell("**賞与月数_2", 0, CurrentPageNo).Value = ModuleRound.RoundHalf(ss, 1)
                         End If
                     End If
-                    If CType(rsSakunen.Fields("勤務種別").Value, Integer) = enumKinmuKeitai.Fulltime Then
+                    If CType(rsSakunen.Fields("勤務種別").Value, Integer) = enumKinmuSyubetu.Jokin Then
                         ' 資格取得年月を求める
                         CType(cmdShikaku.Parameters("@職員ID"), ADODB.Parameter).Value = nShokuinID
                         ' Only the first qualification record of the staff member is read.
@@ -1052,7 +1052,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
             sb.AppendLine("FROM")
             sb.AppendLine("  M_明細項目設定")
             sb.AppendLine("WHERE")
-            sb.AppendLine("  明細項目種類 = " & enumKihonKisoKoumoku.Syogu)
+            sb.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO_MASTER)
             sb.AppendLine("  AND 項目ID = " & coopItemNo.ToString)
             ClassDatabase.DB.Execute(sb.ToString)
         End If
@@ -1075,7 +1075,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
             sb.AppendLine("FROM")
             sb.AppendLine("  M_明細項目設定")
             sb.AppendLine("WHERE")
-            sb.AppendLine("  明細項目種類 = " & enumKihonKisoKoumoku.Syogu)
+            sb.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO_MASTER)
             sb.AppendLine("  AND 項目ID = " & coopItemNo.ToString)
             Dim rs As New ADODB.Recordset
             rs.Open(sb.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -1091,7 +1091,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
                     sb.AppendLine("  給与明細ID,")
                     sb.AppendLine("  給与明細項目名")
                     sb.AppendLine(") VALUES (")
-                    sb.AppendLine(enumKihonKisoKoumoku.Syogu & ",")
+                    sb.AppendLine(ClassApplication.enumMeisaiItemType.KYUYO_MASTER & ",")
                     sb.AppendLine(coopItemNo.ToString & ",")
                     sb.AppendLine("@項目名,")
                     sb.AppendLine(KyuyoItemNo.ToString & ",")
@@ -1105,7 +1105,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
                     sb.AppendLine("  給与明細ID = " & KyuyoItemNo.ToString & ",")
                     sb.AppendLine("  給与明細項目名 = @給与明細項目名")
                     sb.AppendLine("WHERE")
-                    sb.AppendLine("  明細項目種類 = " & enumKihonKisoKoumoku.Syogu)
+                    sb.AppendLine("  明細項目種類 = " & ClassApplication.enumMeisaiItemType.KYUYO_MASTER)
                     sb.AppendLine("  AND 項目ID = " & coopItemNo.ToString)
                     cmd.Parameters.Append(cmd.CreateParameter("@給与明細項目名", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, KyuyoItemName))
                 End If
