@@ -7,6 +7,22 @@ Imports System.Diagnostics
 Public Module TestData
 
     Private _template As String
+    Private _root As String
+
+    ''' <summary>This run's temporary folder, removed when the test process ends.</summary>
+    Private Function RunFolder() As String
+        If _root Is Nothing Then
+            _root = Path.Combine(Path.GetTempPath(), "aldazo-tests-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(_root)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf RemoveRunFolder
+            AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf RemoveRunFolder
+        End If
+        Return _root
+    End Function
+
+    Private Sub RemoveRunFolder(ByVal sender As Object, ByVal e As EventArgs)
+        If Directory.Exists(_root) Then Directory.Delete(_root, True)
+    End Sub
 
     ''' <summary>The repository root, found upwards from the test binaries.</summary>
     Public Function RepoRoot() As String
@@ -28,14 +44,14 @@ Public Module TestData
     ''' </summary>
     Public Function NewDataFolder() As String
         If _template Is Nothing Then
-            Dim t As String = Path.Combine(Path.GetTempPath(), "aldazo-data-" & Guid.NewGuid().ToString("N"))
+            Dim t As String = Path.Combine(RunFolder(), "template")
             Directory.CreateDirectory(t)
             Dim root As String = RepoRoot()
             Run("sqlite3 -bail '" & Path.Combine(t, ClassDatabase.DB_NAME) & "' < '" & Path.Combine(root, "src", "Schema", "AldaZo.sql") & "'")
             Run("bash '" & Path.Combine(root, "stubs", "payroll", "make_years.sh") & "' '" & t & "'")
             _template = t
         End If
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "aldazo-test-" & Guid.NewGuid().ToString("N"))
+        Dim folder As String = Path.Combine(RunFolder(), Guid.NewGuid().ToString("N"))
         Run("cp -r '" & _template & "' '" & folder & "'")
         Return folder
     End Function
