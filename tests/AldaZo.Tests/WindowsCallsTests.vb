@@ -2,6 +2,53 @@ Imports System.Runtime.InteropServices
 
 Public Class WindowsCallsTests
 
+    ' Settings kept in coop.ini under the user folder: a key never written gives the caller's
+    ' default, a written key reads back and a rewritten one gives its new value.
+    <Fact>
+    Public Sub IniKeysReadBackWhatWasWritten()
+        Assert.Equal("0", GetiniFile("TEST_INI", KEY_DAICHO_MODE, "0"))
+        Assert.Equal("", GetiniFile("NO_SECTION", KEY_DAICHO_MODE))
+        Assert.NotEqual(0, PutiniFile("TEST_INI", KEY_MARGIN_LEFT, "10"))
+        Assert.NotEqual(0, PutiniFile("TEST_INI", KEY_MARGIN_TOP, "テスト"))
+        PutiniFile("TEST_INI", KEY_MARGIN_LEFT, "25")
+        Assert.Equal("25", GetiniFile("TEST_INI", KEY_MARGIN_LEFT))
+        Assert.Equal("テスト", GetiniFile("TEST_INI", KEY_MARGIN_TOP, "0"))
+        Assert.True(File.Exists(Path.Combine(ClassApplication.UserFolder, UserFolderName, iniFileName)))
+    End Sub
+
+    ' A form never saved reads as not found (FormMain then keeps its designed place); once saved,
+    ' its place, size and window state come back.
+    <Fact>
+    Public Sub FormPositionRoundTripsThroughTheIniFile()
+        Assert.False(GetFormPosition("TestForm", New stFormPosition))
+        SetFormPosition("TestForm", New Drawing.Point(12, 34), New Drawing.Size(640, 480), FormWindowState.Maximized)
+        Dim pos As New stFormPosition
+        Assert.True(GetFormPosition("TestForm", pos))
+        Assert.Equal(New Drawing.Point(12, 34), pos.FormLocation)
+        Assert.Equal(New Drawing.Size(640, 480), pos.FormSize)
+        Assert.Equal(FormWindowState.Maximized, pos.WindowState)
+    End Sub
+
+    ' The e-filing CSV dialog opens with the saved format and the folder saved for its own kind of
+    ' notice; a kind with no folder saved starts in My Documents, an unknown format at the first.
+    <Fact>
+    Public Sub CsvDialogRestoresSavedFormatAndFolder()
+        GetiniFile(SEC_SYAHO, KEY_OUT_TYPE) ' as at start-up, a first read makes the settings folder
+        PutiniFile(SEC_SYAHO, KEY_OUT_TYPE, "1")
+        PutiniFile(SEC_SYAHO, KEY_SYOYO_OUT_FOLDER, Path.GetTempPath())
+        Using f As New FormHoken_SanteiKiso_CsvSelect(FormHoken_SanteiKiso_CsvSelect.enumSyahoType.Syouyo)
+            f.Show()
+            Assert.Equal(1, f.ComboBoxType.SelectedIndex)
+            Assert.Equal(Path.GetTempPath(), f.TextBoxFolder.Text)
+        End Using
+        PutiniFile(SEC_SYAHO, KEY_OUT_TYPE, "2")
+        Using f As New FormHoken_SanteiKiso_CsvSelect(FormHoken_SanteiKiso_CsvSelect.enumSyahoType.Getugaku)
+            f.Show()
+            Assert.Equal(0, f.ComboBoxType.SelectedIndex)
+            Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), f.TextBoxFolder.Text)
+        End Using
+    End Sub
+
     ' Stands in for a list form: keeps the search text that FormSyokuin_Search sends by WM_COPYDATA.
     Private Class Receiver
         Inherits Form
