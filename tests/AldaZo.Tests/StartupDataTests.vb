@@ -17,6 +17,10 @@ Public Class StartupDataTests
         Assert.Equal(7, ClassApplication.SyoriMonth)
         Assert.Equal("社会福祉法人 さくら会", ClassApplication.KyuyoJigyousyoName)
 
+        ' Choosing the folder again reopens the same connections and links.
+        Dim kyuyo As ADODB.Connection = ClassDatabase.DB_KYUYO(0).KYUYO
+        Assert.True(ClassDatabase.KyuyoConnection(ClassApplication.enumDB_SELECT.NOW_YEAR, Path.Combine(folder, "2024")))
+        Assert.Same(kyuyo, ClassDatabase.DB_KYUYO(0).KYUYO)
         ClassDatabase.ImportKihon()
         ' The prior years are found beside the linkage database, as FormMain builds their names.
         Dim stem As String = IO.Path.GetDirectoryName(ClassDatabase.DB.Properties.Item(7).Value.ToString())
@@ -110,6 +114,17 @@ Public Class StartupDataTests
 
         hoken.ReNewSyahoKakutei(101, g, 202409)
         Assert.Equal(58000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+    End Sub
+
+    <Fact>
+    Public Sub SalaryGradesCopyFromThePayrollMasterAndLoad()
+        TestData.OpenSample()
+        ClassKyuyoToukyu.CopyToukyu(2024)
+        Assert.Equal("1-2-004", ClassKyuyoToukyu.GetKyuyoToukyu("101"))
+        Assert.Equal("1-1-005", ClassKyuyoToukyu.GetKyuyoToukyu("102"))
+        ' A second copy updates the year's rows in place.
+        ClassKyuyoToukyu.CopyToukyu(2024)
+        Assert.Equal(6, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_給与等級 WHERE 処理年 = 2024")))
     End Sub
 
     <Fact>
