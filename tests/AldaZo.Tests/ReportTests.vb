@@ -1,29 +1,81 @@
 Imports System.Text
+Imports System.Reflection
+Imports AdvanceSoftware.VBReport7.Xls
 
 Public Class ReportTests
-    ' The CSV export writes the caller's DataSet (title rows, heading row, one row per person) as
-    ' Shift-JIS lines through the template in P_XLT; a null column stays an empty field in place.
-    <Fact>
-    Public Sub CsvExportWritesEachRowAsOneLine()
-        Dim ds As New DataSet("Kintai.xslt")
-        Dim dt As DataTable = ds.Tables.Add("PersonalData")
-        For Each c In {"職員ID", "所属名", "氏名", "202404", "合計"}
-            dt.Columns.Add(c)
-        Next
-        dt.Rows.Add("令和6年度 勤怠集計一覧表")
-        dt.Rows.Add("職員ID", "所属名", "氏名", "2024年4月", "合計")
-        dt.Rows.Add("1", Nothing, "山田 太郎", "1,234", "1,234")
-        Dim dir As String = Path.GetTempPath() & GetType(ClassCsvXslt).Assembly.GetName().Name
-        Directory.CreateDirectory(dir)
-        ds.WriteXml(dir & "\Kintai.xml")
-        Dim csv As String = Path.GetTempFileName()
+    ''' <summary>
+    ''' Runs a print that ends in the modal preview; returns that preview once it has shown and been
+    ''' closed (its title, page count and Document stay readable).
+    ''' </summary>
+    Private Shared Function PrintToPreview(ByVal print As Action) As PPLib.frmPreview
+        Dim shown As PPLib.frmPreview = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is PPLib.frmPreview AndAlso f.Visible Then
+                                       t.Stop()
+                                       shown = CType(f, PPLib.frmPreview)
+                                       shown.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
         Try
-            Dim x As New ClassCsvXslt("Kintai.xslt", "Kintai.xml", csv)
-            x.CsvExport()
-            Assert.Equal({"令和6年度 勤怠集計一覧表,,,,", "職員ID,所属名,氏名,2024年4月,合計", "1,,山田 太郎,""1,234"",""1,234"""},
-                         File.ReadAllLines(csv, Encoding.GetEncoding("shift-jis")))
+            print()
         Finally
-            File.Delete(csv)
+            t.Dispose()
         End Try
+        Assert.NotNull(shown)
+        Return shown
+    End Function
+
+    ' 法定調書合計表 for 2023 (the first year with a December): one row a month (5 paid in January,
+    ' amount = taxable + social insurance), each bonus row after its month, then the subtotal.
+    <Fact>
+    Public Sub WithholdingTotalsReportSumsEachMonthAndBonus()
+        TestData.OpenSample()
+        Using form As New FormNen_HouteiChosyo
+            form.Show()
+            Assert.Equal("2023年", form.ComboBoxYear.Text)
+            Dim preview As PPLib.frmPreview = PrintToPreview(Sub() form.ButtonPrint.PerformClick())
+            Assert.Equal(1, preview.TotalPage)
+            Dim page As XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+            Assert.Equal("法定調書合計表", page.SheetName)
+            Assert.Equal(preview.DocumentTitle, page.Find("**タイトル").Value)
+            Assert.Equal("１月", page.Find("**支給月", 0, 0).Value)
+            Assert.Equal("5", page.Find("**人数", 0, 0).Value)
+            Assert.Equal(1257164L, page.Find("**支払金額", 0, 0).Value)
+            Assert.Equal(37950L, page.Find("**源泉徴収額", 0, 0).Value)
+            Assert.Equal("６月", page.Find("**支給月", 0, 5).Value)
+            Assert.Equal("賞与", page.Find("**支給月", 0, 6).Value)
+            Assert.Equal("4", page.Find("**人数", 0, 6).Value)
+            Assert.Equal(2147040L, page.Find("**支払金額", 0, 6).Value)
+            Assert.Equal(86400L, page.Find("**源泉徴収額", 0, 6).Value)
+            Assert.Equal("小計", page.Find("**支給月", 0, 14).Value)
+            preview.Dispose()
+        End Using
+    End Sub
+
+    ' The same totals as CSV (the steps of ButtonCsv_Click after its save dialog): a heading line,
+    ' then one line per month and bonus, through HoteiChosho.xslt, in Shift-JIS.
+    <Fact>
+    Public Sub WithholdingTotalsCsvWritesOneLinePerRow()
+        TestData.OpenSample()
+        Dim csv As String = Path.GetTempFileName()
+        Using form As New FormNen_HouteiChosyo
+            form.Show()
+            form._csvPath = csv
+            For Each name In {"CreateChousyoGokei", "XmlExport", "CsvExport"}
+                GetType(FormNen_HouteiChosyo).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, Nothing)
+            Next
+        End Using
+        Dim lines As String() = File.ReadAllLines(csv, Encoding.GetEncoding("shift-jis"))
+        File.Delete(csv)
+        Dim head As String = "令和05年度 給与所得の源泉徴収票等の法定調書合計表,１　給与所得の源泉徴収合計表について,"
+        Assert.Equal("タイトル,項目,区分,人数,支払金額,源泉徴収税額", lines(0))
+        Assert.Equal(head & "１月,5,1257164,37950", lines(1))
+        Assert.Equal(head & "賞与,4,2147040,86400", lines(7))
+        Assert.Equal(head & "小計,", lines(15).Substring(0, head.Length + 3))
     End Sub
 End Class
