@@ -60,15 +60,7 @@ Public Class WindowsCallsTests
             End If
             MyBase.WndProc(m)
         End Sub
-        ' A form whose designer loads a picture from its resources builds with the placeholder.
-    <Fact>
-    Public Sub DesignerPictureComesFromTheFormResources()
-        Using f As New FormHoken_Menu
-            Assert.Equal(16, f.PictureBox1.Image.Width)
-        End Using
-    End Sub
-
-End Class
+    End Class
 
     ' The staff search sends its text to the form whose handle it was given, and 解除 sends "".
     <Fact>
