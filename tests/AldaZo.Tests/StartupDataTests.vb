@@ -128,6 +128,22 @@ Public Class StartupDataTests
     End Sub
 
     <Fact>
+    Public Sub PayImprovementAllowanceImportsThisAndLastYearsPay()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 給与明細ID) VALUES (1, 2001, 1)")
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 給与明細ID) VALUES (1, 2010, 2)")
+        Dim field As New ClassShare.stKaizenKyuyoField
+        Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
+        Assert.Equal("支給2", field.KyuyoKaizen)
+
+        Dim kaizen As New ClassKyuyoKaizen(2024, field)
+        Assert.False(kaizen.ImportError)
+        Assert.Equal(20000, CInt(TestData.Scalar("SELECT 給与改善手当 FROM R_給与改善手当 WHERE 職員ID = 101 AND 処理年月 = 202407")))
+        Assert.Equal(230000, CInt(TestData.Scalar("SELECT 本俸 FROM R_給与改善手当 WHERE 職員ID = 106 AND 処理年月 = 202309")))
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_給与改善手当 WHERE 職員ID = 106 AND 処理年月 = 202310")))
+    End Sub
+
+    <Fact>
     Public Sub ResidentTaxColumnComesFromThePayrollItems()
         TestData.OpenSample()
         Dim field As New ClassShare.stJuminzeiField
