@@ -1,0 +1,97 @@
+Public Class JigyosyoSyokuinListTests
+    ' Acts once on the first open form that matches, from a timer: a modal dialog that the code
+    ' under test opens (message box, edit form, preview) is read and closed this way.
+    Private Shared Sub OnModal(match As Func(Of Form, Boolean), act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If match(f) Then
+                                       t.Stop()
+                                       t.Dispose()
+                                       act(f)
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' The form's own buttons, found by name (some are Private).
+    Private Shared Sub Click(f As Form, name As String)
+        CType(f.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
+
+    Private Shared Sub AnswerMessageBox(answer As DialogResult)
+        OnModal(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) f.DialogResult = answer)
+    End Sub
+
+    ' 事業所情報: a health-insurance rate row is saved from the empty history (its per-mille rates
+    ' stored times 1000), a second one is deleted after confirmation, and 完了 saves the office row,
+    ' the employment-insurance office number included.
+    <Fact>
+    Public Sub OfficeSavesRateHistoryAndOfficeData()
+        TestData.OpenSample()
+        Dim f As New FormMas_Jigyosyo
+        MenuDialogTests.ShowModal(f,
+            Sub()
+                f.TextBoxJigyousyo.Text = "テスト福祉会"
+                f.TextBoxJigyouNushiName.Text = "理事長 山田"
+                f.TextBoxPostNo.Text = "160-0023"
+                f.TextBoxAddress.Text = "東京都新宿区西新宿1-1-1"
+                f.TextBoxTelNo.Text = "03-1234-5678"
+                f.TextBoxK_SeiriKigou_1.Text = "12"
+                f.TextBoxK_SeiriKigou_2.Text = "ｱｲｳ"
+                f.TextBoxK_JigyosyoNo.Text = "345"
+                f.TextBoxKY_JigyosyoNo_1.Text = "1301"
+                ' The empty history starts a new entry.
+                f.TextBoxKenkoYear.Text = "2024"
+                f.TextBoxKenkoMonth.Text = "3"
+                f.TextBoxKenko_1_K.Text = "49.9"
+                f.TextBoxKenko_1_J.Text = "49.9"
+                Click(f, "ButtonKenkoSave")
+                Assert.Equal(49900, CInt(TestData.Scalar("SELECT 健康保険_給与_個人 FROM M_健康保険 WHERE 開始年月 = 202403")))
+                Assert.Equal(1, f.gridKenkoHoken.Rows.Count)
+
+                Click(f, "ButtonKenkoAdd")
+                f.TextBoxKenkoYear.Text = "2025"
+                f.TextBoxKenkoMonth.Text = "3"
+                Click(f, "ButtonKenkoSave")
+                Assert.Equal(2, f.gridKenkoHoken.Rows.Count)
+                AnswerMessageBox(DialogResult.Yes)
+                Click(f, "ButtonKenkoDel")
+                Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険 WHERE 開始年月 = 202503")))
+                Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
+
+                Click(f, "buttonOk")
+            End Sub)
+        Assert.Equal("テスト福祉会", TestData.Scalar("SELECT 事業所名 FROM M_事業所 WHERE ID = 1"))
+        Assert.Equal("1301", TestData.Scalar("SELECT 雇用保険_事業所番号_1 FROM M_事業所 WHERE ID = 1"))
+    End Sub
+
+    ' A rate row for a month already in the history is refused, and 削除 answered No keeps it.
+    <Fact>
+    Public Sub OfficeRefusesDuplicateMonthAndKeepsRowOnNo()
+        TestData.OpenSample()
+        Dim f As New FormMas_Jigyosyo
+        MenuDialogTests.ShowModal(f,
+            Sub()
+                f.TextBoxK_SeiriKigou_1.Text = "12"
+                f.TextBoxK_SeiriKigou_2.Text = "ｱｲｳ"
+                f.TextBoxK_JigyosyoNo.Text = "345"
+                f.TextBoxKenkoYear.Text = "2024"
+                f.TextBoxKenkoMonth.Text = "4"
+                Click(f, "ButtonKenkoSave")
+                Click(f, "ButtonKenkoAdd")
+                f.TextBoxKenkoYear.Text = "2024"
+                f.TextBoxKenkoMonth.Text = "4"
+                AnswerMessageBox(DialogResult.OK)
+                Click(f, "ButtonKenkoSave")
+                AnswerMessageBox(DialogResult.Yes)
+                Click(f, "ButtonKenkoCancel")
+                AnswerMessageBox(DialogResult.No)
+                Click(f, "ButtonKenkoDel")
+                f.Close()
+            End Sub)
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
+    End Sub
+End Class
