@@ -120,7 +120,8 @@ CREATE TABLE M_職員 (
   給与改善 INTEGER,
   自治体コード LONG,
   被保険者整理番号 VARCHAR(50),
-  雇用保険_被保険者番号 VARCHAR(50)
+  雇用保険_被保険者番号 VARCHAR(50),
+  支払科目 VARCHAR(50)
 );
 CREATE TABLE M_職員_社会保険 (
   職員ID LONG
