@@ -610,10 +610,10 @@ Public Class FormKyuyo_JuminZei
         Sql.AppendLine("  LINK_職員マスター.勤務種別,")
         Sql.AppendLine("  M_住民税納付先.市区町村名,")
         Sql.AppendLine("  LINK_計算区分.在職状況,")
-        Sql.AppendLine("  R_住民税.職員ID AS 住民税職員ID,")
-        Sql.AppendLine("  R_住民税.処理年月,")
-        Sql.AppendLine("  R_住民税.金額,")
-        Sql.AppendLine("  R_住民税.備考,")
+        Sql.AppendLine("  T_JUMIN.職員ID AS 住民税職員ID,")
+        Sql.AppendLine("  T_JUMIN.処理年月,")
+        Sql.AppendLine("  T_JUMIN.金額,")
+        Sql.AppendLine("  T_JUMIN.備考,")
         ' The previous-month remark comes from a subquery that expects at most one R_住民税 row per
         ' staff and month.
         Sql.AppendLine("  (SELECT")

@@ -28,4 +28,45 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    ''' <summary>Raises a grid event that the user's mouse would, through the grid's own OnX method.</summary>
+    Private Shared Sub Raise(ByVal grid As DataGridView, ByVal name As String, ByVal e As EventArgs)
+        GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(grid, New Object() {e})
+    End Sub
+
+    <Fact>
+    Public Sub ItemsSavesTheLinkOfAPayItemAndPayImprovementReadsIt()
+        TestData.OpenSample()
+        Using f As New FormMas_Items, main As Form = ShowChild(f)
+            ' The first set row is 本俸 (2001); the next is 給与改善手当 (2010). Double-clicking a payroll
+            ' item links it to the current row and moves on.
+            Assert.Equal(2001, CInt(f.gridAldaZoItem.CurrentRow.Cells(0).Value))
+            For Each name As String In {"基本給", "処遇改善手当"}
+                Dim r As DataGridViewRow = f.gridKyuyoItem.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = name)
+                Raise(f.gridKyuyoItem, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, r.Index))
+            Next
+            CType(f.Controls.Find("buttonOk", True)(0), Button).PerformClick()
+            Assert.True(f.IsDisposed)
+        End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与明細ID FROM M_明細項目設定 WHERE 明細項目種類 = 1 AND 項目ID = 2001")))
+        Dim field As New ClassShare.stKaizenKyuyoField
+        Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
+        Assert.Equal("支給1", field.Honpou)
+        Assert.Equal("支給2", field.KyuyoKaizen)
+    End Sub
+
+    <Fact>
+    Public Sub JuminZeiEntersEachStaffMembersMonthlyTaxOnce()
+        TestData.OpenSample()
+        Dim month As Integer = ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth
+        For i As Integer = 1 To 2
+            Using f As New FormKyuyo_JuminZei, main As Form = ShowChild(f)
+                ' Staff 101's resident tax is the payroll master's 控除金額3: 320,000 / 25.
+                Dim r As DataGridViewRow = f.gridJuminzei.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = "101")
+                Assert.Equal(12800, CInt(r.Cells(10).Value))
+            End Using
+        Next
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
+        Assert.Equal(12800, CInt(TestData.Scalar("SELECT 金額 FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
+    End Sub
+
 End Class
