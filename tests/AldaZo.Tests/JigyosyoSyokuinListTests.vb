@@ -94,4 +94,60 @@ Public Class JigyosyoSyokuinListTests
             End Sub)
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
     End Sub
+
+    Private Shared Function Ids(f As FormMas_SyokuinList) As List(Of Integer)
+        Return f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToList()
+    End Function
+
+    ' 職員登録一覧: the grid lists the sample staff (last year's leavers on request), the 所属 combo
+    ' filters it, a double-click opens FormMas_SyokuinEdit for that staff member, and 印刷 prints
+    ' one 職員台帳 page per listed person.
+    <Fact>
+    Public Sub StaffListFiltersOpensEditAndPrintsRegister()
+        TestData.OpenSample()
+        ' The column that FormKyuyo_JuminZei adds to the payroll file when it is first opened.
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("ALTER TABLE 給与マスター ADD 6月住民税 INTEGER")
+        Using f As New FormMas_SyokuinList
+            f.Show()
+            Application.DoEvents()
+            Dim all As List(Of Integer) = Ids(f)
+            Assert.Contains(101, all)
+            Assert.Contains(102, all)
+            ' 106 left in September of the last business year: shown only with 前年度の退職者.
+            Assert.DoesNotContain(106, all)
+            f.CheckBoxZennen.Checked = True
+            Assert.Contains(106, Ids(f))
+
+            f.ComboBoxSyozoku.SelectedIndex = f.ComboBoxSyozoku.FindStringExact("本部")
+            Assert.Equal({101, 105}, Ids(f).OrderBy(Function(i) i).ToArray())
+            For Each r As DataGridViewRow In f.GridSyokuin.Rows
+                Assert.Equal("本部", r.Cells(1).Value)
+            Next
+
+            Dim opened As Integer = 0
+            OnModal(Function(x) TypeOf x Is FormMas_SyokuinEdit,
+                    Sub(x)
+                        opened = CType(x, FormMas_SyokuinEdit).SyokuinID
+                        x.Close()
+                    End Sub)
+            f.GridSyokuin.CurrentCell = f.GridSyokuin.Rows(1).Cells(3)
+            Dim id As Integer = CInt(f.GridSyokuin.Rows(1).Cells(0).Value)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                .Invoke(f.GridSyokuin, New Object() {New DataGridViewCellEventArgs(3, 1)})
+            Assert.Equal(id, opened)
+
+            Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
+            OnModal(Function(x) TypeOf x Is PPLib.frmPreview,
+                    Sub(x)
+                        doc = CType(x, PPLib.frmPreview).ViewerControl1.Document
+                        x.Close()
+                    End Sub)
+            f.ButtonPrintSyogu.PerformClick()
+            Assert.Equal(2, doc.Pages.Count)
+            Assert.All(doc.Pages, Sub(p) Assert.Equal("職員台帳", p.SheetName))
+            Assert.Equal(f.GridSyokuin.Rows(0).Cells(3).Value, doc.Pages(0).Find("**氏名").Value)
+            Assert.Equal("本部", doc.Pages(0).Find("**所属名").Value)
+            f.Close()
+        End Using
+    End Sub
 End Class
