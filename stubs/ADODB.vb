@@ -405,7 +405,7 @@ Namespace ADODB
             RowIds.Clear()
             _table = Nothing
             Dim one As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(t.Sql,
-                "^\s*SELECT\s+(?!DISTINCT\b)(?<list>.+?)\s+FROM\s+(?<t>""[^""]+""|\[[^\]]+\]|[^\s,()""\[]+)\s*(?<rest>(WHERE|ORDER|GROUP)\b.*)?$",
+                "^\s*SELECT\s+(?!DISTINCT\b)(?<list>[^()]+?)\s+FROM\s+(?<t>""[^""]+""|\[[^\]]+\]|[^\s,()""\[]+)\s*(?<rest>(WHERE|ORDER|GROUP)\b.*)?$",
                 System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             Dim done As Boolean = False
             If one.Success AndAlso Not one.Groups("t").Value.Contains(".") Then
@@ -421,7 +421,7 @@ Namespace ADODB
                     Next
                     _table = one.Groups("t").Value
                     done = True
-                Catch ex As SqliteException
+                Catch ex As Exception When TypeOf ex Is SqliteException OrElse TypeOf ex Is InvalidCastException
                     Names.Clear()
                     Rows.Clear()
                     RowIds.Clear()
