@@ -3,6 +3,7 @@
 ' so a message is delivered to the WndProc of the control in this process whose handle is given,
 ' with a structure argument (COPYDATASTRUCT) copied to unmanaged memory as Windows would do.
 Imports System.Reflection
+Imports System.Runtime.ExceptionServices
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 
@@ -35,7 +36,8 @@ Public Module user32
             If wMsg = WM_SETREDRAW AndAlso wParam <> 0 Then target.Refresh()
             Return CType(args(0), Message).Result.ToInt32()
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Throw
         Finally
             If copy <> IntPtr.Zero Then
                 Marshal.DestroyStructure(copy, lParam.GetType())

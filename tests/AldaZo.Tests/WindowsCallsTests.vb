@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 Public Class WindowsCallsTests
 
     ' Settings kept in coop.ini under the user folder: a key never written gives the caller's
@@ -49,31 +47,24 @@ Public Class WindowsCallsTests
         End Using
     End Sub
 
-    ' Stands in for a list form: keeps the search text that FormSyokuin_Search sends by WM_COPYDATA.
-    Private Class Receiver
-        Inherits Form
-        Public Received As New List(Of String)
-        Protected Overrides Sub WndProc(ByRef m As Message)
-            If m.Msg = ModuleSearch.WM_COPYDATA Then
-                Received.Add(CType(m.GetLParam(GetType(COPYDATASTRUCT)), COPYDATASTRUCT).lpData)
-                Return
-            End If
-            MyBase.WndProc(m)
-        End Sub
-    End Class
-
-    ' The staff search sends its text to the form whose handle it was given, and 解除 sends "".
+    ' The staff search, kept on top, narrows the social-insurance staff list that opened it to the
+    ' furigana or name that starts with the text, and 解除 brings the whole list back.
     <Fact>
-    Public Sub SearchTextReachesTheReceivingForm()
-        Using recv As New Receiver, search As New FormSyokuin_Search
-            recv.Show()
-            search.RecvHandle = recv.Handle
-            search.Show()
+    Public Sub StaffSearchNarrowsTheStaffList()
+        OpenSample()
+        Using f As New FormMas_SyokuinHoken
+            f.Show()
+            Dim all As Integer = f.GridSyokuin.Rows.Count
+            f.ButtonSearch.PerformClick()
+            Dim search As FormSyokuin_Search = CType(FormFindSearch(), FormSyokuin_Search)
             Assert.True(search.TopMost)
-            search.TextBoxSearch.Text = " ヤマダ "
+            search.TextBoxSearch.Text = "ｻﾄｳ"
             search.ButtonExec.PerformClick()
+            Assert.Equal({"佐藤 花子"}, f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SyokuinName").Value)).ToArray())
             search.ButtonKaijo.PerformClick()
-            Assert.Equal({"ヤマダ", ""}, recv.Received.ToArray())
+            Assert.Equal(all, f.GridSyokuin.Rows.Count)
+            Assert.True(all > 1)
+            Assert.Null(FormFindSearch())
         End Using
     End Sub
 
