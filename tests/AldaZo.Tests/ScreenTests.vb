@@ -69,4 +69,40 @@ Public Class ScreenTests
         Assert.Equal(12800, CInt(TestData.Scalar("SELECT 金額 FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
     End Sub
 
+    <Fact>
+    Public Sub SyokuinHokenGradesTheMonthlyAmountTyped()
+        TestData.OpenSample()
+        Using f As New FormMas_SyokuinHoken, main As Form = ShowChild(f)
+            ' 報酬月額 is typed in thousands of yen; the grade follows from the grade table.
+            Dim r As DataGridViewRow = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = 101)
+            r.Cells(7).Value = "305"
+            Assert.Equal(22, CInt(r.Cells(9).Value))
+            r.Cells(10).Value = "305"
+            Assert.Equal(19, CInt(r.Cells(12).Value))
+        End Using
+        Assert.Equal(305000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+        Assert.Equal(22, CInt(TestData.Scalar("SELECT 決定等級（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+        Assert.Equal(19, CInt(TestData.Scalar("SELECT 決定等級（厚年） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+    End Sub
+
+    <Fact>
+    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaff()
+        TestData.OpenSample()
+        ' A year of attendance for full-time 101 and part-time 105: contract hours (固定勤怠17)
+        ' and 100% overtime (固定勤怠18) each month. Either bonus period takes six of the months.
+        Dim y As Integer = ClassApplication.SyoriYear
+        For m As Integer = 0 To 11
+            Dim ym As Integer = New Date(y - 1, 10, 1).AddMonths(m).Year * 100 + New Date(y - 1, 10, 1).AddMonths(m).Month
+            For Each id As Integer In {101, 105}
+                ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠17, 固定勤怠18) VALUES (" & id & ", " & ym & ", 80, 5)")
+            Next
+        Next
+        Using f As New FormSyoyo_Hijoukin, main As Form = ShowChild(f)
+            Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
+            Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
+            Assert.Equal("非常勤", rows(0).Cells(4).Value)
+        End Using
+        Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
+    End Sub
+
 End Class
