@@ -21,8 +21,14 @@ Public Class JigyosyoSyokuinListTests
         CType(f.Controls.Find(name, True)(0), Button).PerformClick()
     End Sub
 
-    Private Shared Sub AnswerMessageBox(answer As DialogResult)
-        OnModal(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) f.DialogResult = answer)
+    Private Answered As Integer
+
+    Private Sub AnswerMessageBox(answer As DialogResult)
+        OnModal(Function(f) f.GetType().Name = "MessageBoxForm",
+                Sub(f)
+                    Answered += 1
+                    f.DialogResult = answer
+                End Sub)
     End Sub
 
     ' 事業所情報: a health-insurance rate row is saved from the empty history (its per-mille rates
@@ -68,7 +74,8 @@ Public Class JigyosyoSyokuinListTests
         Assert.Equal("1301", TestData.Scalar("SELECT 雇用保険_事業所番号_1 FROM M_事業所 WHERE ID = 1"))
     End Sub
 
-    ' A rate row for a month already in the history is refused, and 削除 answered No keeps it.
+    ' A rate row for a month already in the history is refused; ｷｬﾝｾﾙ shows the stored row again;
+    ' leaving a modified tab is refused on No; 削除 answered No keeps the row.
     <Fact>
     Public Sub OfficeRefusesDuplicateMonthAndKeepsRowOnNo()
         TestData.OpenSample()
@@ -80,16 +87,30 @@ Public Class JigyosyoSyokuinListTests
                 f.TextBoxK_JigyosyoNo.Text = "345"
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "4"
+                f.TextBoxKenko_1_K.Text = "50"
                 Click(f, "ButtonKenkoSave")
                 Click(f, "ButtonKenkoAdd")
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "4"
                 AnswerMessageBox(DialogResult.OK)
                 Click(f, "ButtonKenkoSave")
+                Assert.Equal(1, Answered)
+                AnswerMessageBox(DialogResult.Yes)
+                Click(f, "ButtonKenkoCancel")
+                Assert.Equal(2, Answered)
+                Assert.Equal("2024", f.TextBoxKenkoYear.Text)
+                Assert.Equal("50.000", f.TextBoxKenko_1_K.Text)
+
+                f.TextBoxKenko_1_K.Text = "51"
+                AnswerMessageBox(DialogResult.No)
+                f.TabControl1.SelectedIndex = 1
+                Assert.Equal(3, Answered)
+                Assert.Equal(0, f.TabControl1.SelectedIndex)
                 AnswerMessageBox(DialogResult.Yes)
                 Click(f, "ButtonKenkoCancel")
                 AnswerMessageBox(DialogResult.No)
                 Click(f, "ButtonKenkoDel")
+                Assert.Equal(5, Answered)
                 f.Close()
             End Sub)
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
