@@ -575,13 +575,15 @@ Namespace ADODB
             Next
         End Sub
 
+        Private ReadOnly Keywords As New HashSet(Of String) From {"ON", "AND", "OR", "NOT", "JOIN", "FROM", "WHERE", "LEFT", "RIGHT", "INNER", "OUTER", "SELECT", "BY", "IN", "AS"}
+
         Private Function ResolveAlias(toks As List(Of Tok), from As Integer, q As String) As String
             ' "<table> AS q" or "<table> q" in the FROM clause; otherwise q is the table
             For j As Integer = from To toks.Count - 1
-                If (toks(j).Kind = K.Ident OrElse toks(j).Kind = K.QIdent) AndAlso NameKey(toks(j).Text) = NameKey(q) Then
+                If (toks(j).Kind = K.Ident OrElse toks(j).Kind = K.QIdent) AndAlso NameKey(toks(j).Text) = NameKey(q) AndAlso Not Sym(toks, Nxt(toks, j), ".") Then
                     Dim p As Integer = Prv(toks, j)
                     If Word(toks, p, "AS") Then p = Prv(toks, p)
-                    If p > from AndAlso (toks(p).Kind = K.Ident OrElse toks(p).Kind = K.QIdent) AndAlso Not Sym(toks, Prv(toks, p), ".") AndAlso Not Word(toks, p, "JOIN") AndAlso Not Word(toks, p, "FROM") Then
+                    If p > from AndAlso (toks(p).Kind = K.QIdent OrElse (toks(p).Kind = K.Ident AndAlso Not Keywords.Contains(toks(p).Text.ToUpperInvariant()))) Then
                         Dim sp As Integer = Prv(toks, p)
                         If Sym(toks, sp, ".") Then Return toks(Prv(toks, sp)).Text & "." & Quote(toks(p).Text)
                         Return Quote(toks(p).Text)
