@@ -145,10 +145,18 @@ Public Class JigyosyoSyokuinListTests
                 Assert.Equal("本部", r.Cells(1).Value)
             Next
 
+            ' The edit form prints its one staff member through this list.
             Dim opened As Integer = 0
+            Dim one As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
             OnModal(Function(x) TypeOf x Is FormMas_SyokuinEdit,
                     Sub(x)
                         opened = CType(x, FormMas_SyokuinEdit).SyokuinID
+                        OnModal(Function(p) TypeOf p Is PPLib.frmPreview,
+                                Sub(p)
+                                    one = CType(p, PPLib.frmPreview).ViewerControl1.Document
+                                    p.Close()
+                                End Sub)
+                        Click(x, "ButtonPrint")
                         x.Close()
                     End Sub)
             f.GridSyokuin.CurrentCell = f.GridSyokuin.Rows(1).Cells(3)
@@ -156,6 +164,8 @@ Public Class JigyosyoSyokuinListTests
             GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
                 .Invoke(f.GridSyokuin, New Object() {New DataGridViewCellEventArgs(3, 1)})
             Assert.Equal(id, opened)
+            Assert.Equal(1, one.Pages.Count)
+            Assert.Equal(id, CInt(one.Pages(0).Find("**職員ID").Value))
 
             Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
             OnModal(Function(x) TypeOf x Is PPLib.frmPreview,
