@@ -105,4 +105,32 @@ Public Class ScreenTests
         Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
     End Sub
 
+    <Fact>
+    Public Sub RoudouSyukeiLedgerBreaksInsuredPayIntoElderlyAndOthers()
+        TestData.OpenSample()
+        ClassKyuyoDbUpdate.StructUpdate()
+        ' Staff 105 is an elderly employee (雇用保険 = 2); the others are insured (1).
+        ClassDatabase.DB_KYUYO(0).SYOKUIN.Execute("UPDATE 計算区分 SET 雇用保険 = 2 WHERE 職員ID = 105")
+        Dim csv As String = Path.GetTempFileName()
+        Using f As New FormOther_RoudouSyukei
+            f.Show()
+            ' The steps of ButtonCsv_Click for the ledger after its save dialog.
+            Dim year As Object = f.ComboBoxYear.Items(f.ComboBoxYear.SelectedIndex)
+            Dim syozoku As Object = f.ComboBoxSyozoku.Items(f.ComboBoxSyozoku.SelectedIndex)
+            Dim t As Type = GetType(FormOther_RoudouSyukei)
+            t.GetMethod("CreateRoudouTingindaichou", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {year, syozoku})
+            t.GetMethod("TinginCsvOut", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {syozoku})
+            Dim x As New ClassCsvXslt("RoHoSanteiTinginDaicho.xslt", "RoHoSanTngnDaicho.xml", csv)
+            x.CsvExport()
+        End Using
+        Dim lines As String() = File.ReadAllLines(csv, Text.Encoding.GetEncoding("shift-jis"))
+        File.Delete(csv)
+        ' 本部: 山田 (insured) and 田中 (elderly), four months of pay and 山田's June bonus.
+        Dim i As Integer = Array.IndexOf(lines, "雇用保険有(高齢含む),,""476,000"",""476,000"",""476,000"",""476,000"",,,,,,,,,""640,000"",,""2,544,000""")
+        Assert.True(i > 0)
+        Assert.Equal("うち高年齢者以外,,""352,000"",""352,000"",""352,000"",""352,000"",,,,,,,,,""640,000"",,""2,048,000""", lines(i + 1))
+        Assert.Equal("うち高年齢者,,""124,000"",""124,000"",""124,000"",""124,000"",,,,,,,,,,,""496,000""", lines(i + 2))
+        Assert.Equal("高年齢者人数,,1,1,1,1,,,,,,,,,,,", lines(i + 3))
+    End Sub
+
 End Class
