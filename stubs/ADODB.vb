@@ -376,7 +376,7 @@ Namespace ADODB
             _fields = New Fields(Me)
         End Sub
 
-        Public Sub Open(Optional Source As Object = Nothing, Optional ActiveConnection As Object = Nothing, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenUnspecified, Optional LockType As LockTypeEnum = CursorTypeEnum.adOpenUnspecified, Optional Options As Integer = -1)
+        Public Sub Open(Optional Source As Object = Nothing, Optional ActiveConnection As Object = Nothing, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenUnspecified, Optional LockType As LockTypeEnum = LockTypeEnum.adLockUnspecified, Optional Options As Integer = -1)
             If _open Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
             Dim cmd As Command = TryCast(Source, Command)
             Dim conn As Connection = TryCast(ActiveConnection, Connection)
@@ -657,6 +657,7 @@ Namespace ADODB
 
         Friend Sub SetValue(i As Integer, value As Object)
             CheckOpen()
+            If _table Is Nothing Then Throw New InvalidOperationException("Current Recordset does not support updating. This may be a limitation of the provider, or of the selected locktype.")
             If Buffer Is Nothing Then
                 If _pos < 0 OrElse _pos >= View.Count Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.")
                 Buffer = CType(Rows(View(_pos)).Clone(), Object())
