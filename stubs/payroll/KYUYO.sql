@@ -13,7 +13,7 @@ CREATE TABLE 賞与明細テーブル (明細項目 INTEGER, 印刷明細項目�
 CREATE TABLE 給与マスター (
   職員ID LONG, 俸給表コード INTEGER, 俸給表_級 INTEGER, 俸給表_号 INTEGER,
   単価金額1 LONG, 単価金額2 LONG, 単価金額3 LONG, 単価金額4 LONG, 単価金額5 LONG, 単価金額6 LONG, 単価金額7 LONG, 単価金額8 LONG, 単価金額9 LONG, 単価金額10 LONG,
-  控除金額1 LONG, 控除金額2 LONG, 控除金額3 LONG, 控除金額4 LONG, 控除金額5 LONG, 控除金額6 LONG, 控除金額7 LONG, 控除金額8 LONG, 控除金額9 LONG, 控除金額10 LONG
+  控除金額1 LONG, 控除金額2 LONG, 控除金額3 LONG, 控除金額4 LONG, 控除金額5 LONG, 控除金額6 LONG, 控除金額7 LONG, 控除金額8 LONG, 控除金額9 LONG, 控除金額10 LONG, [6月住民税] LONG
 );
 CREATE TABLE 年調 (職員ID LONG, 総支払額 LONG, 源泉所得税計 LONG, 前職総支給額 LONG);
 CREATE TABLE 給与（月次） (
@@ -44,8 +44,8 @@ INSERT INTO 給与明細テーブル VALUES (1, '基本給', 0, 1), (2, '処遇�
   (25, '健康保険', 1, 21), (26, '厚生年金', 1, 22), (27, '雇用保険', 3, 23), (28, '所得税', 0, 24), (29, '住民税', 0, 29);
 INSERT INTO 賞与明細テーブル VALUES (1, '賞与', 0), (21, '健康保険', 27), (22, '厚生年金', 28), (23, '雇用保険', 23), (24, '所得税', 24);
 -- 控除金額3 holds the resident tax (item 29 less 26).
-INSERT INTO 給与マスター (職員ID, 俸給表コード, 俸給表_級, 俸給表_号, 単価金額1, 単価金額2, 単価金額3, 控除金額3)
-  SELECT 職員ID, 1, IIF(基本給 >= 280000, 2, 1), 職員ID % 10 + 3, 基本給, 手当, 通勤, 基本給 / 25 FROM 職員;
+INSERT INTO 給与マスター (職員ID, 俸給表コード, 俸給表_級, 俸給表_号, 単価金額1, 単価金額2, 単価金額3, 控除金額3, [6月住民税])
+  SELECT 職員ID, 1, IIF(基本給 >= 280000, 2, 1), 職員ID % 10 + 3, 基本給, 手当, 通勤, 基本給 / 25, 基本給 / 25 FROM 職員;
 
 -- Months of pay: every month up to 年度.月数 in which the staff member was employed.
 WITH RECURSIVE 月(m) AS (SELECT 1 UNION ALL SELECT m + 1 FROM 月 WHERE m < (SELECT 月数 FROM 年度))

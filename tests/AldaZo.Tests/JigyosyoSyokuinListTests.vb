@@ -126,8 +126,6 @@ Public Class JigyosyoSyokuinListTests
     <Fact>
     Public Sub StaffListFiltersOpensEditAndPrintsRegister()
         TestData.OpenSample()
-        ' The column that FormKyuyo_JuminZei adds to the payroll file when it is first opened.
-        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("ALTER TABLE 給与マスター ADD 6月住民税 INTEGER")
         Using f As New FormMas_SyokuinList
             f.Show()
             Application.DoEvents()
