@@ -1,6 +1,8 @@
+Imports AdvanceSoftware.VBReport7.Xls
+
 ''' <summary>
-''' The data classes on the Jet SQL they write (digit-leading names, True as -1, the Filter and
-''' write-back of a recordset), each on its own temporary copy of the sample data.
+''' The data classes and screens on the Jet SQL they write (digit-leading names, True as -1, a
+''' crosstab), each on its own temporary copy of the sample data.
 ''' </summary>
 Public Class DataLayerTests
 
@@ -16,5 +18,49 @@ Public Class DataLayerTests
         Assert.Equal(310000, CInt(TestData.Scalar("SELECT [3月平均] FROM R_社会保険_月額変更届 WHERE 職員ID = 101")))
         Assert.Equal(-1, CInt(TestData.Scalar("SELECT 改定 FROM R_社会保険_月額変更届 WHERE 職員ID = 101")))
     End Sub
+
+    ' 住民税月別一覧: the TRANSFORM … PIVOT crosstab gives one column a month of R_住民税_集計, which
+    ' the report lists; staff with no payee fall under one row.
+    <Fact>
+    Public Sub ResidentTaxByMonthSumsEachMonthOfTheCrosstab()
+        TestData.OpenSample()
+        Using form As New FormKyuyo_JuminzeiTukibetu
+            form.Show()
+            Dim start As Integer = CType(form.ComboBoxYearMonth.SelectedItem, ModuleComboListBox.ComboItem).Data
+            Dim preview As PPLib.frmPreview = Nothing
+            Dim t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is PPLib.frmPreview AndAlso f.Visible Then
+                                           t.Stop()
+                                           preview = CType(f, PPLib.frmPreview)
+                                           preview.Close()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            form.ButtonPrint.PerformClick()
+            t.Dispose()
+            Assert.NotNull(preview)
+
+            Dim page As XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+            Assert.True(TaxBetween(start, start + 1) > 0)
+            Assert.Equal(TaxBetween(start, start + 1), CDec(page.Find("**住民税納付額1", 0, 0).Value))
+            Assert.Equal(TaxBetween(start, start + 100), CDec(page.Find("**計", 0, 0).Value))
+            preview.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>R_住民税_集計's total for the months from first up to (not including) last.</summary>
+    Private Shared Function TaxBetween(ByVal first As Integer, ByVal last As Integer) As Decimal
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = ClassDatabase.DB
+        cmd.CommandText = "SELECT SUM(金額) AS 合計 FROM R_住民税_集計 WHERE 処理年月 >= @first AND 処理年月 < @last"
+        cmd.Parameters("@first").Value = first
+        cmd.Parameters("@last").Value = last
+        Dim rs As ADODB.Recordset = cmd.Execute()
+        Return CDec(rs.Fields("合計").Value)
+    End Function
 
 End Class
