@@ -133,4 +133,47 @@ Public Class ScreenTests
         Assert.Equal("高年齢者人数,,1,1,1,1,,,,,,,,,,,", lines(i + 3))
     End Sub
 
+    ''' <summary>Runs act while a timer answers the first dialog of type T that shows.</summary>
+    Private Shared Sub Answer(Of T As Form)(ByVal answer As Action(Of T), ByVal act As Action)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each d As Form In Application.OpenForms
+                                       If TypeOf d Is T AndAlso d.Visible Then
+                                           timer.Stop()
+                                           answer(CType(d, T))
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            act()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GetugakuHenkouTotalsThePayMonthsOfInsuredStaff()
+        TestData.OpenSample()
+        Dim month As Integer = ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth
+        Dim f As New FormHoken_GetugakuHenkou(month, FormHoken_GetugakuHenkouSelect.enumSyoriMode.Latest)
+        Using main As Form = ShowChild(f)
+            Answer(Of FormHoken_GetugakuHenkouSelect)(Sub(d)
+                                                          d.RadioButtonNew.Checked = True
+                                                          d.ButtonOk.PerformClick()
+                                                      End Sub, Sub() f.ButtonSyuukei.PerformClick())
+            ' Listing everyone, not only those due a change: 山田's three months of 352,000 average to
+            ' 352,000, which grades as 360 thousand, 健保 25 and 厚年 22.
+            f.CheckBoxGetugakuHenkou.Checked = False
+            Assert.Equal(5, f.gridSantei.Rows.Count)
+            Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = 101)
+            Assert.Equal(1056000, CInt(r.Cells(31).Value))
+            Assert.Equal(352000, CInt(r.Cells(32).Value))
+            Assert.Equal({360, 25, 22}, {CInt(r.Cells(15).Value), CInt(r.Cells(17).Value), CInt(r.Cells(20).Value)})
+            f.ButtonClose.PerformClick()
+            Assert.True(f.IsDisposed)
+        End Using
+    End Sub
+
 End Class
