@@ -17,7 +17,7 @@ Public Class FormKyuyo_Kintai_Select
         End Get
     End Property
 
-    Private kintai As ClassKintai
+    Private kintai As New ClassKintai
 
     Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel

@@ -71,7 +71,8 @@ Public Class FormMas_Kintai
     Private Sub ShowKintai3Sub()
         gridKintai3Sub.Rows.Clear()
         Kintai3Row = gridKintai3.CurrentRow
-        If Kintai3Row Is Nothing Then Exit Sub
+        ' 追加したばかりの行は Tag を付ける前に選ばれる
+        If Kintai3Row Is Nothing OrElse Kintai3Row.Tag Is Nothing Then Exit Sub
         For Each kinsub As ClassKintai.stNiniKintaiDetail In CType(Kintai3Row.Tag, ArrayList)
             gridKintai3Sub.Rows.Add(kinsub.KoumokuName, kinsub.Shiki, kinsub.KingakuFormat <> 0)
         Next
