@@ -194,11 +194,15 @@ Namespace ADODB
             End If
 
             ' Files named by IN 'path' are attached first, so their columns are known below.
+            Dim files As New List(Of String)
             For j As Integer = 0 To toks.Count - 1
                 Dim s As Integer = Nxt(toks, Nxt(toks, j))
                 If toks(j).Kind = K.Ident AndAlso Word(toks, Nxt(toks, j), "IN") AndAlso s < toks.Count AndAlso toks(s).Kind = K.Str Then
-                    Attach(conn, toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'"))
+                    files.Add(FilePath(toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'")))
                 End If
+            Next
+            For Each f As String In files
+                Attach(conn, f, files)
             Next
 
             Dim out As New StringBuilder
@@ -226,7 +230,7 @@ Namespace ADODB
                         ElseIf Word(toks, n, "IN") AndAlso Nxt(toks, n) < toks.Count AndAlso toks(Nxt(toks, n)).Kind = K.Str Then
                             ' t IN 'path' → the file attached, and its table named through it.
                             Dim s As Integer = Nxt(toks, n)
-                            out.Append(Attach(conn, toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'")) & "." & Quote(NameKeyIdent(t)))
+                            out.Append(conn.Attached(FilePath(toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'"))) & "." & Quote(NameKeyIdent(t)))
                             i = s
                         Else
                             out.Append(FoldWidth(t.Text))
@@ -359,21 +363,25 @@ Namespace ADODB
             Return textCols
         End Function
 
-        ''' <summary>Attaches a database file once per connection; returns its schema name.</summary>
-        Private Function Attach(conn As Connection, path As String) As String
-            Dim file As String = FilePath(path)
-            Dim [alias] As String = Nothing
-            If conn.Attached.TryGetValue(file, [alias]) Then Return [alias]
-            If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Could not find file '" & path & "'.", path)
-            [alias] = "jet" & (conn.Attached.Count + 1)
+        ''' <summary>Attaches a database file once per connection. SQLite takes ten files at most, so
+        ''' a file that this statement does not use is let go first.</summary>
+        Private Sub Attach(conn As Connection, file As String, inUse As List(Of String))
+            If conn.Attached.ContainsKey(file) Then Return
+            If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Could not find file '" & file & "'.", file)
+            If conn.Attached.Count >= 6 Then
+                Dim old As String = conn.Attached.Keys.First(Function(k) Not inUse.Contains(k, StringComparer.OrdinalIgnoreCase))
+                conn.Run("DETACH DATABASE " & conn.Attached(old))
+                conn.Attached.Remove(old)
+            End If
+            conn.AttachCount += 1
+            Dim [alias] As String = "jet" & conn.AttachCount
             Using c As New SqliteCommand("ATTACH DATABASE @f AS " & [alias], conn.Native)
                 c.Parameters.AddWithValue("@f", file)
                 c.ExecuteNonQuery()
             End Using
             conn.Attached(file) = [alias]
             conn.TextColumns = Nothing
-            Return [alias]
-        End Function
+        End Sub
 
         ''' <summary>The top-level position of a keyword in translated SQL, or -1.</summary>
         Private Function TopLevel(toks As List(Of Tok), kw As String, Optional start As Integer = 0) As Integer

@@ -61,6 +61,7 @@ Namespace ADODB
         Private _level As Integer
         Friend Native As SqliteConnection
         Friend Attached As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Friend AttachCount As Integer
         Friend TextColumns As HashSet(Of String)
 
         Shared Sub New()
