@@ -100,6 +100,7 @@ Partial Class FormFile_KyuyoData
         Me.TextBoxKyuyoData.Location = New System.Drawing.Point(20, 66)
         Me.TextBoxKyuyoData.Name = "TextBoxKyuyoData"
         Me.TextBoxKyuyoData.Size = New System.Drawing.Size(388, 19)
+        Me.TextBoxKyuyoData.ReadOnly = True
         Me.TextBoxKyuyoData.TabIndex = 0
         '
         'ButtonRefer

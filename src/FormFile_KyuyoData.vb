@@ -24,15 +24,6 @@ Public Class FormFile_KyuyoData
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Dim sKyuyoDataFolder As String = TextBoxKyuyoData.Text
 
-        If ClassApplication.CheckDBFolder(sKyuyoDataFolder) = False Then
-            Dim message As String = "指定されたフォルダ内には給与データは含まれていません。" & vbCrLf & _
-                                            "再度指定してください。" & vbCrLf & vbCrLf & _
-                                            "指定されたフォルダ" & vbCrLf & _
-                                            sKyuyoDataFolder
-            MessageBox.Show(Me, message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return
-        End If
-
         ' Only a folder that connects is saved.
         If KyuyoDataConnection(sKyuyoDataFolder) = False Then
             MessageBox.Show(Me, "給与データに接続できませんでした。", Me.Text, _

@@ -7,15 +7,21 @@ Imports System.Reflection
 Public Class FileFormTests
 
     ' Answers each message box that the action opens (under Mono a form of its own, found among the
-    ' open forms) and returns their texts in order.
-    Private Shared Function Answering(answer As DialogResult, act As Action) As List(Of String)
+    ' open forms) and returns their texts in order; any other dialog it opens is handed to dialog.
+    Private Shared Function Answering(answer As DialogResult, act As Action, Optional dialog As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
+        Dim handled As New List(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                                        texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                                        f.DialogResult = answer
+                                   ElseIf dialog IsNot Nothing AndAlso f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
+                                       handled.Add(f)
+                                       ' Run from the dialog's loop, so this timer can answer its message boxes.
+                                       Dim d As Form = f
+                                       d.BeginInvoke(New MethodInvoker(Sub() dialog(d)))
                                    End If
                                Next
                            End Sub
@@ -45,7 +51,7 @@ Public Class FileFormTests
     End Function
 
     <Fact>
-    Public Sub FirstSetupConnectsThreeYearsAndRefusesAFolderWithoutPayrollData()
+    Public Sub FirstSetupTakesTheChosenFolderAndConnectsThreeYears()
         Dim folder As String = TestData.NewDataFolder()
         ClassDatabase.Connection(Path.Combine(folder, ClassDatabase.DB_NAME))
         ModuleDatabaseVersionUp.CoopVersionUp(ClassDatabase.DB)
@@ -56,14 +62,22 @@ Public Class FileFormTests
             f.Show()
             Assert.Equal("", f.TextBoxKyuyoData.Text)
 
-            f.TextBoxKyuyoData.Text = folder
+            ' The folder dialog keeps a folder without the payroll files out, then takes the year folder.
+            Dim texts = Answering(DialogResult.OK, Sub() f.ButtonRefer.PerformClick(),
+                                  Sub(d)
+                                      Dim refer = CType(d, FormFile_KyuyoDataRefer)
+                                      Dim buttonSelect = refer.Controls.Find("buttonSelect", True)(0)
+                                      refer.SelectedPath = folder
+                                      CType(buttonSelect, Button).PerformClick()
+                                      refer.SelectedPath = Path.Combine(folder, "2024")
+                                      CType(buttonSelect, Button).PerformClick()
+                                  End Sub)
             Assert.Equal({"指定されたフォルダ内には給与データは含まれていません。" & vbCrLf & "再度指定してください。" & vbCrLf & vbCrLf & _
-                          "指定されたフォルダ" & vbCrLf & folder}, Answering(DialogResult.OK, Sub() f.ButtonOK.PerformClick()).ToArray())
-            Assert.True(f.Visible)
+                          "指定されたフォルダ" & vbCrLf & folder}, texts.ToArray())
+            Assert.Equal(Path.Combine(folder, "2024"), f.TextBoxKyuyoData.Text)
             Assert.Equal("", Ini("ENV", "KYUYO_DATA"))
             Assert.Equal(0, ClassApplication.SyoriYear)
 
-            f.TextBoxKyuyoData.Text = Path.Combine(folder, "2024")
             Assert.Empty(Answering(DialogResult.OK, Sub() f.ButtonOK.PerformClick()))
             Assert.False(f.Visible)
         End Using
