@@ -21,8 +21,14 @@ Public Class JigyosyoSyokuinListTests
         CType(f.Controls.Find(name, True)(0), Button).PerformClick()
     End Sub
 
-    Private Shared Sub AnswerMessageBox(answer As DialogResult)
-        OnModal(Function(f) f.GetType().Name = "MessageBoxForm", Sub(f) f.DialogResult = answer)
+    Private Answered As Integer
+
+    Private Sub AnswerMessageBox(answer As DialogResult)
+        OnModal(Function(f) f.GetType().Name = "MessageBoxForm",
+                Sub(f)
+                    Answered += 1
+                    f.DialogResult = answer
+                End Sub)
     End Sub
 
     ' 事業所情報: a health-insurance rate row is saved from the empty history (its per-mille rates
@@ -68,7 +74,8 @@ Public Class JigyosyoSyokuinListTests
         Assert.Equal("1301", TestData.Scalar("SELECT 雇用保険_事業所番号_1 FROM M_事業所 WHERE ID = 1"))
     End Sub
 
-    ' A rate row for a month already in the history is refused, and 削除 answered No keeps it.
+    ' A rate row for a month already in the history is refused; ｷｬﾝｾﾙ shows the stored row again;
+    ' leaving a modified tab is refused on No; 削除 answered No keeps the row.
     <Fact>
     Public Sub OfficeRefusesDuplicateMonthAndKeepsRowOnNo()
         TestData.OpenSample()
@@ -80,18 +87,98 @@ Public Class JigyosyoSyokuinListTests
                 f.TextBoxK_JigyosyoNo.Text = "345"
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "4"
+                f.TextBoxKenko_1_K.Text = "50"
                 Click(f, "ButtonKenkoSave")
                 Click(f, "ButtonKenkoAdd")
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "4"
                 AnswerMessageBox(DialogResult.OK)
                 Click(f, "ButtonKenkoSave")
+                Assert.Equal(1, Answered)
+                AnswerMessageBox(DialogResult.Yes)
+                Click(f, "ButtonKenkoCancel")
+                Assert.Equal(2, Answered)
+                Assert.Equal("2024", f.TextBoxKenkoYear.Text)
+                Assert.Equal("50.000", f.TextBoxKenko_1_K.Text)
+
+                f.TextBoxKenko_1_K.Text = "51"
+                AnswerMessageBox(DialogResult.No)
+                f.TabControl1.SelectedIndex = 1
+                Assert.Equal(3, Answered)
+                Assert.Equal(0, f.TabControl1.SelectedIndex)
                 AnswerMessageBox(DialogResult.Yes)
                 Click(f, "ButtonKenkoCancel")
                 AnswerMessageBox(DialogResult.No)
                 Click(f, "ButtonKenkoDel")
+                Assert.Equal(5, Answered)
                 f.Close()
             End Sub)
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
+    End Sub
+
+    Private Shared Function Ids(f As FormMas_SyokuinList) As List(Of Integer)
+        Return f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToList()
+    End Function
+
+    ' 職員登録一覧: the grid lists the sample staff (last year's leavers on request), the 所属 combo
+    ' filters it, a double-click opens FormMas_SyokuinEdit for that staff member, and 印刷 prints
+    ' one 職員台帳 page per listed person.
+    <Fact>
+    Public Sub StaffListFiltersOpensEditAndPrintsRegister()
+        TestData.OpenSample()
+        ' The column that FormKyuyo_JuminZei adds to the payroll file when it is first opened.
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("ALTER TABLE 給与マスター ADD 6月住民税 INTEGER")
+        Using f As New FormMas_SyokuinList
+            f.Show()
+            Application.DoEvents()
+            Dim all As List(Of Integer) = Ids(f)
+            Assert.Contains(101, all)
+            Assert.Contains(102, all)
+            ' 106 left in September of the last business year: shown only with 前年度の退職者.
+            Assert.DoesNotContain(106, all)
+            f.CheckBoxZennen.Checked = True
+            Assert.Contains(106, Ids(f))
+
+            f.ComboBoxSyozoku.SelectedIndex = f.ComboBoxSyozoku.FindStringExact("本部")
+            Assert.Equal({101, 105}, Ids(f).OrderBy(Function(i) i).ToArray())
+            For Each r As DataGridViewRow In f.GridSyokuin.Rows
+                Assert.Equal("本部", r.Cells(1).Value)
+            Next
+
+            ' The edit form prints its one staff member through this list.
+            Dim opened As Integer = 0
+            Dim one As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
+            OnModal(Function(x) TypeOf x Is FormMas_SyokuinEdit,
+                    Sub(x)
+                        opened = CType(x, FormMas_SyokuinEdit).SyokuinID
+                        OnModal(Function(p) TypeOf p Is PPLib.frmPreview,
+                                Sub(p)
+                                    one = CType(p, PPLib.frmPreview).ViewerControl1.Document
+                                    p.Close()
+                                End Sub)
+                        Click(x, "ButtonPrint")
+                        x.Close()
+                    End Sub)
+            f.GridSyokuin.CurrentCell = f.GridSyokuin.Rows(1).Cells(3)
+            Dim id As Integer = CInt(f.GridSyokuin.Rows(1).Cells(0).Value)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                .Invoke(f.GridSyokuin, New Object() {New DataGridViewCellEventArgs(3, 1)})
+            Assert.Equal(id, opened)
+            Assert.Equal(1, one.Pages.Count)
+            Assert.Equal(id, CInt(one.Pages(0).Find("**職員ID").Value))
+
+            Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
+            OnModal(Function(x) TypeOf x Is PPLib.frmPreview,
+                    Sub(x)
+                        doc = CType(x, PPLib.frmPreview).ViewerControl1.Document
+                        x.Close()
+                    End Sub)
+            f.ButtonPrintSyogu.PerformClick()
+            Assert.Equal(2, doc.Pages.Count)
+            Assert.All(doc.Pages, Sub(p) Assert.Equal("職員台帳", p.SheetName))
+            Assert.Equal(f.GridSyokuin.Rows(0).Cells(3).Value, doc.Pages(0).Find("**氏名").Value)
+            Assert.Equal("本部", doc.Pages(0).Find("**所属名").Value)
+            f.Close()
+        End Using
     End Sub
 End Class

@@ -1,0 +1,108 @@
+''' <summary>
+''' One job of each input screen, through the form as the program opens it (an MDI child of a
+''' container, sized by ClassShare.MDIChientSize) on a fresh copy of the sample data.
+''' </summary>
+Public Class ScreenTests
+
+    ''' <summary>Shows f as an MDI child of a plain container, as FormMain.MdiFormShow does.</summary>
+    Private Shared Function ShowChild(ByVal f As Form) As Form
+        Dim main As New Form With {.IsMdiContainer = True, .Size = New Drawing.Size(1024, 768)}
+        main.Show()
+        f.MdiParent = main
+        f.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub SaiyoSavesTheHiringDateTypedInTheGrid()
+        TestData.OpenSample()
+        Using f As New FormMas_SyokuinSaiyo, main As Form = ShowChild(f)
+            Assert.Equal(main.Controls.OfType(Of MdiClient).First.ClientSize, f.Size)
+            ' The form opens on the first row's 採用年月日 cell, in edit mode; the date is typed as
+            ' yyyymmdd and saved when the cell is left.
+            Dim SyokuinID As Integer = CInt(f.GridSyokuin.CurrentRow.Cells(0).Value)
+            f.GridSyokuin.EditingControl.Text = "20240401"
+            Assert.True(f.GridSyokuin.EndEdit())
+            Assert.Equal(New Date(2024, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = " & SyokuinID)))
+        End Using
+    End Sub
+
+    ''' <summary>Raises a grid event that the user's mouse would, through the grid's own OnX method.</summary>
+    Private Shared Sub Raise(ByVal grid As DataGridView, ByVal name As String, ByVal e As EventArgs)
+        GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(grid, New Object() {e})
+    End Sub
+
+    <Fact>
+    Public Sub ItemsSavesTheLinkOfAPayItemAndPayImprovementReadsIt()
+        TestData.OpenSample()
+        Using f As New FormMas_Items, main As Form = ShowChild(f)
+            ' The first set row is 本俸 (2001); the next is 給与改善手当 (2010). Double-clicking a payroll
+            ' item links it to the current row and moves on.
+            Assert.Equal(2001, CInt(f.gridAldaZoItem.CurrentRow.Cells(0).Value))
+            For Each name As String In {"基本給", "処遇改善手当"}
+                Dim r As DataGridViewRow = f.gridKyuyoItem.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = name)
+                Raise(f.gridKyuyoItem, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, r.Index))
+            Next
+            CType(f.Controls.Find("buttonOk", True)(0), Button).PerformClick()
+            Assert.True(f.IsDisposed)
+        End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与明細ID FROM M_明細項目設定 WHERE 明細項目種類 = 1 AND 項目ID = 2001")))
+        Dim field As New ClassShare.stKaizenKyuyoField
+        Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
+        Assert.Equal("支給1", field.Honpou)
+        Assert.Equal("支給2", field.KyuyoKaizen)
+    End Sub
+
+    <Fact>
+    Public Sub JuminZeiEntersEachStaffMembersMonthlyTaxOnce()
+        TestData.OpenSample()
+        Dim month As Integer = ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth
+        For i As Integer = 1 To 2
+            Using f As New FormKyuyo_JuminZei, main As Form = ShowChild(f)
+                ' Staff 101's resident tax is the payroll master's 控除金額3: 320,000 / 25.
+                Dim r As DataGridViewRow = f.gridJuminzei.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = "101")
+                Assert.Equal(12800, CInt(r.Cells(10).Value))
+            End Using
+        Next
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
+        Assert.Equal(12800, CInt(TestData.Scalar("SELECT 金額 FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
+    End Sub
+
+    <Fact>
+    Public Sub SyokuinHokenGradesTheMonthlyAmountTyped()
+        TestData.OpenSample()
+        Using f As New FormMas_SyokuinHoken, main As Form = ShowChild(f)
+            ' 報酬月額 is typed in thousands of yen; the grade follows from the grade table.
+            Dim r As DataGridViewRow = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = 101)
+            r.Cells(7).Value = "305"
+            Assert.Equal(22, CInt(r.Cells(9).Value))
+            r.Cells(10).Value = "305"
+            Assert.Equal(19, CInt(r.Cells(12).Value))
+        End Using
+        Assert.Equal(305000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+        Assert.Equal(22, CInt(TestData.Scalar("SELECT 決定等級（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+        Assert.Equal(19, CInt(TestData.Scalar("SELECT 決定等級（厚年） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+    End Sub
+
+    <Fact>
+    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaff()
+        TestData.OpenSample()
+        ' A year of attendance for full-time 101 and part-time 105: contract hours (固定勤怠17)
+        ' and 100% overtime (固定勤怠18) each month. Either bonus period takes six of the months.
+        Dim y As Integer = ClassApplication.SyoriYear
+        For m As Integer = 0 To 11
+            Dim ym As Integer = New Date(y - 1, 10, 1).AddMonths(m).Year * 100 + New Date(y - 1, 10, 1).AddMonths(m).Month
+            For Each id As Integer In {101, 105}
+                ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠17, 固定勤怠18) VALUES (" & id & ", " & ym & ", 80, 5)")
+            Next
+        Next
+        Using f As New FormSyoyo_Hijoukin, main As Form = ShowChild(f)
+            Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
+            Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
+            Assert.Equal("非常勤", rows(0).Cells(4).Value)
+        End Using
+        Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
+    End Sub
+
+End Class
