@@ -74,18 +74,21 @@ Public Class MenuDialogTests
             Assert.Equal("バージョン：" & GetType(FormHelp_Version).Assembly.GetName().Version.ToString(), f.LabelVersion.Text)
         End Using
     End Sub
-    ' 常勤賞与 and 定期昇給 print the layout chosen, and the choice is offered again next time;
-    ' 算定基礎 (its caller is not in the build yet) returns OK with the format its caller reads.
+    ' 算定基礎, 常勤賞与 and 定期昇給 print the layout chosen; the bonus layout is offered again
+    ' next time.
     <Fact>
     Public Sub ListPrintsUseTheLayoutChosen()
-        Using d As New FormHoken_SanteiKiso_PrintSelect
-            Assert.Equal(DialogResult.OK, ShowModal(d, Sub()
-                                                            d.RadioButtonList.Checked = True
-                                                            d.Button1.PerformClick()
-                                                        End Sub))
-            Assert.True(d.RadioButtonList.Checked)
-        End Using
         TestData.OpenSample()
+        ' The 算定基礎届 heads its pages with the office registered under 事業所情報.
+        ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 郵便番号, 電話番号) VALUES (1, '本部', '160-0023', '03-1234-5678')")
+        Using f As New FormHoken_SanteiKiso_1
+            f.Show()
+            Dim doc = PrintWith(Of FormHoken_SanteiKiso_PrintSelect)(Sub(d)
+                                                                          d.RadioButtonSanteiKiso.Checked = True
+                                                                          d.Button1.PerformClick()
+                                                                      End Sub, Sub() f.ButtonPrint.PerformClick())
+            Assert.Equal("被保険者報酬月額算定基礎届", doc.Pages(0).SheetName)
+        End Using
         Using f As New FormSyoyo_Joukin
             f.Show()
             Dim doc = PrintWith(Of FormSyoyo_JoukinPrint)(Sub(d)
