@@ -515,7 +515,10 @@ Namespace ADODB
         Private Function ReadValue(r As SqliteDataReader, i As Integer) As Object
             If r.IsDBNull(i) Then Return DBNull.Value
             Try
-                Return r.GetValue(i)
+                Dim v As Object = r.GetValue(i)
+                ' Jet has no 64-bit integers: its LONG and INTEGER come back as Int32.
+                If TypeOf v Is Long AndAlso CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue Then Return CInt(v)
+                Return v
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
             End Try
             Try

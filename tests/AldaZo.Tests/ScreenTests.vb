@@ -176,4 +176,21 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SyoguKaizenLinksAMasterPayItemAndShowsItAgain()
+        TestData.OpenSample()
+        Using f As New FormMas_SyokuinPrintSyoguKaizen
+            f.Show()
+            ' The first 処遇改善 row is 本給 (7001); double-clicking the payroll master's 基本給 links it.
+            Assert.Equal(7001, CInt(f.gridAldaZoItem.CurrentRow.Cells(0).Value))
+            Dim r As DataGridViewRow = f.gridKyuyoItem.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = "基本給")
+            Raise(f.gridKyuyoItem, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, r.Index))
+        End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与明細ID FROM M_明細項目設定 WHERE 明細項目種類 = 5 AND 項目ID = 7001")))
+        Using f As New FormMas_SyokuinPrintSyoguKaizen
+            f.Show()
+            Assert.Equal("基本給", f.gridAldaZoItem.Rows(0).Cells(3).Value)
+        End Using
+    End Sub
+
 End Class
