@@ -360,6 +360,7 @@ Namespace ADODB
     ''' Update write through to the table.</summary>
     Public Class Recordset
         Friend Names As New List(Of String)
+        Friend Keys As New Dictionary(Of String, Integer)
         Friend Rows As New List(Of Object())
         Friend RowIds As New List(Of Long)
         Private _view As List(Of Integer)
@@ -432,6 +433,10 @@ Namespace ADODB
                 Jet.Query(conn, t.Sql, values, Names, Rows)
                 Jet.QualifyDuplicates(Names, t.Sql, conn)
             End If
+            Keys = New Dictionary(Of String, Integer)
+            For i As Integer = Names.Count - 1 To 0 Step -1
+                Keys(Jet.NameKey(Names(i))) = i
+            Next
             _conn = conn
             _open = True
             _filter = ""
@@ -686,8 +691,8 @@ Namespace ADODB
             Get
                 If TypeOf Index Is String Then
                     Dim key As String = Jet.NameKey(CStr(Index))
-                    Dim i As Integer = _rs.Names.FindIndex(Function(n) Jet.NameKey(n) = key)
-                    If i < 0 Then
+                    Dim i As Integer = -1
+                    If Not _rs.Keys.TryGetValue(key, i) Then
                         ' A qualified duplicate is also found by its bare name, and the reverse.
                         i = _rs.Names.FindIndex(Function(n) Jet.NameKey(n).EndsWith("." & key) OrElse key.EndsWith("." & Jet.NameKey(n)))
                     End If
