@@ -121,8 +121,8 @@ Public Class JigyosyoSyokuinListTests
     End Function
 
     ' 職員登録一覧: the grid lists the sample staff (last year's leavers on request), the 所属 combo
-    ' filters it, a double-click opens FormMas_SyokuinEdit for that staff member, and 印刷 prints
-    ' one 職員台帳 page per listed person.
+    ' filters it, a double-click opens FormMas_SyokuinEdit for that staff member, 印刷 prints one
+    ' 職員台帳 page per listed person, and 絞込 finds by reading.
     <Fact>
     Public Sub StaffListFiltersOpensEditAndPrintsRegister()
         TestData.OpenSample()
@@ -176,7 +176,15 @@ Public Class JigyosyoSyokuinListTests
             Assert.All(doc.Pages, Sub(p) Assert.Equal("職員台帳", p.SheetName))
             Assert.Equal(f.GridSyokuin.Rows(0).Cells(3).Value, doc.Pages(0).Find("**氏名").Value)
             Assert.Equal("本部", doc.Pages(0).Find("**所属名").Value)
+
+            ' 絞込: the search window sends a reading; every filter goes back to "all".
+            f.ButtonSearch.PerformClick()
+            Dim search As FormSyokuin_Search = Application.OpenForms.OfType(Of FormSyokuin_Search).Single()
+            search.TextBoxSearch.Text = "ｽｽﾞｷ"
+            search.ButtonExec.PerformClick()
+            Assert.Equal({103}, Ids(f).ToArray())
             f.Close()
+            Assert.Empty(Application.OpenForms.OfType(Of FormSyokuin_Search))
         End Using
     End Sub
 End Class
