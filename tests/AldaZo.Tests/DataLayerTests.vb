@@ -52,6 +52,41 @@ Public Class DataLayerTests
         End Using
     End Sub
 
+    ' 賞与常勤 (winter, processing month July): opening the screen makes one R_賞与常勤 row per
+    ' full-time staff member, with the attendance of April to September summed; opening it again
+    ' keeps the rows as they are, even when the attendance has changed since.
+    <Fact>
+    Public Sub FullTimeBonusRowsSumTheAttendanceOnceAndKeepThem()
+        TestData.OpenSample()
+        AddAttendance(101, 202405, 20)
+        AddAttendance(101, 202406, 21)
+        AddAttendance(101, 202410, 5)
+        Using form As New FormSyoyo_Joukin
+            form.Show()
+        End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
+        Assert.Equal(41, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 102 AND 処理年月 = 202412")))
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 105")))
+
+        AddAttendance(101, 202407, 22)
+        Using form As New FormSyoyo_Joukin
+            form.Show()
+        End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
+        Assert.Equal(41, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
+    End Sub
+
+    Private Shared Sub AddAttendance(ByVal id As Integer, ByVal yyyymm As Integer, ByVal days As Double)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = ClassDatabase.DB
+        cmd.CommandText = "INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠1) VALUES (@id, @month, @days)"
+        cmd.Parameters("@id").Value = id
+        cmd.Parameters("@month").Value = yyyymm
+        cmd.Parameters("@days").Value = days
+        cmd.Execute()
+    End Sub
+
     ''' <summary>R_住民税_集計's total for the months from first up to (not including) last.</summary>
     Private Shared Function TaxBetween(ByVal first As Integer, ByVal last As Integer) As Decimal
         Dim cmd As New ADODB.Command
