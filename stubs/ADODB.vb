@@ -21,7 +21,6 @@ Namespace ADODB
         adLockReadOnly = 1
         adLockPessimistic = 2
         adLockOptimistic = 3
-        adLockBatchOptimistic = 4
     End Enum
 
     Public Enum DataTypeEnum
@@ -30,13 +29,11 @@ Namespace ADODB
         adDouble = 5
         adCurrency = 6
         adDate = 7
-        adBoolean = 11
         adVarChar = 200
         adVarWChar = 202
     End Enum
 
     Public Enum ParameterDirectionEnum
-        adParamUnknown = 0
         adParamInput = 1
     End Enum
 
@@ -47,11 +44,6 @@ Namespace ADODB
 
     Public Enum SchemaEnum
         adSchemaTables = 20
-    End Enum
-
-    Public Enum CommandTypeEnum
-        adCmdUnspecified = -1
-        adCmdText = 1
     End Enum
 
     ''' <summary>An open database file, with nested transactions as savepoints.</summary>
@@ -179,10 +171,6 @@ Namespace ADODB
         End Function
     End Class
 
-    Public Class ConnectionClass
-        Inherits Connection
-    End Class
-
     Public Class Properties
         Friend List As New List(Of String)
         Friend Values As New Dictionary(Of Integer, Object)
@@ -198,11 +186,6 @@ Namespace ADODB
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-        End Property
     End Class
 
     Public Class [Property]
@@ -213,12 +196,6 @@ Namespace ADODB
             _name = name
             _value = value
         End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return _name
-            End Get
-        End Property
 
         Public ReadOnly Property Value As Object
             Get
@@ -234,7 +211,6 @@ Namespace ADODB
         Public Property ActiveConnection As Connection
         Public Property CommandText As String = ""
         Public Property Prepared As Boolean
-        Public Property CommandType As CommandTypeEnum = CommandTypeEnum.adCmdText
 
         Public Sub New()
             _parameters = New Parameters(Me)
@@ -299,7 +275,7 @@ Namespace ADODB
             List.Add(CType(p, Parameter))
         End Sub
 
-        Public Sub Refresh()
+        Friend Sub Refresh()
             For Each m As String In Jet.ParameterMarks(_owner.CommandText)
                 If m <> "" AndAlso Find(m) IsNot Nothing Then Continue For
                 Dim p As New Parameter
@@ -476,13 +452,6 @@ Namespace ADODB
             End Get
         End Property
 
-        Public ReadOnly Property BOF As Boolean
-            Get
-                CheckOpen()
-                Return _pos < 0 OrElse View.Count = 0
-            End Get
-        End Property
-
         Public ReadOnly Property RecordCount As Integer
             Get
                 CheckOpen()
@@ -495,13 +464,6 @@ Namespace ADODB
             Flush()
             If _pos >= View.Count Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted.")
             _pos += 1
-        End Sub
-
-        Public Sub MovePrevious()
-            CheckOpen()
-            Flush()
-            If _pos < 0 Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted.")
-            _pos -= 1
         End Sub
 
         Public Sub MoveFirst()
@@ -639,7 +601,7 @@ Namespace ADODB
             _adding = False
         End Sub
 
-        Public Sub CancelUpdate()
+        Private Sub CancelUpdate()
             Buffer = Nothing
             _adding = False
         End Sub
@@ -705,11 +667,6 @@ Namespace ADODB
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _rs.Names.Count
-            End Get
-        End Property
     End Class
 
     ''' <summary>One column at the current row. A Field given as a value stands for its value.</summary>

@@ -82,12 +82,6 @@ Namespace ADOX
             _name = name
         End Sub
 
-        Public ReadOnly Property Name As String
-            Get
-                Return _name
-            End Get
-        End Property
-
         Public ReadOnly Property Columns As Columns
             Get
                 Return New Columns(_cat, _name)
