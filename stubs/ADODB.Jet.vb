@@ -233,7 +233,8 @@ Namespace ADODB
                             out.Append(conn.Attached(FilePath(toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'"))) & "." & Quote(NameKeyIdent(t)))
                             i = s
                         Else
-                            out.Append(FoldWidth(t.Text))
+                            Dim name As String = FoldWidth(t.Text)
+                            out.Append(If(Char.IsDigit(name(0)), Quote(name), name))
                         End If
                     Case K.QIdent
                         out.Append(Quote(FoldWidth(t.Text)))
