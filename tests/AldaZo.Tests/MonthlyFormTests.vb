@@ -1,0 +1,97 @@
+Imports System.Reflection
+Imports AdvanceSoftware.VBReport7.Xls
+
+''' <summary>
+''' The monthly, bonus and accounting forms on the sample data (processing month 2024/07): each
+''' computes or lists the month's figures and prints them; an empty month gives its message.
+''' </summary>
+Public Class MonthlyFormTests
+
+    ' Runs act while each message box that shows is answered OK; returns their texts.
+    Private Shared Function Messages(act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       f.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    ' The document of the preview that click ends in (FormPrint_Syozoku, when it asks, answered
+    ' with byDept).
+    Private Shared Function Print(click As Action, Optional byDept As Boolean = False) As XlsDocument
+        Dim doc As XlsDocument = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If TypeOf f Is FormPrint_Syozoku AndAlso f.Visible Then
+                                       CType(f, FormPrint_Syozoku).CheckBoxSyozoku.Checked = byDept
+                                       CType(f, FormPrint_Syozoku).ButtonOk.PerformClick()
+                                   ElseIf TypeOf f Is PPLib.frmPreview AndAlso f.Visible Then
+                                       doc = CType(f, PPLib.frmPreview).ViewerControl1.Document
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            click()
+        Finally
+            t.Dispose()
+        End Try
+        Assert.NotNull(doc)
+        Return doc
+    End Function
+
+    Private Shared Function ShowChild(f As Form) As Form
+        Dim main As New Form With {.IsMdiContainer = True, .Size = New Drawing.Size(1024, 768)}
+        main.Show()
+        f.MdiParent = main
+        f.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ' Rates (per mille ×1000): health 49.9 + 49.9, care 8.2 + 8.2, pension 91.5 + 91.5.
+    ' 山田 (101, 54, care) is graded 320,000 until his new 340,000 applies in 2024/09; 高橋 (104, 29)
+    ' has 220,000 from 2024/04. Health = grade × rate / 1000, the employee half rounded at .5 down:
+    ' 101: 320,000 × 116.2‰ = 37,184 → 18,592; pension 320,000 × 183‰ = 58,560 → 29,280.
+    ' 104: 220,000 × 99.8‰ = 21,956 → 10,978; pension 220,000 × 183‰ = 40,260 → 20,130.
+    <Fact>
+    Public Sub SyahoComputesTheMonthsPremiumsAndPrintsThem()
+        TestData.OpenSample()
+        Assert.Equal({"社会保険料を計算する職員がありませんでした。"}, Messages(Sub()
+                                                                          Using f As New FormKyuyo_Syaho, main As Form = ShowChild(f)
+                                                                              Assert.Equal(0, f.gridSyaho.Rows.Count)
+                                                                          End Using
+                                                                      End Sub).ToArray())
+        ClassDatabase.DB.Execute("INSERT INTO M_健康保険 VALUES (1, 202403, 20240301, 49900, 49900, 49900, 49900, 8200, 8200, 8200, 8200, 3600)")
+        ClassDatabase.DB.Execute("INSERT INTO M_厚生年金 VALUES (1, 201709, 91500, 91500, 91500, 91500)")
+        ClassDatabase.DB.Execute("INSERT INTO R_社会保険_確定 (職員ID, 適用年月, 従前報酬月額（健保）, 従前報酬月額（厚年）, 決定報酬月額（健保）, 決定報酬月額（厚年）) VALUES (101, 202409, 320000, 320000, 340000, 340000)")
+        ClassDatabase.DB.Execute("INSERT INTO R_社会保険_確定 (職員ID, 適用年月, 決定報酬月額（健保）, 決定報酬月額（厚年）) VALUES (104, 202404, 220000, 220000)")
+        Using f As New FormKyuyo_Syaho, main As Form = ShowChild(f)
+            Dim rows = f.gridSyaho.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value.ToString).ToArray()).ToArray()
+            Assert.Equal({"101", "本部", "山田 太郎", "320000", "37184", "18592", "18592", "320000", "58560", "29280", "29280"}, rows(0))
+            Assert.Equal({"104", "第一事業所", "高橋 美咲", "220000", "21956", "10978", "10978", "220000", "40260", "20130", "20130"}, rows(1))
+            Dim page As XlsDocumentPage = Print(Sub() f.ButtonPrint.PerformClick()).Pages.Single()
+            Assert.Equal("2024年7月分", page.Find("**処理年月").Value)
+            Assert.Equal("高橋 美咲", page.Find("**氏名", 0, 1).Value)
+            Assert.Equal("合計", page.Find("**所属", 0, 2).Value)
+            Assert.Equal(29570.0, page.Find("**健保個人", 0, 2).Value)
+            Assert.Equal(49410.0, page.Find("**厚年事業主", 0, 2).Value)
+        End Using
+        Assert.Equal(18592.0, CDbl(TestData.Scalar("SELECT 健保_個人 FROM R_給与月次_社会保険 WHERE 職員ID = 101 AND 処理年月 = 202407")))
+    End Sub
+
+End Class
