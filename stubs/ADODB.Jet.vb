@@ -626,6 +626,11 @@ Namespace ADODB
                 Dim op As String = toks(i + 1).Text
                 Dim lit As Tok = toks(i + 2)
                 Dim value As Object
+                If lit.Kind = K.Punct AndAlso lit.Text = "-" AndAlso i + 3 < toks.Count AndAlso toks(i + 3).Kind = K.Num Then
+                    ' a negative number
+                    toks.RemoveAt(i + 2)
+                    lit = New Tok(K.Num, "-" & toks(i + 2).Text)
+                End If
                 If lit.Kind = K.Str Then
                     value = lit.Text.Substring(1, lit.Text.Length - 2).Replace("''", "'")
                 ElseIf lit.Kind = K.Num Then
