@@ -183,7 +183,9 @@ CREATE TABLE R_住民税_集計 (
   金額 CURRENCY
 );
 CREATE TABLE R_勤怠 (
-  ID LONG
+  ID LONG,
+  処理年月 LONG,
+  勤怠種別 INTEGER
 );
 CREATE TABLE R_勤怠① (
   職員ID LONG,

@@ -1,0 +1,84 @@
+Imports System.Reflection
+
+''' <summary>
+''' 勤怠入力①, ② and ①② and 任意勤怠 on the sample data, each as an MDI child of a plain container.
+''' </summary>
+Public Class KintaiFormTests
+
+    Private Shared Function ShowChild(ByVal f As Form) As Form
+        Dim main As New Form With {.IsMdiContainer = True, .Size = New Drawing.Size(1024, 768)}
+        main.Show()
+        f.MdiParent = main
+        f.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ' Answers each message box opened while act runs and returns their texts in order.
+    Private Shared Function Answering(ByVal act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       f.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    Private Shared Function KintaiMonth() As Integer
+        Return ModuleDateTime.GetKintaiSyoriMonth(ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth)
+    End Function
+
+    ' ① and ② typed for two staff members are saved for the attendance month (出勤日数 also in its own
+    ' field), with one history row per kind; a 有給休暇 off its 0.25 step is refused; ①② shows both
+    ' again, without the column hidden through ①'s item choice.
+    <Fact>
+    Public Sub AttendanceIsSavedForTheMonthAndShownAgain()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_勤怠項目② (項目No, 項目名, 短縮名, 順番) VALUES (1, '夜勤回数', '夜勤', 1)")
+        Dim ids(1) As Integer
+        Using f As New FormKyuyo_Kintai_1, main As Form = ShowChild(f)
+            Dim g As DataGridView = f.gridKintai
+            Assert.Equal("≪勤怠処理" & StrConv((KintaiMonth() Mod 100).ToString, VbStrConv.Wide) & "月≫", f.LabelKintaiMonth.Text)
+            ids(0) = CInt(g.Rows(0).Cells(0).Value)
+            ids(1) = CInt(g.Rows(1).Cells(0).Value)
+            g.Rows(0).Cells("固定勤怠2").Value = "1.5"
+            g.Rows(1).Cells("固定勤怠2").Value = "0.75"
+            g.Rows(1).Cells("固定勤怠16").Value = "20"
+            Assert.Equal({"有給休暇は0.25単位で入力してください。"}, Answering(Sub() g.Rows(0).Cells("固定勤怠2").Value = "1.3"))
+            Assert.Equal(1.5, g.Rows(0).Cells("固定勤怠2").Value)
+            Assert.Equal(2.25, g.Rows(g.Rows.Count - 1).Cells("固定勤怠2").Value)
+            MenuDialogTests.WhenOpen(Of FormKyuyo_Kintai_1_ItemSet)(Sub(d)
+                                                                     d.CheckedListBoxItem.SetItemChecked(0, False)
+                                                                     d.Button1.PerformClick()
+                                                                 End Sub, Sub() f.ButtonItemSet.PerformClick())
+        End Using
+        Using f As New FormKyuyo_Kintai_2, main As Form = ShowChild(f)
+            f.gridKintai.Rows(1).Cells("変動勤怠1").Value = "3"
+        End Using
+        Using f As New FormKyuyo_Kintai_12, main As Form = ShowChild(f)
+            Dim row As DataGridViewRow = f.gridKintai.Rows(1)
+            Assert.Equal(ids(1), CInt(row.Cells(0).Value))
+            Assert.Equal({0.75, 20.0, 3.0}, {row.Cells("固定勤怠2").Value, row.Cells("固定勤怠16").Value, row.Cells("変動勤怠1").Value})
+            Assert.False(f.gridKintai.Columns("固定勤怠1").Visible)
+            Assert.True(f.gridKintai.Columns("変動勤怠1").Visible)
+        End Using
+        Dim where As String = " WHERE 処理年月 = " & KintaiMonth() & " AND 職員ID = "
+        Assert.Equal(1.5, CDbl(TestData.Scalar("SELECT 固定勤怠2 FROM R_勤怠①" & where & ids(0))))
+        Assert.Equal(20.0, CDbl(TestData.Scalar("SELECT 出勤日数 FROM R_勤怠①" & where & ids(1))))
+        Assert.Equal(3.0, CDbl(TestData.Scalar("SELECT 変動勤怠1 FROM R_勤怠②" & where & ids(1))))
+        Assert.Equal("1," & KintaiMonth() & ",1;2," & KintaiMonth() & ",2", _
+                     CStr(TestData.Scalar("SELECT GROUP_CONCAT(ID || ',' || 処理年月 || ',' || 勤怠種別, ';') FROM R_勤怠")))
+    End Sub
+
+End Class
