@@ -94,4 +94,49 @@ Public Class MonthlyFormTests
         Assert.Equal(18592.0, CDbl(TestData.Scalar("SELECT 健保_個人 FROM R_給与月次_社会保険 WHERE 職員ID = 101 AND 処理年月 = 202407")))
     End Sub
 
+    ' July 2024 pay of 101-105 (106 left in 2023): 基本給 = 支給1, 健康保険 (明細項目 25) = 控除1,
+    ' 厚生年金 (26) = 控除2 = (基本給 + 手当) × 915 / 10000, cut to yen: 本部 31,110 + 10,980.
+    <Fact>
+    Public Sub PayrollSummaryTotalsEachItemByDepartmentAndAll()
+        TestData.OpenSample()
+        Using f As New FormKyuyo_Syukei
+            f.Show()
+            Dim last As DataGridViewRow = f.gridSyukei.Rows(f.gridSyukei.Rows.Count - 1)
+            Assert.Equal({"差引支給額", "1014928"}, {CStr(last.Cells(1).Value), CStr(last.Cells(2).Value)})
+            Dim doc As XlsDocument = Print(Sub() f.ButtonPrint.PerformClick(), True)
+            Assert.Equal({"本部", "第一事業所", "合計"}, doc.Pages.Select(Function(p) CStr(p.Find("**所属名").Value)).ToArray())
+            Assert.Equal("2024年7月分", doc.Pages(0).Find("**処理年月").Value)
+            Assert.Equal({"基本給", "440000"}, {CStr(doc.Pages(0).Find("**支給項目名", 0, 0).Value), CStr(doc.Pages(0).Find("**支給金額", 0, 0).Value)})
+            Assert.Equal({"厚生年金", "42090"}, {CStr(doc.Pages(0).Find("**控除項目名", 0, 1).Value), CStr(doc.Pages(0).Find("**控除金額", 0, 1).Value)})
+            Assert.Equal({"5", "1180000", "268072", "1014928"}, {"**人数", "**支給金額", "**控除合計", "**差引支給額"}.Select(Function(n) CStr(doc.Pages(2).Find(n).Value)).ToArray())
+        End Using
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DELETE FROM 給与（月次） WHERE 計算月 = 7")
+        Using f As New FormKyuyo_Syukei
+            f.Show()
+            Assert.Equal({"印刷するデータがありませんでした。"}, Messages(Sub() f.ButtonPrint.PerformClick()).ToArray())
+        End Using
+    End Sub
+
+    ' The June 2024 bonus of those on monthly pay (101-104): 支給1 = 2 × 基本給; 厚生年金 (明細項目 22)
+    ' = 控除2 = 支給1 × 915 / 10000: 58,560 + 45,750 + 51,240 + 38,430.
+    <Fact>
+    Public Sub BonusSummaryTotalsTheBonusMonth()
+        TestData.OpenSample()
+        Using f As New FormSyoyo_KeisanHyou
+            f.Show()
+            Assert.Equal("2024年6月", f.ComboBoxMonth.Text)
+            Dim page As XlsDocumentPage = Print(Sub() f.ButtonPrint.PerformClick()).Pages.Single()
+            Assert.Equal({"賞与計算集計表", "2024年6月支給分", "合計", "4"}, {"**タイトル", "**処理年月", "**所属名", "**人数"}.Select(Function(n) CStr(page.Find(n).Value)).ToArray())
+            Assert.Equal({"賞与", "2120000"}, {CStr(page.Find("**支給項目名", 0, 0).Value), CStr(page.Find("**支給金額", 0, 0).Value)})
+            Assert.Equal({"厚生年金", "193980"}, {CStr(page.Find("**控除項目名", 0, 1).Value), CStr(page.Find("**控除金額", 0, 1).Value)})
+        End Using
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DELETE FROM 賞与")
+        Assert.Equal({"賞与支払はありませんでした。", "印刷するデータがありませんでした。"}, Messages(Sub()
+                                                                                         Using f As New FormSyoyo_KeisanHyou
+                                                                                             f.Show()
+                                                                                             f.ButtonPrint.PerformClick()
+                                                                                         End Using
+                                                                                     End Sub).ToArray())
+    End Sub
+
 End Class
