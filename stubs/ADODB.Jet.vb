@@ -490,7 +490,7 @@ Namespace ADODB
             Using c As SqliteCommand = NewCommand(conn, sql, values)
                 Dim n As Integer = c.ExecuteNonQuery()
                 Dim head As String = sql.TrimStart().ToUpperInvariant()
-                If head.StartsWith("CREATE") OrElse head.StartsWith("ALTER") OrElse head.StartsWith("DROP") Then conn.TextColumns = Nothing
+                If head.StartsWith("CREATE") OrElse head.StartsWith("ALTER") OrElse head.StartsWith("DROP") OrElse head.StartsWith("ATTACH") OrElse head.StartsWith("DETACH") Then conn.TextColumns = Nothing
                 Return n
             End Using
         End Function
