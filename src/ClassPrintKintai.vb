@@ -168,8 +168,8 @@ Public Class ClassPrintKintai
                     i = 0
                     For Each Kintai3 In NiniKintai.KintaiSub
                         ' Fields 任意勤怠1, 2, … line up with KintaiSub by position, so i must advance
-                        ' exactly once per item.
-                        KintaiValue = CInt(.Fields("任意勤怠" & (i + 1).ToString).Value)
+                        ' exactly once per item. Null counts as 0, as in Print.
+                        KintaiValue = If(IsDBNull(.Fields("任意勤怠" & (i + 1).ToString).Value), 0, CInt(.Fields("任意勤怠" & (i + 1).ToString).Value))
                         ' Zero shows as a blank cell. KingakuFormat 0 keeps the plain number; any
                         ' other value adds thousands separators, e.g. 12345 becomes "12,345".
                         If Not KintaiValue = 0 Then

@@ -305,7 +305,7 @@ Public Class FormKyuyo_Kintai_12
 
     ''' <summary>
     ''' Writes one value into the staff member's row of the month, made first when there is none, and
-    ''' the month's R_勤怠 history row of that kind (1:① 2:②) when it has none. 出勤日数 (item 16) is
+    ''' the month's R_勤怠 history row of its kind (SaveRireki). 出勤日数 (item 16) is
     ''' also kept in R_勤怠①.出勤日数, which the bonus and raise screens read.
     ''' </summary>
     Private Sub SaveKintai(ByVal row As DataGridViewRow, ByVal col As DataGridViewColumn)
@@ -324,10 +324,7 @@ Public Class FormKyuyo_Kintai_12
             If Kind = 1 Then sql &= ", 氏名 = @氏名"
             NewCommand("UPDATE " & Table & " SET " & sql & " WHERE 職員ID = @職員ID AND 処理年月 = @処理年月", _
                        "@値", value, "@氏名", row.Cells(enumGrid.Name).Value, "@職員ID", SyokuinID, "@処理年月", KintaiMonth).Execute()
-            If Count("SELECT COUNT(*) FROM R_勤怠 WHERE 処理年月 = @処理年月 AND 勤怠種別 = @勤怠種別", "@処理年月", KintaiMonth, "@勤怠種別", Kind) = 0 Then
-                NewCommand("INSERT INTO R_勤怠 (ID, 処理年月, 勤怠種別) VALUES (@ID, @処理年月, @勤怠種別)", _
-                           "@ID", Kintai.GetKintaiRirekiID(KintaiMonth, Kind), "@処理年月", KintaiMonth, "@勤怠種別", Kind).Execute()
-            End If
+            SaveRireki(KintaiMonth, Kind)
             ClassDatabase.DB.CommitTrans()
         Catch
             ClassDatabase.DB.RollbackTrans()
@@ -335,8 +332,16 @@ Public Class FormKyuyo_Kintai_12
         End Try
     End Sub
 
+    ''' <summary>The month's R_勤怠 history row of the kind (1:① 2:② 3:③), when it has none.</summary>
+    Friend Shared Sub SaveRireki(ByVal KintaiMonth As Integer, ByVal Kind As Integer)
+        If Count("SELECT COUNT(*) FROM R_勤怠 WHERE 処理年月 = @処理年月 AND 勤怠種別 = @勤怠種別", "@処理年月", KintaiMonth, "@勤怠種別", Kind) = 0 Then
+            NewCommand("INSERT INTO R_勤怠 (ID, 処理年月, 勤怠種別) VALUES (@ID, @処理年月, @勤怠種別)", _
+                       "@ID", New ClassKintai().GetKintaiRirekiID(KintaiMonth, Kind), "@処理年月", KintaiMonth, "@勤怠種別", Kind).Execute()
+        End If
+    End Sub
+
     ''' <summary>A command with its parameters given as name, value, name, value and so on.</summary>
-    Private Function NewCommand(ByVal sql As String, ByVal ParamArray NameValues() As Object) As ADODB.Command
+    Friend Shared Function NewCommand(ByVal sql As String, ByVal ParamArray NameValues() As Object) As ADODB.Command
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = ClassDatabase.DB
         cmd.CommandText = sql
@@ -348,7 +353,7 @@ Public Class FormKyuyo_Kintai_12
         Return cmd
     End Function
 
-    Private Function Count(ByVal sql As String, ByVal ParamArray NameValues() As Object) As Integer
+    Friend Shared Function Count(ByVal sql As String, ByVal ParamArray NameValues() As Object) As Integer
         Dim RS As New ADODB.Recordset
         RS.Open(NewCommand(sql, NameValues), , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Try

@@ -227,9 +227,9 @@ Public Class FormKyuyo_Kintai_Select
                         CopyCmd.Parameters("@職員ID").Value = OrgRs.Fields("職員ID").Value
                         CopyCmd.Parameters("@氏名").Value = OrgRs.Fields("氏名").Value
 
-                        ' Copied rows take the month entered in the dialog, so _syoriMonth must be
-                        ' set before this function is called.
-                        CopyCmd.Parameters("@処理年月").Value = Me._syoriMonth.ToString
+                        ' Copied rows go into the attendance month found empty (the month before
+                        ' the one entered), so _syoriMonth must be set before this function is called.
+                        CopyCmd.Parameters("@処理年月").Value = GetKintaiSyoriMonth(Me._syoriMonth).ToString
                         CopyCmd.Parameters("@任意勤怠ID").Value = OrgRs.Fields("任意勤怠ID").Value
 
                         CopyCmd.Parameters("@任意勤怠1").Value = OrgRs.Fields("任意勤怠1").Value

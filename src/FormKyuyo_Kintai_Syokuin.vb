@@ -25,8 +25,8 @@ Public Class FormKyuyo_Kintai_Syokuin
    Private _selectMonth As Integer
    Private _selectKintai As ClassApplication.stNiniKintai
    Private _kintaiName As String
-   Private SyokuinAddList As ArrayList   '追加する職員のリスト
-   Private SyokuinDelList As ArrayList   '削除する職員のリスト
+   Private SyokuinAddList As New ArrayList   '追加する職員のリスト
+   Private SyokuinDelList As New ArrayList   '削除する職員のリスト
 #End Region
 
 #Region "プロパティ"

@@ -15,14 +15,14 @@ Public Class KintaiFormTests
     End Function
 
     ' Answers each message box opened while act runs and returns their texts in order.
-    Private Shared Function Answering(ByVal act As Action) As List(Of String)
+    Private Shared Function Answering(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
         Dim texts As New List(Of String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                                        texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = DialogResult.OK
+                                       f.DialogResult = answer
                                    End If
                                Next
                            End Sub
@@ -79,6 +79,49 @@ Public Class KintaiFormTests
         Assert.Equal(3.0, CDbl(TestData.Scalar("SELECT 変動勤怠1 FROM R_勤怠②" & where & ids(1))))
         Assert.Equal("1," & KintaiMonth() & ",1;2," & KintaiMonth() & ",2", _
                      CStr(TestData.Scalar("SELECT GROUP_CONCAT(ID || ',' || 処理年月 || ',' || 勤怠種別, ';') FROM R_勤怠")))
+    End Sub
+
+    ' 任意勤怠 送迎 (回数, 単価, 金額 = [回数]*[単価]) for two staff chosen through 職員選択: the formula
+    ' column follows what is typed, the rows are saved for the attendance month, and the sheet prints
+    ' and exports them with their totals.
+    <Fact>
+    Public Sub OptionalItemWithAFormulaIsSavedPrintedAndExported()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_勤怠項目③ (項目No, 項目名, 短縮名, 列数) VALUES (1, '送迎', '送迎', 3)")
+        ClassDatabase.DB.Execute("INSERT INTO M_勤怠項目③_SUB (項目No, 列No, 列名, 計算式, 金額形式) VALUES (1, 1, '回数', NULL, 0), (1, 2, '単価', NULL, 1), (1, 3, '金額', '[回数]*[単価]', 1)")
+        ClassApplication.SelectNiniKintai = New ClassApplication.stNiniKintai(1, "送迎", "送迎")
+        Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = Nothing
+        Dim csv As String = Path.GetTempFileName()
+        Using f As New FormKyuyo_Kintai_3(ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth), main As Form = ShowChild(f)
+            MenuDialogTests.WhenOpen(Of FormKyuyo_Kintai_Syokuin)(Sub(d)
+                                                                   For Each r As DataGridViewRow In d.gridSource.Rows
+                                                                       r.Selected = {"101", "102"}.Contains(CStr(r.Cells(0).Value))
+                                                                   Next
+                                                                   d.ButtonMonthAdd.PerformClick()
+                                                                   Answering(Sub() d.ButtonOk.PerformClick(), DialogResult.Yes)
+                                                               End Sub, Sub() f.ButtonSyokuin.PerformClick())
+            Dim g As DataGridView = f.gridKintai
+            Assert.Equal({101, 102}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
+            Assert.True(g.Columns(6).ReadOnly)
+            g.Rows(0).Cells(4).Value = "3"
+            g.Rows(0).Cells(5).Value = "500"
+            g.Rows(1).Cells(4).Value = "2"
+            g.Rows(1).Cells(5).Value = "500"
+            Assert.Equal(1500.0, g.Rows(0).Cells(6).Value)
+            MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(v)
+                                                              page = v.ViewerControl1.Document.Pages(0)
+                                                              v.Close()
+                                                          End Sub, Sub() f.ButtonPrint.PerformClick())
+            Assert.Equal({"ＣＳＶデータを作成しました。"}, Answering(Sub() GetType(FormKyuyo_Kintai_3).GetMethod("CsvOut", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {csv})))
+        End Using
+        Assert.Equal(1000.0, CDbl(TestData.Scalar("SELECT 任意勤怠3 FROM R_勤怠③ WHERE 職員ID = 102 AND 任意勤怠ID = 1 AND 処理年月 = " & KintaiMonth())))
+        Assert.Equal("任意勤怠", page.SheetName)
+        Assert.Equal("山田 太郎", page.Find("**氏名", 0, 0).Value)
+        Assert.Equal(1500D, page.Find("**列3", 0, 0).Value)
+        Assert.Equal(2500D, page.Find("**列3", 0, 2).Value)
+        Dim lines As String() = File.ReadAllLines(csv, Text.Encoding.GetEncoding("shift-jis"))
+        File.Delete(csv)
+        Assert.Equal({"所属名,配属名,氏名,回数,単価,金額", "本部,事務,山田 太郎,3,500,""1,500""", "第一事業所,介護,佐藤 花子,2,500,""1,000""", ",,合計,5,""1,000"",""2,500"""}, lines.Skip(1).ToArray())
     End Sub
 
 End Class
