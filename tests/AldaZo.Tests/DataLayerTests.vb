@@ -53,8 +53,9 @@ Public Class DataLayerTests
     End Sub
 
     ' 賞与常勤 (winter, processing month July): opening the screen makes one R_賞与常勤 row per
-    ' full-time staff member, with the attendance of April to September summed; opening it again
-    ' keeps the rows as they are, even when the attendance has changed since.
+    ' full-time staff member, with the attendance of April to September summed, and lists those
+    ' not retired before December (106 left in 2023); opening it again keeps the rows as they are,
+    ' even when the attendance has changed since.
     <Fact>
     Public Sub FullTimeBonusRowsSumTheAttendanceOnceAndKeepThem()
         TestData.OpenSample()
@@ -63,7 +64,11 @@ Public Class DataLayerTests
         AddAttendance(101, 202410, 5)
         Using form As New FormSyoyo_Joukin
             form.Show()
+            Dim listed As List(Of Integer) = form.gridSyouyo.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells(0).Value)).ToList()
+            Assert.Contains(101, listed)
+            Assert.DoesNotContain(106, listed)
         End Using
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 106 AND 処理年月 = 202412")))
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
         Assert.Equal(41, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
         Assert.Equal(0, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 102 AND 処理年月 = 202412")))
