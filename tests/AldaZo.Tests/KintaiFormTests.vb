@@ -124,4 +124,23 @@ Public Class KintaiFormTests
         Assert.Equal({"所属名,配属名,氏名,回数,単価,金額", "本部,事務,山田 太郎,3,500,""1,500""", "第一事業所,介護,佐藤 花子,2,500,""1,000""", ",,合計,5,""1,000"",""2,500"""}, lines.Skip(1).ToArray())
     End Sub
 
+    ' 任意入力's dialog offers the month before an empty attendance month and copies it into the
+    ' attendance month, where 任意勤怠入力 finds it.
+    <Fact>
+    Public Sub PreviousMonthIsCopiedIntoTheAttendanceMonth()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_勤怠項目③ (項目No, 項目名, 短縮名, 列数) VALUES (1, '送迎', '送迎', 1)")
+        ClassDatabase.DB.Execute("INSERT INTO M_勤怠項目③_SUB (項目No, 列No, 列名, 計算式, 金額形式) VALUES (1, 1, '回数', NULL, 0)")
+        Dim before As Integer = ModuleDateTime.GetKintaiSyoriMonth(KintaiMonth())
+        ClassDatabase.DB.Execute("INSERT INTO R_勤怠③ (職員ID, 氏名, 処理年月, 任意勤怠ID, 任意勤怠1) VALUES (101, '山田 太郎', " & before & ", 1, 4)")
+        Dim s As New FormKyuyo_Kintai_Select
+        Dim texts As List(Of String) = Nothing
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(s, Sub() texts = Answering(Sub() s.ButtonOk.PerformClick(), DialogResult.Yes)))
+        Assert.Equal({"前月分（" & (before \ 100) & "年" & (before Mod 100) & "月分）をコピーしますか？"}, texts)
+        ClassApplication.SelectNiniKintai = s.SelectKintaiNo
+        Using f As New FormKyuyo_Kintai_3(s.SyoriMonth), main As Form = ShowChild(f)
+            Assert.Equal(4.0, f.gridKintai.Rows(0).Cells(4).Value)
+        End Using
+    End Sub
+
 End Class
