@@ -233,7 +233,8 @@ Namespace ADODB
                             out.Append(conn.Attached(FilePath(toks(s).Text.Substring(1, toks(s).Text.Length - 2).Replace("''", "'"))) & "." & Quote(NameKeyIdent(t)))
                             i = s
                         Else
-                            out.Append(FoldWidth(t.Text))
+                            Dim name As String = FoldWidth(t.Text)
+                            out.Append(If(Char.IsDigit(name(0)), Quote(name), name))
                         End If
                     Case K.QIdent
                         out.Append(Quote(FoldWidth(t.Text)))
@@ -489,7 +490,7 @@ Namespace ADODB
             Using c As SqliteCommand = NewCommand(conn, sql, values)
                 Dim n As Integer = c.ExecuteNonQuery()
                 Dim head As String = sql.TrimStart().ToUpperInvariant()
-                If head.StartsWith("CREATE") OrElse head.StartsWith("ALTER") OrElse head.StartsWith("DROP") Then conn.TextColumns = Nothing
+                If head.StartsWith("CREATE") OrElse head.StartsWith("ALTER") OrElse head.StartsWith("DROP") OrElse head.StartsWith("ATTACH") OrElse head.StartsWith("DETACH") Then conn.TextColumns = Nothing
                 Return n
             End Using
         End Function
@@ -628,6 +629,11 @@ Namespace ADODB
                 Dim op As String = toks(i + 1).Text
                 Dim lit As Tok = toks(i + 2)
                 Dim value As Object
+                If lit.Kind = K.Punct AndAlso lit.Text = "-" AndAlso i + 3 < toks.Count AndAlso toks(i + 3).Kind = K.Num Then
+                    ' a negative number
+                    toks.RemoveAt(i + 2)
+                    lit = New Tok(K.Num, "-" & toks(i + 2).Text)
+                End If
                 If lit.Kind = K.Str Then
                     value = lit.Text.Substring(1, lit.Text.Length - 2).Replace("''", "'")
                 ElseIf lit.Kind = K.Num Then
