@@ -139,4 +139,30 @@ Public Class MonthlyFormTests
                                                                                      End Sub).ToArray())
     End Sub
 
+    ' The July premiums as FormKyuyo_Syaho leaves them for 101 and 104 (see above): one voucher a kind,
+    ' the full premium split into the staff's and the employer's share; the settings are kept.
+    <Fact>
+    Public Sub VouchersPrintTheMonthsPremiumsWithTheirSettings()
+        TestData.OpenSample()
+        Using f As New FormKaikei_Shiharai
+            f.Show()
+            Assert.Equal({"7月の社会保険料が計算されていません。" & vbNewLine & "月次処理の社会保険で計算してください。"}, Messages(Sub() f.ButtonPrint.PerformClick()).ToArray())
+        End Using
+        For Each v As String In {"101, 202407, 37184, 18592, 18592, 58560, 29280, 29280", "104, 202407, 21956, 10978, 10978, 40260, 20130, 20130"}
+            ClassDatabase.DB.Execute("INSERT INTO R_給与月次_社会保険 (職員ID, 処理年月, 健保_全額, 健保_事業主, 健保_個人, 厚年_全額, 厚年_事業主, 厚年_個人) VALUES (" & v & ")")
+        Next
+        Using f As New FormKaikei_Shiharai
+            f.Show()
+            f.gridShiharai.Rows(1).Cells(2).Value = "法定福利費"
+            f.gridShiharai.Rows(1).Cells(5).Value = "年金事務所"
+            f.gridShiharai.Rows(1).Cells(8).Value = "12"
+            Dim doc As XlsDocument = Print(Sub() f.ButtonPrint.PerformClick())
+            Assert.Equal({"健康保険", "厚生年金"}, doc.Pages.Select(Function(p) CStr(p.Find("**支払区分").Value)).ToArray())
+            Assert.Equal({"59140", "29570", "29570"}, {"**金額", "**事業主負担", "**個人負担"}.Select(Function(n) CStr(doc.Pages(0).Find(n).Value)).ToArray())
+            Assert.Equal({"98820", "法定福利費", "年金事務所", "12"}, {"**金額", "**支出科目1", "**支払先1", "**伝票番号"}.Select(Function(n) CStr(doc.Pages(1).Find(n).Value)).ToArray())
+        End Using
+        Assert.Equal("年金事務所", TestData.Scalar("SELECT 支払先1 FROM M_支払証拠 WHERE 支払区分 = '厚生年金'"))
+        Assert.Equal(12, CInt(TestData.Scalar("SELECT 伝票番号 FROM M_支払証拠 WHERE 支払区分 = '厚生年金'")))
+    End Sub
+
 End Class
