@@ -48,6 +48,9 @@ Public Class ScreenTests
             Assert.True(f.IsDisposed)
         End Using
         Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与明細ID FROM M_明細項目設定 WHERE 明細項目種類 = 1 AND 項目ID = 2001")))
+        Using f As New FormMas_Items, main As Form = ShowChild(f)
+            Assert.Equal("基本給", f.gridAldaZoItem.Rows(0).Cells(3).Value)
+        End Using
         Dim field As New ClassShare.stKaizenKyuyoField
         Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
         Assert.Equal("支給1", field.Honpou)
@@ -191,6 +194,21 @@ Public Class ScreenTests
             f.Show()
             Assert.Equal("基本給", f.gridAldaZoItem.Rows(0).Cells(3).Value)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SyokuinEditSavesTheStaffMembersDetailsOnOk()
+        TestData.OpenSample()
+        Dim f As New FormMas_SyokuinEdit With {.SyokuinID = 102}
+        Dim result As DialogResult = MenuDialogTests.ShowModal(f, Sub()
+                                                                      Assert.Equal("102", f.TextBoxSyokuinID.Text)
+                                                                      f.TextBoxSaiyouDate.Text = "2010/04/01"
+                                                                      f.TextBoxBiko.Text = "夜勤あり"
+                                                                      CType(f.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
+                                                                  End Sub)
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Equal("夜勤あり", TestData.Scalar("SELECT 備考 FROM M_職員 WHERE 職員ID = 102"))
+        Assert.Equal(New Date(2010, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = 102")))
     End Sub
 
 End Class
