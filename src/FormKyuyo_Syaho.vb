@@ -103,7 +103,7 @@ Public Class FormKyuyo_Syaho
         Sql.AppendLine("  INNER JOIN LINK_計算区分 ON LINK_職員マスター.職員ID = LINK_計算区分.職員ID)")
         Sql.AppendLine("  INNER JOIN R_社会保険_確定 ON LINK_職員マスター.職員ID = R_社会保険_確定.職員ID")
         Sql.AppendLine("WHERE")
-        Sql.AppendLine("  LINK_計算区分.在職状況 <> " & CInt(enumZaisyokuKubun.Taisyoku).ToString)
+        Sql.AppendLine("  LINK_計算区分.在職状況 <> @在職状況")
         Sql.AppendLine("  AND (LINK_計算区分.医療保険 <> 0 OR LINK_計算区分.年金 <> 0)")
 
         Dim Syaho As New ClassSyakaiHoken
@@ -124,8 +124,11 @@ Public Class FormKyuyo_Syaho
             cmd.Parameters.Append(cmd.CreateParameter("@" & Name, If(Name.EndsWith("全額") OrElse Name.EndsWith("事業主") OrElse Name.EndsWith("個人"), ADODB.DataTypeEnum.adDouble, ADODB.DataTypeEnum.adInteger), ADODB.ParameterDirectionEnum.adParamInput))
         Next
 
-        Dim Rs As New ADODB.Recordset
-        Rs.Open(Sql.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Dim cmdSel As New ADODB.Command
+        cmdSel.ActiveConnection = ClassDatabase.DB
+        cmdSel.CommandText = Sql.ToString
+        cmdSel.Parameters.Append(cmdSel.CreateParameter("@在職状況", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , CInt(enumZaisyokuKubun.Taisyoku)))
+        Dim Rs As ADODB.Recordset = cmdSel.Execute()
         ClassDatabase.DB.BeginTrans()
         Try
             cmdDel.Execute()
