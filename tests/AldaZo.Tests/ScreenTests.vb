@@ -211,4 +211,23 @@ Public Class ScreenTests
         Assert.Equal(New Date(2010, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = 102")))
     End Sub
 
+    ' The staff search answers each staff screen that opened it (WM_COPYDATA, and for 定期昇給 the
+    ' search key in dwData): only 佐藤 is left.
+    <Fact>
+    Public Sub StaffSearchReachesTheStaffScreensThatListForIt()
+        For Each t As Type In {GetType(FormOther_TeikiSyoukyu), GetType(FormMas_SyokuinJuminZei), GetType(FormMas_SyokuinKyuyoKaizen)}
+            TestData.OpenSample()
+            Using f As Form = CType(Activator.CreateInstance(t), Form), main As Form = ShowChild(f)
+                Dim grid As DataGridView = f.Controls.Find(If(t Is GetType(FormOther_TeikiSyoukyu), "gridTeikiSyoukyu", "GridSyokuin"), True).OfType(Of DataGridView).First
+                Assert.True(grid.Rows.Count > 1)
+                CType(f.Controls.Find("ButtonSearch", True)(0), Button).PerformClick()
+                Dim search As FormSyokuin_Search = CType(ModuleSearch.FormFindSearch(), FormSyokuin_Search)
+                search.TextBoxSearch.Text = "ｻﾄｳ"
+                search.ButtonExec.PerformClick()
+                Assert.Equal({"佐藤 花子"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToArray)
+                search.Close()
+            End Using
+        Next
+    End Sub
+
 End Class
