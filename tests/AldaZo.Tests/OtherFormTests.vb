@@ -59,4 +59,77 @@ Public Class OtherFormTests
         End Using
     End Sub
 
+    ' Answers each message box opened while act runs with OK; returns their texts.
+    Private Shared Function Messages(act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                       f.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    ' Saves to file in the save dialog that run opens (Mono's file dialog, through its own fields).
+    Private Shared Sub SaveAs(d As SaveFileDialog, file As String, run As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible) Then
+                                   t.Stop()
+                                   Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                                   CType(field("fileNameComboBox"), ComboBox).Text = file
+                                   CType(field("openSaveButton"), Button).PerformClick()
+                               End If
+                           End Sub
+        t.Start()
+        Try
+            run()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' 本俸 is 支給1 (基本給) and 給与改善手当 支給2 (処遇改善手当). 2024 is paid January to July:
+    ' 本部 101 7 × 320,000 / 20,000, 105 7 × 120,000 / 0; 第一事業所 102 7 × 250,000 / 15,000,
+    ' 103 7 × 280,000 / 18,000, 104 (from April) 4 × 210,000 / 10,000. With 第一事業所 excluded
+    ' the ledger keeps 本部, and its CSV (one row each, totals by department) writes those lines.
+    <Fact>
+    Public Sub PayImprovementSummaryAndLedgerHoldTheYearsAmounts()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 項目名, 給与明細ID, 給与明細項目名) VALUES (1, 2001, '本俸', 1, '基本給')")
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 項目名, 給与明細ID, 給与明細項目名) VALUES (1, 2010, '給与改善手当', 2, '処遇改善手当')")
+        Dim cells = Function(g As DataGridView) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToArray()
+        Using f As New FormOther_KyuyoKaizenSyukei
+            f.Show()
+            Assert.Equal({"本部,2,3080000,140000,3220000", "第一事業所,3,4550000,271000,4821000", "合計,5,7630000,411000,8041000"}, cells(f.gridSyukei))
+            Dim page As XlsDocumentPage = Preview(Sub() f.ButtonPrint.PerformClick()).Pages.Single()
+            Assert.Equal(411000, page.Find("**給与改善手当", 0, 2).Value)
+        End Using
+        ClassDatabase.DB.Execute("INSERT INTO S_給与改善所属 (所属ID, 所属名, 除外) VALUES (2, '第一事業所', 1)")
+        Using f As New FormOther_KyuyoKaizenSikyuDaicho
+            f.Show()
+            Assert.Equal({"101,本部,山田 太郎,Ⅱ-4,2240000,140000", "105,本部,田中 恵子,Ⅰ-8,840000,0"}, cells(f.gridDaicho))
+            Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+            Assert.Equal({"ＣＳＶデータを作成しました。"}, Messages(Sub() MenuDialogTests.WhenOpen(Of FormOther_kyuyoKaizenCsv)(Sub(d)
+                                                                                                                              d.CheckBoxSum.Checked = True
+                                                                                                                              SaveAs(d.SaveFileDialog1, file, Sub() d.ButtonOk.PerformClick())
+                                                                                                                          End Sub, Sub() f.ButtonCsv.PerformClick())).ToArray())
+            Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
+            IO.File.Delete(file)
+            Assert.Equal(4, lines.Length)
+            Assert.Equal("本部,山田 太郎,Ⅱ-4,320000,320000,320000,320000,320000,320000,320000,0,0,0,0,0,2240000,20000,20000,20000,20000,20000,20000,20000,0,0,0,0,0,140000", lines(1))
+            Assert.Equal("本部,合計,,440000,440000,440000,440000,440000,440000,440000,0,0,0,0,0,3080000,20000,20000,20000,20000,20000,20000,20000,0,0,0,0,0,140000", lines(3))
+        End Using
+    End Sub
+
 End Class

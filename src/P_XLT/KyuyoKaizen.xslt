@@ -1,0 +1,51 @@
+<?xml version="1.0" encoding="utf-8"?>
+<!--
+  KyuyoKaizen.xslt, for FormOther_KyuyoKaizenSikyuDaicho (給与改善支給台帳, KyuyoKaizen.xml).
+  CSV template: turns the DataSet XML that the callers write (DataSet.WriteXml: the root holds one
+  element per row, named after its table, with one child per non-null column) into CSV lines, one per
+  row in document order. Columns come in the order of the table's columns as they first appear; a
+  missing (null) column gives an empty field. The callers put their title and heading lines in the
+  data as rows. A field holding a comma, a double quote or a line break is quoted.
+-->
+<xsl:stylesheet version="1.0" xmlns:xsl="http://www.w3.org/1999/XSL/Transform">
+  <xsl:output method="text"/>
+  <xsl:key name="col" match="/*/*/*" use="concat(name(..), ' ', name())"/>
+  <xsl:variable name="cols" select="/*/*/*[generate-id() = generate-id(key('col', concat(name(..), ' ', name()))[1])]"/>
+
+  <xsl:template match="/">
+    <xsl:for-each select="/*/*">
+      <xsl:variable name="row" select="."/>
+      <xsl:for-each select="$cols[name(..) = name(current())]">
+        <xsl:if test="position() &gt; 1">,</xsl:if>
+        <xsl:call-template name="field">
+          <xsl:with-param name="v" select="string($row/*[name() = name(current())])"/>
+        </xsl:call-template>
+      </xsl:for-each>
+      <xsl:text>&#13;&#10;</xsl:text>
+    </xsl:for-each>
+  </xsl:template>
+
+  <xsl:template name="field">
+    <xsl:param name="v"/>
+    <xsl:choose>
+      <xsl:when test="contains($v, ',') or contains($v, '&quot;') or contains($v, '&#10;') or contains($v, '&#13;')">
+        <xsl:text>"</xsl:text>
+        <xsl:call-template name="quotes"><xsl:with-param name="v" select="$v"/></xsl:call-template>
+        <xsl:text>"</xsl:text>
+      </xsl:when>
+      <xsl:otherwise><xsl:value-of select="$v" disable-output-escaping="yes"/></xsl:otherwise>
+    </xsl:choose>
+  </xsl:template>
+
+  <xsl:template name="quotes">
+    <xsl:param name="v"/>
+    <xsl:choose>
+      <xsl:when test="contains($v, '&quot;')">
+        <xsl:value-of select="substring-before($v, '&quot;')" disable-output-escaping="yes"/>
+        <xsl:text>""</xsl:text>
+        <xsl:call-template name="quotes"><xsl:with-param name="v" select="substring-after($v, '&quot;')"/></xsl:call-template>
+      </xsl:when>
+      <xsl:otherwise><xsl:value-of select="$v" disable-output-escaping="yes"/></xsl:otherwise>
+    </xsl:choose>
+  </xsl:template>
+</xsl:stylesheet>
