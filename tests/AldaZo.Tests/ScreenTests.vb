@@ -48,6 +48,9 @@ Public Class ScreenTests
             Assert.True(f.IsDisposed)
         End Using
         Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与明細ID FROM M_明細項目設定 WHERE 明細項目種類 = 1 AND 項目ID = 2001")))
+        Using f As New FormMas_Items, main As Form = ShowChild(f)
+            Assert.Equal("基本給", f.gridAldaZoItem.Rows(0).Cells(3).Value)
+        End Using
         Dim field As New ClassShare.stKaizenKyuyoField
         Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
         Assert.Equal("支給1", field.Honpou)
@@ -191,6 +194,40 @@ Public Class ScreenTests
             f.Show()
             Assert.Equal("基本給", f.gridAldaZoItem.Rows(0).Cells(3).Value)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SyokuinEditSavesTheStaffMembersDetailsOnOk()
+        TestData.OpenSample()
+        Dim f As New FormMas_SyokuinEdit With {.SyokuinID = 102}
+        Dim result As DialogResult = MenuDialogTests.ShowModal(f, Sub()
+                                                                      Assert.Equal("102", f.TextBoxSyokuinID.Text)
+                                                                      f.TextBoxSaiyouDate.Text = "2010/04/01"
+                                                                      f.TextBoxBiko.Text = "夜勤あり"
+                                                                      CType(f.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
+                                                                  End Sub)
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Equal("夜勤あり", TestData.Scalar("SELECT 備考 FROM M_職員 WHERE 職員ID = 102"))
+        Assert.Equal(New Date(2010, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = 102")))
+    End Sub
+
+    ' The staff search answers each staff screen that opened it (WM_COPYDATA, and for 定期昇給 the
+    ' search key in dwData): only 佐藤 is left.
+    <Fact>
+    Public Sub StaffSearchReachesTheStaffScreensThatListForIt()
+        For Each t As Type In {GetType(FormOther_TeikiSyoukyu), GetType(FormMas_SyokuinJuminZei), GetType(FormMas_SyokuinKyuyoKaizen)}
+            TestData.OpenSample()
+            Using f As Form = CType(Activator.CreateInstance(t), Form), main As Form = ShowChild(f)
+                Dim grid As DataGridView = f.Controls.Find(If(t Is GetType(FormOther_TeikiSyoukyu), "gridTeikiSyoukyu", "GridSyokuin"), True).OfType(Of DataGridView).First
+                Assert.True(grid.Rows.Count > 1)
+                CType(f.Controls.Find("ButtonSearch", True)(0), Button).PerformClick()
+                Dim search As FormSyokuin_Search = CType(ModuleSearch.FormFindSearch(), FormSyokuin_Search)
+                search.TextBoxSearch.Text = "ｻﾄｳ"
+                search.ButtonExec.PerformClick()
+                Assert.Equal({"佐藤 花子"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToArray)
+                search.Close()
+            End Using
+        Next
     End Sub
 
 End Class
