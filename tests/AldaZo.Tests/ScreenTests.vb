@@ -254,4 +254,28 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SyoyoShiharaiListsTheLatestBonusOfInsuredStaff()
+        TestData.OpenSample()
+        Using f As New FormHoken_SyoyoShiharai, main As Form = ShowChild(f)
+            ' June's bonus, as the pension notice takes it: the amount and its thousands.
+            Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = 101)
+            Assert.Equal(4, f.gridSantei.Rows.Count)
+            Assert.Equal({640000, 640000, 640}, {CInt(r.Cells(7).Value), CInt(r.Cells(9).Value), CInt(r.Cells(10).Value)})
+        End Using
+        Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_賞与")))
+    End Sub
+
+    <Fact>
+    Public Sub SanteiKisoAveragesAprilToJunePay()
+        TestData.OpenSample()
+        Using f As New FormHoken_SanteiKiso_1, main As Form = ShowChild(f)
+            ' 山田: April to June at 352,000 average 352,000, graded 360 thousand (健保 25, 厚年 22)
+            ' from September.
+            Assert.Equal(5, f.gridSantei.Rows.Count)
+            Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(2).Value) = 101)
+            Assert.Equal({1056000, 352000, 360, 25, 22, 202409}, {18, 19, 26, 28, 31, 32}.Select(Function(i) CInt(r.Cells(i).Value)).ToArray)
+        End Using
+    End Sub
+
 End Class
