@@ -58,10 +58,10 @@ Public Class FormFile_Backup
         End If
 
         ' Refused while any screen other than the button menu is open, since it would keep
-        ' working on the data being replaced. Forms are matched by Name, as in MdiFormShow.
+        ' working on the data being replaced.
         If Me.Owner IsNot Nothing Then
             For Each frmChild As Form In Me.Owner.MdiChildren
-                If frmChild.Name <> "FormMainMenu" Then
+                If Not TypeOf frmChild Is FormMainMenu Then
                     MessageBox.Show(Me, _
                                     "実行中のウィンドウを閉じてから実行してください。", _
                                     Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)

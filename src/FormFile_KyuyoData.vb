@@ -60,13 +60,11 @@ Public Class FormFile_KyuyoData
     End Function
 
     ''' <summary>
-    ''' Refreshes the processing-month panel of the main window that owns the dialog. Late bound,
-    ''' as the file forms are built before the main window.
+    ''' Refreshes the processing-month panel of the main window that owns the dialog.
     ''' </summary>
     Public Shared Sub ShowPanelKyuyoMonth(ByVal frmOwner As Form)
-        If frmOwner IsNot Nothing AndAlso frmOwner.IsMdiContainer Then
-            Dim frmMain As Object = frmOwner
-            frmMain.ShowPanelKyuyoMonth()
+        If TypeOf frmOwner Is FormMain Then
+            CType(frmOwner, FormMain).ShowPanelKyuyoMonth()
         End If
     End Sub
 

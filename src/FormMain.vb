@@ -589,9 +589,9 @@ Public Class FormMain
 
         Dim frm As Form = Nothing
 
-        ' Reloading is refused while any child window is open. Then the month is reloaded and the
-        ' panel is refreshed.
-        If Me.MdiChildren.Count() > 0 Then
+        ' Reloading is refused while any child window other than the button menu is open. Then the
+        ' month is reloaded and the panel is refreshed.
+        If Me.MdiChildren.Count(Function(f) f IsNot frmMainMenu) > 0 Then
             MessageBox.Show(Me, _
                             "実行中のウィンドウを閉じてから実行してください。", _
                             Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
