@@ -93,7 +93,7 @@ Public Class FormOther_YukyuKanri
         sql.AppendLine("  ) AS 消化日数")
         sql.AppendLine("FROM")
         sql.AppendLine("  ((LINK_職員マスター")
-        sql.AppendLine("  LEFT JOIN R_有給管理 ON LINK_職員マスター.職員ID = R_有給管理.職員ID AND R_有給管理.処理年度 = @処理年度)")
+        sql.AppendLine("  LEFT JOIN (SELECT * FROM R_有給管理 WHERE 処理年度 = @処理年度) AS R_有給管理 ON LINK_職員マスター.職員ID = R_有給管理.職員ID)")
         sql.AppendLine("  LEFT JOIN LINK_所属マスター ON LINK_職員マスター.所属名 = LINK_所属マスター.所属名)")
         sql.AppendLine("  LEFT JOIN LINK_配属マスター ON LINK_職員マスター.配属名 = LINK_配属マスター.配属名")
         sql.AppendLine("WHERE")
@@ -362,16 +362,18 @@ Public Class FormOther_YukyuKanri
         Sql.AppendLine("  R_有給事由.*")
         Sql.AppendLine("FROM")
         Sql.AppendLine("  (LINK_職員マスター")
-        Sql.AppendLine("  LEFT JOIN R_契約勤務形態 ON LINK_職員マスター.職員ID = R_契約勤務形態.職員ID AND R_契約勤務形態.処理年度 = @契約年度)")
-        Sql.AppendLine("  LEFT JOIN R_有給事由 ON LINK_職員マスター.職員ID = R_有給事由.職員ID AND R_有給事由.処理年度 = @事由年度")
+        Sql.AppendLine("  LEFT JOIN R_契約勤務形態 ON LINK_職員マスター.職員ID = R_契約勤務形態.職員ID)")
+        Sql.AppendLine("  LEFT JOIN R_有給事由 ON LINK_職員マスター.職員ID = R_有給事由.職員ID")
         Sql.AppendLine("WHERE")
         Sql.AppendLine("  LINK_職員マスター.職員ID = @職員ID")
+        Sql.AppendLine("  AND (R_契約勤務形態.処理年度 IS NULL OR R_契約勤務形態.処理年度 = @契約年度)")
+        Sql.AppendLine("  AND (R_有給事由.処理年度 IS NULL OR R_有給事由.処理年度 = @事由年度)")
         Sql.AppendLine("ORDER BY")
         Sql.AppendLine("  R_有給事由.番号")
         JIYU_CMD.CommandText = Sql.ToString
+        JIYU_CMD.Parameters.Append(JIYU_CMD.CreateParameter("@職員ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , 0))
         JIYU_CMD.Parameters.Append(JIYU_CMD.CreateParameter("@契約年度", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , SyoriNendo))
         JIYU_CMD.Parameters.Append(JIYU_CMD.CreateParameter("@事由年度", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , SyoriNendo))
-        JIYU_CMD.Parameters.Append(JIYU_CMD.CreateParameter("@職員ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , 0))
 
         Return outDataset
     End Function

@@ -26,13 +26,14 @@ Public Class OtherFormTests
 
     ' 山田 (101) has 3 days carried over and 10 granted for 2024 (13); he takes 1 day in 2024/04
     ' and 1.5 in 2024/06, so 10.5 remain: in the list, in 有給管理表 and, month by month,
-    ' in the ledger printed from 勤怠編集.
+    ' in the ledger printed from 勤怠編集, with his reasons.
     <Fact>
     Public Sub PaidLeaveRemainingDaysAreShownAndPrinted()
         TestData.OpenSample()
         ClassDatabase.DB.Execute("INSERT INTO R_有給管理 (職員ID, 処理年度, 付与年月日, 付与日数, 繰越日数, 合計日数) VALUES (101, 2024, 20240401, 10, 3, 13)")
         ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, 202404, 1)")
         ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, 202406, 1.5)")
+        ClassDatabase.DB.Execute("INSERT INTO R_有給事由 (職員ID, 処理年度, 番号, 年月日, 有給コメント) VALUES (101, 2024, 1, 20240610, '通院')")
         Using f As New FormOther_YukyuKanri, main As Form = ShowChild(f)
             Dim row As DataGridViewRow = f.gridYukyu.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = 101)
             Assert.Equal({13.0, 2.5, 10.5}, {row.Cells("ColumnGoukei").Value, row.Cells("ColumnSyouka").Value, row.Cells("ColumnZan").Value})
@@ -56,6 +57,7 @@ Public Class OtherFormTests
             Assert.Equal({12.0, 12.0, 10.5, 10.5}, Enumerable.Range(0, 4).Select(Function(m) CDbl(page.Find("**有給残", 0, m).Value)).ToArray())
             Assert.Equal(10.5, page.Find("**有給残", 0, 11).Value)
             Assert.Equal(1.5, page.Find("**勤怠", 1, 2).Value)
+            Assert.Equal("通院", page.Find("**有給コメント").Value)
         End Using
     End Sub
 
@@ -99,13 +101,20 @@ Public Class OtherFormTests
         End Try
     End Sub
 
-    ' 本俸 is 支給1 (基本給) and 給与改善手当 支給2 (処遇改善手当). 2024 is paid January to July:
-    ' 本部 101 7 × 320,000 / 20,000, 105 7 × 120,000 / 0; 第一事業所 102 7 × 250,000 / 15,000,
-    ' 103 7 × 280,000 / 18,000, 104 (from April) 4 × 210,000 / 10,000. With 第一事業所 excluded
-    ' the ledger keeps 本部, and its CSV (one row each, totals by department) writes those lines.
+    ' Until its items are set nothing is read. 本俸 is then 支給1 (基本給) and 給与改善手当 支給2
+    ' (処遇改善手当), paid January to July 2024: 本部 101 7 × 320,000 / 20,000, 105 7 × 120,000 / 0;
+    ' 第一事業所 102 7 × 250,000 / 15,000, 103 7 × 280,000 / 18,000, 104 (from April) 4 × 210,000 /
+    ' 10,000. With 第一事業所 excluded the ledger keeps 本部, and its CSV (one row each, totals by
+    ' department) writes those lines.
     <Fact>
     Public Sub PayImprovementSummaryAndLedgerHoldTheYearsAmounts()
         TestData.OpenSample()
+        Assert.Equal({"給与改善の本俸・給与改善手当の項目が設定されていません。"}, Messages(Sub()
+                                                                                      Using f As New FormOther_KyuyoKaizenSyukei
+                                                                                          f.Show()
+                                                                                          Assert.Equal(0, f.gridSyukei.Rows.Count)
+                                                                                      End Using
+                                                                                  End Sub).ToArray())
         ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 項目名, 給与明細ID, 給与明細項目名) VALUES (1, 2001, '本俸', 1, '基本給')")
         ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 項目名, 給与明細ID, 給与明細項目名) VALUES (1, 2010, '給与改善手当', 2, '処遇改善手当')")
         Dim cells = Function(g As DataGridView) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToArray()
