@@ -274,7 +274,7 @@ Public Class ScreenTests
             ' from September.
             Assert.Equal(5, f.gridSantei.Rows.Count)
             Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(2).Value) = 101)
-            Assert.Equal({1056000, 352000, 360, 25, 22, 202409}, {18, 19, 26, 28, 31, 32}.Select(Function(i) CInt(r.Cells(i).Value)).ToArray)
+            Assert.Equal({1056000, 352000, 360, 25, 22, 202409}, {18, 19, 28, 30, 33, 34}.Select(Function(i) CInt(r.Cells(i).Value)).ToArray)
         End Using
     End Sub
 
