@@ -70,6 +70,12 @@ Public Class ScreenTests
         Next
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
         Assert.Equal(12800, CInt(TestData.Scalar("SELECT 金額 FROM R_住民税 WHERE 職員ID = 101 AND 処理年月 = " & month)))
+        ' The amount is changed in the first row's cell, where the screen opens.
+        Using f As New FormKyuyo_JuminZei, main As Form = ShowChild(f)
+            Dim r As DataGridViewRow = f.gridJuminzei.CurrentRow
+            r.Cells(10).Value = "5000"
+            Assert.Equal(5000, CInt(TestData.Scalar("SELECT 金額 FROM R_住民税 WHERE 職員ID = " & CStr(r.Cells(0).Value) & " AND 処理年月 = " & month)))
+        End Using
     End Sub
 
     <Fact>
