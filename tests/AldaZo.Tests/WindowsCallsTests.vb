@@ -68,6 +68,40 @@ Public Class WindowsCallsTests
         End Using
     End Sub
 
+    ' Closing a social-insurance screen tells the button menu (WM_USER_SYAHO_MENU), which opens the
+    ' 社会保険 menu again.
+    <Fact>
+    Public Sub ClosingAnInsuranceScreenReopensTheInsuranceMenu()
+        Dim folder As String = TestData.NewDataFolder()
+        GetiniFile(SEC_DATA, KEY_COOP_DATA) ' as at start-up, a first read makes the settings folder
+        PutiniFile(SEC_DATA, KEY_COOP_DATA, Path.Combine(folder, ClassDatabase.DB_NAME))
+        PutiniFile(SEC_DATA, KEY_KYUYO_DATA, Path.Combine(folder, "2024"))
+        Using main As New FormMain
+            main.Show()
+            Dim until As Date = Now.AddSeconds(30)
+            Do Until main.MdiChildren.OfType(Of FormMainMenu).Any() OrElse Now > until
+                Application.DoEvents()
+            Loop
+            Dim reopened As Integer = 0
+            Dim timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each d As Form In Application.OpenForms
+                                           If TypeOf d Is FormHoken_Menu AndAlso d.Visible Then
+                                               timer.Stop()
+                                               reopened += 1
+                                               d.Close()
+                                               Exit For
+                                           End If
+                                       Next
+                                   End Sub
+            timer.Start()
+            Dim screen As New FormHoken_SikakuSyutoku
+            screen.Dispose()
+            timer.Dispose()
+            Assert.Equal(1, reopened)
+        End Using
+    End Sub
+
     ' A form whose designer loads a picture from its resources builds with the placeholder.
     <Fact>
     Public Sub DesignerPictureComesFromTheFormResources()
