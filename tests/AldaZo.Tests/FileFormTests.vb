@@ -8,7 +8,7 @@ Public Class FileFormTests
 
     ' Answers each message box that the action opens (under Mono a form of its own, found among the
     ' open forms) and returns their texts in order; any other dialog it opens is handed to dialog.
-    Private Shared Function Answering(answer As DialogResult, act As Action, Optional dialog As Action(Of Form) = Nothing) As List(Of String)
+    Friend Shared Function Answering(answer As DialogResult, act As Action, Optional dialog As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim handled As New List(Of Form)
         Dim t As New Timer With {.Interval = 50}
