@@ -284,4 +284,18 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub YukyuFuyoTotalsTheCarriedAndGrantedDays()
+        TestData.OpenSample()
+        Using f As New FormOther_YukyuFuyo, main As Form = ShowChild(f)
+            Dim r As DataGridViewRow = f.gridYukyu.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = 101)
+            ' 繰越日数 and 付与日数 are saved and summed into 総日数.
+            r.Cells(9).Value = 3
+            r.Cells(11).Value = 10
+            Assert.Equal(13, CDbl(r.Cells(12).Value))
+        End Using
+        Assert.Equal(13, CDbl(TestData.Scalar("SELECT 合計日数 FROM R_有給管理 WHERE 職員ID = 101")))
+        Assert.Equal(3, CDbl(TestData.Scalar("SELECT 繰越日数 FROM R_有給管理 WHERE 職員ID = 101")))
+    End Sub
+
 End Class
