@@ -8,9 +8,10 @@ out=tests/AldaZo.Tests/bin/Debug/net48
 run=()
 [ -z "${DISPLAY:-}" ] && run=(xvfb-run -a)
 set +e
-# One test at a time (forms share one UI), and a fresh user folder for the ini file (coop.ini).
-export XDG_CONFIG_HOME=$(mktemp -d)
-trap 'rm -rf "$XDG_CONFIG_HOME"' EXIT
+# One test at a time (forms share one UI), a fresh user folder for the ini file (coop.ini) and a
+# temporary folder of this run's own (the program's CSV work files have fixed names there).
+export XDG_CONFIG_HOME=$(mktemp -d) TMPDIR=$(mktemp -d)
+trap 'rm -rf "$XDG_CONFIG_HOME" "$TMPDIR"' EXIT
 MONO_IOMAP=all "${run[@]}" mono "$out/xunit.console.exe" "$out/AldaZo.Tests.dll" -noshadow -parallel none -xml "$out/results.xml" "$@"
 rc=$?
 set -e
