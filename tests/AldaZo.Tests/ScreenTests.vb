@@ -298,4 +298,18 @@ Public Class ScreenTests
         Assert.Equal(3, CDbl(TestData.Scalar("SELECT 繰越日数 FROM R_有給管理 WHERE 職員ID = 101")))
     End Sub
 
+    <Fact>
+    Public Sub YukyuKanriCommentSavesTheNoteCutTo255Bytes()
+        TestData.OpenSample()
+        Dim f As New FormOther_YukyuKanriComment With {.SyokuinID = 105, .SyokuinName = "田中 恵子", .SyoriNendo = 2024, .KinmuSyubetu = 1}
+        MenuDialogTests.ShowModal(f, Sub()
+                                         ' 200 double-byte characters are 400 bytes; 127 of them fit in 255.
+                                         f.TextBoxBiko.Text = New String("あ"c, 200)
+                                         f.TextBoxBiko.Modified = True
+                                         GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TextBoxBiko, New Object() {EventArgs.Empty})
+                                         f.Close()
+                                     End Sub)
+        Assert.Equal(New String("あ"c, 127), TestData.Scalar("SELECT 備考 FROM R_契約勤務形態 WHERE 職員ID = 105 AND 処理年度 = 2024"))
+    End Sub
+
 End Class
