@@ -140,6 +140,22 @@ Public Class ScreenTests
         Assert.Equal("うち高年齢者以外,,""352,000"",""352,000"",""352,000"",""352,000"",,,,,,,,,""640,000"",,""2,048,000""", lines(i + 1))
         Assert.Equal("うち高年齢者,,""124,000"",""124,000"",""124,000"",""124,000"",,,,,,,,,,,""496,000""", lines(i + 2))
         Assert.Equal("高年齢者人数,,1,1,1,1,,,,,,,,,,,", lines(i + 3))
+        Using f As New FormOther_RoudouSyukei
+            f.Show()
+            f.RadioButtonTinginDaichou.Checked = True
+            Dim preview As PPLib.frmPreview = Nothing
+            Answer(Of PPLib.frmPreview)(Sub(p)
+                                            preview = p
+                                            p.Close()
+                                        End Sub, Sub() f.ButtonPrint.PerformClick())
+            ' The print has the same rows: on 本部's page each holds its label under **氏名 and its
+            ' total under **合計.
+            Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+            Dim total = Function(label As String) page.Find("**合計", 0, page.Cells.First(Function(c) c.Name = "**氏名" AndAlso Equals(c.Value, label)).Y).Value
+            Assert.Equal(2048000, CInt(total("うち高年齢者以外")))
+            Assert.Equal(496000, CInt(total("うち高年齢者")))
+            preview.Dispose()
+        End Using
     End Sub
 
     ''' <summary>Runs act while a timer answers the first dialog of type T that shows.</summary>
