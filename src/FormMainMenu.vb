@@ -121,17 +121,29 @@ Public Class FormMainMenu
             ' message that arrives before Load finds Nothing there.
             Case ModuleMessages.WM_USER_SYAHO_MENU
                 ' Index 0 of SonotaItem is 社会保険.
-                Me.SonotaItem(0).Button.PerformClick()
+                ReopenMenu(Me.SonotaItem(0).Button)
 
             Case ModuleMessages.WM_USER_YUKYU_MENU
                 ' enumMenuColumn.Sonota is 4 and serves here as a row index, so this clicks
                 ' SonotaItem(4), which is 有休管理.
-                Me.SonotaItem(enumMenuColumn.Sonota).Button.PerformClick()
+                ReopenMenu(Me.SonotaItem(enumMenuColumn.Sonota).Button)
 
             Case Else
                 MyBase.WndProc(m)
         End Select
 
+    End Sub
+
+    ' Mono disposes a closed MDI child twice, so a closed screen's message comes twice: the
+    ' sub-menu is clicked once, after the screen has gone.
+    Private ReopenPending As Boolean = False
+    Private Sub ReopenMenu(ByVal b As Button)
+        If ReopenPending Then Return
+        ReopenPending = True
+        BeginInvoke(New MethodInvoker(Sub()
+                                          ReopenPending = False
+                                          b.PerformClick()
+                                      End Sub))
     End Sub
 
     ''' <summary>

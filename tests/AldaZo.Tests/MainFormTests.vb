@@ -67,7 +67,7 @@ Public Class MainFormTests
         Assert.Equal({"実行中のウィンドウを閉じてから実行してください。", "システムを終了します。よろしいですか？"}, texts.ToArray())
     End Sub
 
-    ' 有休管理 → 有給付与 opens the grants screen; closing it brings the paid-leave menu back
+    ' 有休管理 → 有給付与 opens the grants screen; closing it brings the paid-leave menu back once
     ' (WM_USER_YUKYU_MENU), while a toolkit message in the WM_USER range opens nothing.
     <Fact>
     Public Sub PaidLeaveGrantsReturnToTheirMenu()
@@ -75,13 +75,15 @@ Public Class MainFormTests
         RunMain(True, Sub(main)
                           Dim menu As FormMainMenu = MainMenu(main)
                           ModuleMessages.SendMessage(menu.Handle, &H401, 0, 0)
+                          Application.DoEvents()
                           Assert.Equal(0, menus)
                           menu.ButtonSonota_5.PerformClick()
                           Dim f = main.MdiChildren.OfType(Of FormOther_YukyuFuyo).Single()
                           Assert.True(f.gridYukyu.Rows.Count > 0)
                           Assert.Equal(1, menus)
                           f.Close()
-                          Assert.True(menus > 1)
+                          Application.DoEvents()
+                          Assert.Equal(2, menus)
                       End Sub,
                 Sub(d)
                     menus += 1

@@ -97,6 +97,7 @@ Public Class WindowsCallsTests
             timer.Start()
             Dim screen As New FormHoken_SikakuSyutoku
             screen.Dispose()
+            Application.DoEvents()
             timer.Dispose()
             Assert.Equal(1, reopened)
         End Using
