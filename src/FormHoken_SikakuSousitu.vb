@@ -59,11 +59,11 @@ Public Class FormHoken_SikakuSousitu
         If Bumon.Data >= 0 Then
             ' Filters by name rather than ID, doubling single quotes so names containing one stay
             ' inside the literal.
-            HikisuList.Add("LINK_職員マスター.所属名 = '" & Replace(Bumon.Text, "'", "''") & "'")
+            HikisuList.Add("R_社会保険_喪失.所属名 = '" & Replace(Bumon.Text, "'", "''") & "'")
         End If
         ' 配属指定(すべての配属ならば選択されない)
         If Haizoku.Data >= 0 Then
-            HikisuList.Add("LINK_職員マスター.配属名 = '" & Replace(Haizoku.Text, "'", "''") & "'")
+            HikisuList.Add("R_社会保険_喪失.配属名 = '" & Replace(Haizoku.Text, "'", "''") & "'")
         End If
 
         If ListMode = enumListMode.PrintMode Then
