@@ -328,4 +328,21 @@ Public Class ScreenTests
         Assert.Equal(New String("あ"c, 127), TestData.Scalar("SELECT 備考 FROM R_契約勤務形態 WHERE 職員ID = 105 AND 処理年度 = 2024"))
     End Sub
 
+    <Fact>
+    Public Sub YukyuKanriEditCountsWorkDaysForPartTimeAndDaysOffForFullTime()
+        TestData.OpenSample()
+        Using f As New FormOther_YukyuKanri, main As Form = ShowChild(f)
+            For Each c In {New With {.ID = 105, .Text = "出勤日数計算"}, New With {.ID = 101, .Text = "公休計算"}}
+                Dim r As DataGridViewRow = f.gridYukyu.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = c.ID)
+                Dim shown As String = Nothing
+                f.gridYukyu.CurrentCell = r.Cells(1)
+                Answer(Of FormOther_YukyuKanriEdit)(Sub(d)
+                                                        shown = d.ButtonSyukkin.Text
+                                                        d.Close()
+                                                    End Sub, Sub() Raise(f.gridYukyu, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, r.Index)))
+                Assert.Equal(c.Text, shown)
+            Next
+        End Using
+    End Sub
+
 End Class
