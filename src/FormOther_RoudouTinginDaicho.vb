@@ -423,6 +423,7 @@ Public Class FormOther_RoudouTinginDaicho
         If diff <= ClassDatabase.DB_KYUYO.Length - 1 Then
             'OPEN状態か？
             If ClassDatabase.DB_KYUYO(diff).SYOKUIN.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                DbSelect = diff
 
                 Cursor = Cursors.WaitCursor
                 ' Redraw is switched off for the bulk add. The Finally below turns it back on and

@@ -44,4 +44,48 @@ Public Class JobTestsB
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SinkokuPrintsOneFormPerStaffMemberAtWorkInTheDepartment()
+        TestData.OpenSample()
+        Dim pages As List(Of XlsDocumentPage) = Nothing
+        Using f As New FormNen_Sinkoku
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.RadioButtonFuyoKoujo.Checked = True
+                                             f.ComboBoxSyozoku.SelectedIndex = Item(f.ComboBoxSyozoku, "第一事業所")
+                                             pages = Preview(Sub() f.ButtonPrint.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        ' 第一事業所 at work, by 配属 then reading: 佐藤 and 高橋 (介護), 鈴木 (看護); 伊藤 has left.
+        Assert.Equal({"サトウ　ハナコ" & vbCrLf & "佐藤 花子", "タカハシ　ミサキ" & vbCrLf & "高橋 美咲", "スズキ　イチロウ" & vbCrLf & "鈴木 一郎"},
+                     pages.Select(Function(p) CStr(p.Find("**氏名").Value)).ToArray)
+        Assert.Equal("社会福祉法人 さくら会", pages(0).Find("**支払者名称").Value)
+        Assert.Equal({"150", "0002"}, {pages(0).Find("**郵便番号_上位").Value, pages(0).Find("**郵便番号_下位").Value})
+        Assert.Equal("東京都渋谷区渋谷2-2-2コーポ渋谷101", pages(0).Find("**住所").Value)
+    End Sub
+
+    <Fact>
+    Public Sub RoudouTinginDaichoPrintsTheLeaversLastThirteenMonthsOfPay()
+        TestData.OpenSample()
+        Dim pages As List(Of XlsDocumentPage) = Nothing
+        Using f As New FormOther_RoudouTinginDaicho
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.TextBoxYear.Text = "2023"
+                                             f.TextBoxMonth.Text = "9"
+                                             f.ButtonTaisyoku.PerformClick()
+                                             f.gridSyokuin.Rows(0).Cells(0).Value = True
+                                             pages = Preview(Sub() f.ButtonPrint.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        ' 伊藤 left on 30 September 2023: thirteen whole months back to September 2022, from the
+        ' 2023 and 2022 payroll files, each 249,000 (230,000 + 12,000 + 7,000) in column A.
+        Dim p As XlsDocumentPage = pages.Single
+        Assert.Equal("伊藤 健", p.Find("**氏名").Value)
+        Assert.Equal({249000, 249000, 249000}, {0, 4, 12}.Select(Function(y) CInt(p.Find("**賃金Ａ", 0, y).Value)).ToArray)
+        Assert.Equal({" 9月 1日", " 8月 1日"}, {p.Find("**賃金開始月日", 0, 0).Value, p.Find("**賃金開始月日", 0, 1).Value})
+        Assert.Equal({"395", "395"}, {p.Find("**賃金支払基礎日数合計").Value, p.Find("**基礎日数合計").Value})
+        Assert.Equal(13 * 249000, CInt(p.Find("**賃金合計").Value))
+    End Sub
+
 End Class
