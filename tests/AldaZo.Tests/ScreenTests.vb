@@ -345,4 +345,21 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub KyuyoKaizenSyozokuKeepsTheDepartmentsLeftOut()
+        TestData.OpenSample()
+        Dim f As New FormOther_KyuyoKaizenSyozoku
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(f, Sub()
+                                                                       f.gridSyozoku.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "本部").Cells(0).Value = False
+                                                                       f.ButtonOk.PerformClick()
+                                                                   End Sub))
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT 除外 FROM S_給与改善所属 WHERE 所属名 = '本部'")))
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT 除外 FROM S_給与改善所属 WHERE 所属名 = '第一事業所'")))
+        f = New FormOther_KyuyoKaizenSyozoku
+        MenuDialogTests.ShowModal(f, Sub()
+                                         Assert.Equal({False, True, True}, f.gridSyozoku.Rows.Cast(Of DataGridViewRow).Select(Function(r) CBool(r.Cells(0).Value)).ToArray)
+                                         f.Close()
+                                     End Sub)
+    End Sub
+
 End Class
