@@ -362,4 +362,31 @@ Public Class ScreenTests
                                      End Sub)
     End Sub
 
+    ''' <summary>Types text into a box key by key, as far as its KeyPress handlers let each key in.</summary>
+    Private Shared Sub Type(ByVal box As TextBox, ByVal text As String)
+        For Each c As Char In text
+            Dim e As New KeyPressEventArgs(c)
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
+            If Not e.Handled AndAlso Not Char.IsControl(c) Then box.SelectedText = c
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PrintMarginKeepsTheSignedOffsetsTyped()
+        TestData.OpenSample()
+        Using f As New FormNen_Sinkoku
+            f.Show()
+            Answer(Of FormPrint_Margin)(Sub(d)
+                                            d.TextBoxLeft.Clear()
+                                            d.TextBoxTop.Clear()
+                                            Type(d.TextBoxLeft, "-3" & vbCr)
+                                            Type(d.TextBoxTop, "12" & vbCr)
+                                            Assert.Equal({"-3", "12"}, {d.TextBoxLeft.Text, d.TextBoxTop.Text})
+                                            d.TextBoxTop.Text = "5"
+                                            d.ButtonOk.PerformClick()
+                                        End Sub, Sub() f.ButtonPrintMargin.PerformClick())
+        End Using
+        Assert.Equal({"-3", "5"}, {ModuleIniFile.GetiniFile("NENCHO", "MARGIN_LEFT", ""), ModuleIniFile.GetiniFile("NENCHO", "MARGIN_TOP", "")})
+    End Sub
+
 End Class
