@@ -95,7 +95,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaff()
+    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaffAndPaysThemByTheHour()
         TestData.OpenSample()
         ' A year of attendance for full-time 101 and part-time 105: contract hours (固定勤怠17)
         ' and 100% overtime (固定勤怠18) each month. Either bonus period takes six of the months.
@@ -110,8 +110,15 @@ Public Class ScreenTests
             Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
             Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
             Assert.Equal("非常勤", rows(0).Cells(4).Value)
+            ' 一括計算 for all staff: the hourly rate times the hours.
+            f.TextBoxTanka.Text = "1,000"
+            Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
+                                                          d.RadioButtonAllPerson.Checked = True
+                                                          d.ButtonOk.PerformClick()
+                                                      End Sub, Sub() f.ButtonKeisan.PerformClick())
         End Using
         Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
+        Assert.Equal(510000, CInt(TestData.Scalar("SELECT 賞与支給額 FROM R_賞与非常勤 WHERE 職員ID = 105")))
     End Sub
 
     <Fact>
