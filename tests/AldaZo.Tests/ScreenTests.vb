@@ -260,27 +260,34 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub SikakuSyutokuPrintsTheNoticeOfStaffInsuredInThePeriod()
+    Public Sub SikakuNoticesPrintTheStaffWhoseDateFallsInThePeriod()
         TestData.OpenSample()
         ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格取得年月日) VALUES (104, 20240401)")
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格喪失年月日) VALUES (106, 20231001)")
         ' The office as 事業所情報 registers it.
         ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 事業主名, 郵便番号, 所在地, 電話番号, 厚生年金_事業所番号) VALUES (1, 'さくら会', '桜 一郎', '160-0023', '東京都新宿区', '03-1234-5678', '12345')")
-        ' As FormMainMenu opens it: the period, the staff found in it, then the screen.
-        Dim f As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}
-        Assert.True(ClassDatabase.SetSikakuSyutokuSousituSyokuin(ClassDatabase.enumHokenSikakuSousitu.Sikaku, f.StartDate, f.EndDate, False))
-        Using main As Form = ShowChild(f)
-            Assert.Equal({104}, f.gridSyutoku.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)).ToArray)
-            Dim preview As PPLib.frmPreview = Nothing
-            Answer(Of PPLib.frmPreview)(Sub(p)
-                                            preview = p
-                                            p.Close()
-                                        End Sub, Sub() f.ButtonPrint.PerformClick())
-            Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
-            Assert.Equal("被保険者資格取得届", page.SheetName)
-            Assert.Equal("さくら会", page.Find("**事業所名称").Value)
-            Assert.Equal("高橋 美咲", page.Find("**被保険者氏名_1").Value)
-            preview.Dispose()
-        End Using
+        ' As FormMainMenu opens each: the period, the staff found in it, then the screen, whose
+        ' print fills the notice.
+        Dim syutoku As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}
+        Dim sousitu As New FormHoken_SikakuSousitu With {.StartDate = 20231001, .EndDate = 20231031}
+        For Each c In {New With {.Form = CType(syutoku, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sikaku, .Grid = "gridSyutoku", .Sheet = "被保険者資格取得届", .Name = "高橋 美咲"},
+                       New With {.Form = CType(sousitu, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sousitu, .Grid = "gridSousitu", .Sheet = "被保険者資格喪失届", .Name = "伊藤 健"}}
+            Dim f As Form = c.Form
+            Assert.True(ClassDatabase.SetSikakuSyutokuSousituSyokuin(c.Mode, CInt(CallByName(f, "StartDate", CallType.Get)), CInt(CallByName(f, "EndDate", CallType.Get)), False))
+            Using main As Form = ShowChild(f)
+                Assert.Equal(1, CType(f.Controls.Find(c.Grid, True)(0), DataGridView).Rows.Count)
+                Dim preview As PPLib.frmPreview = Nothing
+                Answer(Of PPLib.frmPreview)(Sub(p)
+                                                preview = p
+                                                p.Close()
+                                            End Sub, Sub() CType(f.Controls.Find("ButtonPrint", True)(0), Button).PerformClick())
+                Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+                Assert.Equal(c.Sheet, page.SheetName)
+                Assert.Equal("さくら会", page.Find("**事業所名称").Value)
+                Assert.Equal(c.Name, page.Find("**被保険者氏名_1").Value)
+                preview.Dispose()
+            End Using
+        Next
     End Sub
 
     <Fact>
