@@ -66,6 +66,43 @@ Public Class MenuDialogTests
         Next
     End Sub
 
+    ' The program started on the sample data: その他 → 年末処理 on its button menu opens the
+    ' year-end menu modal, then the screen chosen there, and the menu again until it is closed.
+    <Fact>
+    Public Sub YearEndMenuOpensTheScreenChosen()
+        Dim folder As String = TestData.NewDataFolder()
+        ModuleIniFile.GetiniFile("ENV", "COOP_DATA")
+        ModuleIniFile.PutiniFile("ENV", "COOP_DATA", Path.Combine(folder, ClassDatabase.DB_NAME))
+        ModuleIniFile.PutiniFile("ENV", "KYUYO_DATA", Path.Combine(folder, "2024"))
+        Using main As New FormMain
+            main.Show()
+            Dim until As Date = Now.AddSeconds(30)
+            Do Until main.MdiChildren.OfType(Of FormMainMenu)().Any() OrElse Now > until
+                Application.DoEvents()
+            Loop
+            Dim button As Button = AllButtons(main.MdiChildren.OfType(Of FormMainMenu)().First()).First(Function(b) b.Text = "年末処理")
+            Dim seen As New List(Of Form)
+            Dim tm As New Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        If (TypeOf f Is FormNen_Menu OrElse TypeOf f Is FormNen_HouteiChosyo) AndAlso f.Visible AndAlso Not seen.Contains(f) Then
+                                            seen.Add(f)
+                                            If seen.Count = 1 Then CType(f, FormNen_Menu).ButtonHouteiChousyo.PerformClick() Else f.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+            tm.Start()
+            button.PerformClick()
+            tm.Dispose()
+            Assert.Equal({"FormNen_Menu", "FormNen_HouteiChosyo", "FormNen_Menu"}, seen.Select(Function(f) f.GetType().Name))
+        End Using
+    End Sub
+
+    Private Shared Function AllButtons(c As Control) As IEnumerable(Of Button)
+        Return c.Controls.OfType(Of Button)().Concat(c.Controls.Cast(Of Control)().SelectMany(Function(x) AllButtons(x)))
+    End Function
+
     <Fact>
     Public Sub VersionBoxShowsTitleAndVersion()
         Using f As New FormHelp_Version
