@@ -110,6 +110,14 @@ Public Class ScreenTests
             Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
             Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
             Assert.Equal("非常勤", rows(0).Cells(4).Value)
+            ' 実績履歴 lists the six months with their contract and 100% overtime hours.
+            Dim history As Double()() = Nothing
+            Answer(Of FormSyoyo_HijoukinJikanView)(Sub(d)
+                                                       history = d.gridRoudouJikan.Rows.Cast(Of DataGridViewRow).Select(Function(r) New Double() {CDbl(r.Cells(1).Value), CDbl(r.Cells(2).Value)}).ToArray
+                                                       d.Close()
+                                                   End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
+            Assert.Equal(6, history.Length)
+            Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
             ' 一括計算 for all staff: the hourly rate times the hours.
             f.TextBoxTanka.Text = "1,000"
             Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
