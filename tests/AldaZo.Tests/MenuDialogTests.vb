@@ -71,6 +71,8 @@ Public Class MenuDialogTests
     <Fact>
     Public Sub YearEndMenuOpensTheScreenChosen()
         Dim folder As String = TestData.NewDataFolder()
+        ' A first read makes the ini folder (as the program's first read does); then FormMain_Shown
+        ' finds the sample data through ENV.
         ModuleIniFile.GetiniFile("ENV", "COOP_DATA")
         ModuleIniFile.PutiniFile("ENV", "COOP_DATA", Path.Combine(folder, ClassDatabase.DB_NAME))
         ModuleIniFile.PutiniFile("ENV", "KYUYO_DATA", Path.Combine(folder, "2024"))
