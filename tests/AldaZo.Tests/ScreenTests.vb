@@ -411,4 +411,22 @@ Public Class ScreenTests
         Assert.Equal({"-3", "5"}, {ModuleIniFile.GetiniFile("NENCHO", "MARGIN_LEFT", ""), ModuleIniFile.GetiniFile("NENCHO", "MARGIN_TOP", "")})
     End Sub
 
+    <Fact>
+    Public Sub TinginDaichoShiharaiBiKeepsThePayDaysChanged()
+        TestData.OpenSample()
+        Dim days = Function() As String()
+                       Dim shown As String() = Nothing
+                       Dim f As New FormOther_TinginDaichoShiharaiBi With {.SyoriYear = 2024}
+                       MenuDialogTests.ShowModal(f, Sub()
+                                                        shown = f.gridKyuyo.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString & ":" & If(r.Cells(1).Value, "").ToString).ToArray
+                                                        f.gridKyuyo.Rows(0).Cells(1).Value = 20
+                                                        f.Close()
+                                                    End Sub)
+                       Return shown
+                   End Function
+        ' The office's pay day (25th) for every month until one is changed; the change is kept.
+        Assert.Equal(Enumerable.Range(1, 12).Select(Function(m) (202400 + m).ToString & ":25").ToArray, days())
+        Assert.Equal({"202401:20", "202402:25"}, days().Take(2).ToArray)
+    End Sub
+
 End Class
