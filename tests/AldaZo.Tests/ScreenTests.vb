@@ -429,4 +429,19 @@ Public Class ScreenTests
         Assert.Equal({"202401:20", "202402:25"}, days().Take(2).ToArray)
     End Sub
 
+    <Fact>
+    Public Sub MentenanceEmptiesTheLinkageTablesButKeepsTheReferenceOnes()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 備考) VALUES (101, 'x')")
+        Dim grades As Integer = CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額"))
+        Dim f As New FormMentenance
+        MenuDialogTests.ShowModal(f, Sub()
+                                         Assert.Equal(2, FileFormTests.Answering(DialogResult.Yes, Sub() f.buttonDbInitialize.PerformClick()).Count)
+                                         f.Close()
+                                     End Sub)
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_職員")))
+        Assert.Equal(grades, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額")))
+        Assert.True(grades > 0)
+    End Sub
+
 End Class
