@@ -517,6 +517,9 @@ Namespace ADODB
             If r.IsDBNull(i) Then Return DBNull.Value
             Try
                 Dim v As Object = r.GetValue(i)
+                ' A fraction stored in a column declared INTEGER (Jet's ALTER COLUMN to SINGLE is a
+                ' no-op here) is read as it was stored, not cut to its whole part.
+                If TypeOf v Is Long AndAlso r.GetDouble(i) <> CLng(v) Then Return r.GetDouble(i)
                 ' Jet has no 64-bit integers: its LONG and INTEGER come back as Int32.
                 If TypeOf v Is Long AndAlso CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue Then Return CInt(v)
                 Return v
