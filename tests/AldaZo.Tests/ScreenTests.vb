@@ -444,4 +444,19 @@ Public Class ScreenTests
         Assert.True(grades > 0)
     End Sub
 
+    <Fact>
+    Public Sub NoticePeriodDialogTakesTheDatesTyped()
+        Dim f As New FormHoken_SyutokuSousitu_Kikan
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(f, Sub()
+                                                                       f.TextBoxStartDate.Clear()
+                                                                       f.TextBoxEndDate.Clear()
+                                                                       ' Letters other than the era marks are refused.
+                                                                       Type(f.TextBoxStartDate, "2024/x04/01")
+                                                                       Type(f.TextBoxEndDate, "2024.4.30")
+                                                                       Assert.Equal("2024/04/01", f.TextBoxStartDate.Text)
+                                                                       f.ButtonOk.PerformClick()
+                                                                   End Sub))
+        Assert.Equal({20240401, 20240430}, {f.StartDate, f.EndDate})
+    End Sub
+
 End Class
