@@ -308,6 +308,23 @@ Public Class ScreenTests
             Assert.Equal({640000, 640000, 640}, {CInt(r.Cells(7).Value), CInt(r.Cells(9).Value), CInt(r.Cells(10).Value)})
         End Using
         Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_賞与")))
+        ' The e-filing file: a name with a character outside JIS X 0208 (髙) goes without its kanji.
+        ClassDatabase.DB_KYUYO(0).SYOKUIN.Execute("UPDATE 基本情報 SET 名字 = '髙橋' WHERE 職員ID = 104")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Using f As New FormHoken_SyoyoShiharai, main As Form = ShowChild(f)
+            FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
+                                    Sub(d)
+                                        Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
+                                        c.ComboBoxType.SelectedIndex = 0
+                                        c.TextBoxFolder.Text = folder
+                                        c.ButtonOk.PerformClick()
+                                    End Sub)
+        End Using
+        Dim csv As String = File.ReadAllText(Path.Combine(folder, "SHFD0006.csv"), System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Directory.Delete(folder, True)
+        Assert.Contains(",ﾔﾏﾀﾞ ﾀﾛｳ,山田　太郎,1,0640000,", csv)
+        Assert.Contains(",ﾀｶﾊｼ ﾐｻｷ,,2,0420000,", csv)
     End Sub
 
     <Fact>
