@@ -1,0 +1,98 @@
+Imports AdvanceSoftware.VBReport7.Xls
+
+''' <summary>
+''' Jobs as the program runs them: FormMain started on a fresh copy of the sample data (2024/07),
+''' the screen opened from its menu; message boxes are answered Yes, other dialogs go to dialog.
+''' </summary>
+Public Class JobTestsA
+
+    Private Shared Function RunMain(drive As Action(Of FormMain), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
+        Dim folder As String = TestData.NewDataFolder()
+        ModuleIniFile.GetiniFile("ENV", "COOP_DATA")
+        ModuleIniFile.PutiniFile("ENV", "COOP_DATA", Path.Combine(folder, ClassDatabase.DB_NAME))
+        ModuleIniFile.PutiniFile("ENV", "KYUYO_DATA", Path.Combine(folder, "2024"))
+        Dim main As New FormMain
+        Dim failed As Exception = Nothing
+        AddHandler main.Shown, Sub() main.BeginInvoke(New MethodInvoker(Sub()
+                                                                            Try
+                                                                                drive(main)
+                                                                            Catch ex As Exception
+                                                                                failed = ex
+                                                                            End Try
+                                                                            main.Close()
+                                                                        End Sub))
+        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), dialog)
+        If failed IsNot Nothing Then Throw failed
+        Return texts
+    End Function
+
+    Private Shared Function Child(Of T As Form)(main As FormMain) As T
+        Return main.MdiChildren.OfType(Of T).Single()
+    End Function
+
+    ' The report a click ends in (its preview closed at once).
+    Private Shared Function Preview(click As Action) As XlsDocument
+        Dim doc As XlsDocument = Nothing
+        MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(p)
+                                                           doc = p.ViewerControl1.Document
+                                                           p.Close()
+                                                       End Sub, click)
+        Return doc
+    End Function
+
+    ' J05 メンテナンス: 1234 typed, then the status-bar icon; 初期化 answered Yes twice empties the
+    ' linkage tables but keeps the grade table, the municipalities and the version.
+    <Fact>
+    Public Sub MaintenanceEmptiesTheLinkageTables()
+        Dim counts As New List(Of Integer)
+        Dim texts = RunMain(Sub(main)
+                                ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 給与改善) VALUES (101, 1)")
+                                For Each c As Char In "1234"
+                                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {New KeyPressEventArgs(c)})
+                                Next
+                                main.ToolStripStatusLabel3.PerformClick()
+                                counts.Add(CInt(TestData.Scalar("SELECT COUNT(*) FROM M_職員")))
+                                counts.Add(CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額")))
+                                counts.Add(CInt(TestData.Scalar("SELECT COUNT(*) FROM M_市区町村")))
+                            End Sub,
+                            Sub(d)
+                                If TypeOf d Is FormMentenance Then CType(d, FormMentenance).buttonDbInitialize.PerformClick()
+                                d.Close()
+                            End Sub)
+        Assert.Equal({"データベースを初期化します。" & vbCrLf & "よろしいですか？", "データベースを初期化すると元には戻りません。" & vbCrLf & "本当に初期化しますか？", "システムを終了します。よろしいですか？"}, texts.ToArray())
+        Assert.Equal(0, counts(0))
+        Assert.True(counts(1) > 0 AndAlso counts(2) > 0)
+    End Sub
+
+    ' J10 職員情報‑給与改善: grades come from the payroll master (山田 1-2-004); a grade typed for
+    ' 佐藤 and her 給与改善 unticked are saved at once; the list prints them; 再取得 takes the
+    ' master's grades again.
+    <Fact>
+    Public Sub KyuyoKaizenSavesGradeAndFlagAndPrintsThem()
+        RunMain(Sub(main)
+                    main.給与改善KToolStripMenuItem1.PerformClick()
+                    Dim f = Child(Of FormMas_SyokuinKyuyoKaizen)(main)
+                    Dim row = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "102")
+                    Assert.Equal("1-1-005", row.Cells(8).Value)
+                    f.GridSyokuin.CurrentCell = row.Cells(8)
+                    If f.GridSyokuin.EditingControl Is Nothing Then f.GridSyokuin.BeginEdit(False)
+                    f.GridSyokuin.EditingControl.Text = "2-3-045"
+                    Assert.True(f.GridSyokuin.EndEdit())
+                    f.GridSyokuin.CurrentCell = row.Cells(9)
+                    row.Cells(9).Value = 0
+                    Assert.Equal("2|3|45", TestData.Scalar("SELECT 修正俸給表コード || '|' || 修正俸給表_級 || '|' || 修正俸給表_号 FROM R_給与等級 WHERE 職員ID = 102 AND 処理年 = 2024"))
+                    Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与改善 FROM M_職員 WHERE 職員ID = 102")))
+                    Dim doc = Preview(Sub() f.ButtonPrint.PerformClick())
+                    Dim page As XlsDocumentPage = doc.Pages(1)
+                    Assert.Equal("第一事業所", page.Find("**所属名").Value)
+                    Assert.Equal({"伊藤 健", "佐藤 花子", "高橋 美咲", "鈴木 一郎"}, Enumerable.Range(0, 4).Select(Function(y) page.Find("**氏名", 0, y).Value).ToArray())
+                    Assert.Equal("Ⅱ-３-０４５", page.Find("**等級", 0, 1).Value)
+                    Assert.Equal({"○", Nothing}, {page.Find("**給与改善", 0, 0).Value, page.Find("**給与改善", 0, 1).Value})
+                    ' 再取得 (answered Yes) copies the year's grades from the payroll master again.
+                    f.ButtonRefresh.PerformClick()
+                    row = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "102")
+                    Assert.Equal("1-1-005", row.Cells(8).Value)
+                End Sub)
+    End Sub
+
+End Class
