@@ -95,4 +95,35 @@ Public Class JobTestsA
                 End Sub)
     End Sub
 
+    ' Types text into the grid's cell and leaves it, as a user does (the grid edits on enter).
+    Private Shared Sub Type(grid As DataGridView, cell As DataGridViewCell, text As String, leaveTo As DataGridViewCell)
+        grid.CurrentCell = cell
+        If grid.EditingControl Is Nothing Then grid.BeginEdit(False)
+        grid.EditingControl.Text = text
+        grid.CurrentCell = leaveTo
+    End Sub
+
+    ' J11 職員情報‑住民税: a payee name typed that matches one municipality is saved at once and
+    ' shown by name; a key that matches two opens the search, and the one chosen there is saved.
+    <Fact>
+    Public Sub JuminZeiSavesThePayeeTypedOrChosen()
+        RunMain(Sub(main)
+                    ClassDatabase.DB.Execute("INSERT INTO M_住民税納付先 (自治体コード, 市区町村名, 検索キー) VALUES (131041, '新宿区', 'ｼﾝｼﾞｭｸ'), (131130, '渋谷区', 'ｼﾌﾞﾔ')")
+                    main.住民税JToolStripMenuItem.PerformClick()
+                    Dim f = Child(Of FormMas_SyokuinJuminZei)(main)
+                    Dim rows = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).ToList()
+                    Assert.Equal({"105", "101", "106", "102", "104", "103"}, rows.Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                    Type(f.GridSyokuin, rows(3).Cells(7), "新宿区", rows(4).Cells(7))
+                    Assert.Equal(131041, CInt(TestData.Scalar("SELECT 自治体コード FROM M_職員 WHERE 職員ID = 102")))
+                    Type(f.GridSyokuin, rows(1).Cells(7), "ｼ", rows(2).Cells(7))
+                    Assert.Equal(131130, CInt(TestData.Scalar("SELECT 自治体コード FROM M_職員 WHERE 職員ID = 101")))
+                    Assert.Equal({"渋谷区", "新宿区"}, {rows(1).Cells(7).Value, rows(3).Cells(7).Value})
+                End Sub,
+                Sub(d)
+                    Dim search = CType(d, FormMas_CitySearch2)
+                    search.gridCity.CurrentCell = search.gridCity.Rows(1).Cells(0)
+                    CType(search.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
+                End Sub)
+    End Sub
+
 End Class
