@@ -110,6 +110,14 @@ Public Class ScreenTests
             Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
             Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
             Assert.Equal("非常勤", rows(0).Cells(4).Value)
+            ' 実績履歴 lists the six months with their contract and 100% overtime hours.
+            Dim history As Double()() = Nothing
+            Answer(Of FormSyoyo_HijoukinJikanView)(Sub(d)
+                                                       history = d.gridRoudouJikan.Rows.Cast(Of DataGridViewRow).Select(Function(r) New Double() {CDbl(r.Cells(1).Value), CDbl(r.Cells(2).Value)}).ToArray
+                                                       d.Close()
+                                                   End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
+            Assert.Equal(6, history.Length)
+            Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
             ' 一括計算 for all staff: the hourly rate times the hours.
             f.TextBoxTanka.Text = "1,000"
             Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
@@ -401,6 +409,24 @@ Public Class ScreenTests
                                         End Sub, Sub() f.ButtonPrintMargin.PerformClick())
         End Using
         Assert.Equal({"-3", "5"}, {ModuleIniFile.GetiniFile("NENCHO", "MARGIN_LEFT", ""), ModuleIniFile.GetiniFile("NENCHO", "MARGIN_TOP", "")})
+    End Sub
+
+    <Fact>
+    Public Sub TinginDaichoShiharaiBiKeepsThePayDaysChanged()
+        TestData.OpenSample()
+        Dim days = Function() As String()
+                       Dim shown As String() = Nothing
+                       Dim f As New FormOther_TinginDaichoShiharaiBi With {.SyoriYear = 2024}
+                       MenuDialogTests.ShowModal(f, Sub()
+                                                        shown = f.gridKyuyo.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString & ":" & If(r.Cells(1).Value, "").ToString).ToArray
+                                                        f.gridKyuyo.Rows(0).Cells(1).Value = 20
+                                                        f.Close()
+                                                    End Sub)
+                       Return shown
+                   End Function
+        ' The office's pay day (25th) for every month until one is changed; the change is kept.
+        Assert.Equal(Enumerable.Range(1, 12).Select(Function(m) (202400 + m).ToString & ":25").ToArray, days())
+        Assert.Equal({"202401:20", "202402:25"}, days().Take(2).ToArray)
     End Sub
 
 End Class
