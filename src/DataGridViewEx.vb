@@ -4,39 +4,47 @@
 Public Class DataGridViewEx
     Inherits DataGridView
 
-    ''' <summary>
-    ''' 編集中の値をセルに入れる。変更がなければ何もしない。.NETのDataGridViewと同じ動きで、CellValueChanged・
-    ''' CellValidatingの中から呼ぶ画面がMonoでも同じイベントを繰り返さないようにする（MonoのCommitEditは
-    ''' CellValidating・CellValidatedを起こし直し、IsCurrentCellDirtyは常にFalse）。
-    ''' </summary>
-    Public Shadows Function CommitEdit(ByVal context As DataGridViewDataErrorContexts) As Boolean
-        If Me.EditingControl Is Nothing Then Return True
-        Dim value As Object = Me.CurrentCell.ParseFormattedValue(Me.CurrentCell.EditedFormattedValue, Me.CurrentCell.InheritedStyle, Nothing, Nothing)
-        If Not Object.Equals(value, Me.CurrentCell.Value) Then Me.CurrentCell.Value = value
-        Return True
-    End Function
-
+    ' 編集を始めた時、または最後にセルへ入れた時の編集中の文字列
+    Private _editText As String
+    ' CellValidatedの後でMonoが値を入れ直すセルと、残す値
     Private _keptCell As DataGridViewCell
     Private _keptValue As Object
 
     ''' <summary>
-    ''' MonoのCommitEditはCellValidatedの後で編集中の値をセルに入れ直し、CellValidatedの中で画面が入れた値を
-    ''' 消す。.NETと同じく画面が入れた値を残す。
+    ''' 編集中の値が変わっていればセルに入れる。変更がなければ何もしない。.NETのDataGridViewと同じ動きで、
+    ''' CellValueChanged・CellValidatingの中から呼ぶ画面がMonoでも同じイベントを繰り返さないようにする
+    ''' （MonoのCommitEditはCellValidating・CellValidatedを起こし直し、IsCurrentCellDirtyは常にFalse）。
+    ''' </summary>
+    Public Shadows Function CommitEdit(ByVal context As DataGridViewDataErrorContexts) As Boolean
+        If Me.EditingControl Is Nothing OrElse Me.EditingControl.Text = _editText Then Return True
+        _editText = Me.EditingControl.Text
+        Me.CurrentCell.Value = Me.CurrentCell.ParseFormattedValue(Me.CurrentCell.EditedFormattedValue, Me.CurrentCell.InheritedStyle, Nothing, Nothing)
+        Return True
+    End Function
+
+    Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
+        _editText = e.Control.Text
+        MyBase.OnEditingControlShowing(e)
+    End Sub
+
+    ''' <summary>
+    ''' .NETは編集中の値（CellValidatingで書き換えたもの）をCellValidatedの前にセルへ入れ、CellValidatedの中で
+    ''' 画面が入れた値を残す。MonoはCellValidatingの前の値をCellValidatedの後で入れるので、それを戻す。
     ''' </summary>
     Protected Overrides Sub OnCellValidated(ByVal e As DataGridViewCellEventArgs)
-        Dim before As Object = Me.CurrentCell.Value
+        _keptCell = Nothing
+        Dim editing As Boolean = Me.EditingControl IsNot Nothing
+        If editing Then Me.CommitEdit(DataGridViewDataErrorContexts.Commit)
         MyBase.OnCellValidated(e)
-        If Not Object.Equals(before, Me.CurrentCell.Value) Then
-            _keptCell = Me.CurrentCell
-            _keptValue = Me.CurrentCell.Value
+        If editing Then
+            _keptCell = Me.Item(e.ColumnIndex, e.RowIndex)
+            _keptValue = _keptCell.Value
         End If
     End Sub
 
     Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
         If _keptCell IsNot Nothing AndAlso e.ColumnIndex = _keptCell.ColumnIndex AndAlso e.RowIndex = _keptCell.RowIndex Then
-            Dim cell As DataGridViewCell = _keptCell
-            _keptCell = Nothing
-            cell.Value = _keptValue
+            If Not Object.Equals(_keptCell.Value, _keptValue) Then _keptCell.Value = _keptValue
             Return
         End If
         MyBase.OnCellValueChanged(e)

@@ -21,7 +21,15 @@ Public Class JobTestsA
                                                                             End Try
                                                                             main.Close()
                                                                         End Sub))
-        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), dialog)
+        Dim answer As Action(Of Form) = Sub(d)
+                                            Try
+                                                dialog(d)
+                                            Catch ex As Exception
+                                                failed = ex
+                                                d.Close()
+                                            End Try
+                                        End Sub
+        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), If(dialog Is Nothing, Nothing, answer))
         If failed IsNot Nothing Then Throw failed
         Return texts
     End Function
@@ -124,6 +132,66 @@ Public Class JobTestsA
                     search.gridCity.CurrentCell = search.gridCity.Rows(1).Cells(0)
                     CType(search.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
                 End Sub)
+    End Sub
+
+    ' Saves to file in Mono's save dialog d, the form of save.
+    Private Shared Sub SaveTo(d As Form, save As FileDialog, file As String)
+        Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(save)
+        CType(field("fileNameComboBox"), ComboBox).Text = file
+        CType(field("openSaveButton"), Button).PerformClick()
+    End Sub
+
+    ' J23 住民税支払表: 住民税 is 控除5, 基本給 / 25 a month. From 2023/04 (twelve months to 2024/03)
+    ' 本部 has 田中 12 × 4,800 and 山田 12 × 12,800; 第一事業所 佐藤 (新宿区) 12 × 10,000, 伊藤 (to
+    ' September) 6 × 9,200, 鈴木 12 × 11,200, 高橋 (from April 2024) none.
+    <Fact>
+    Public Sub ResidentTaxTablesListTheYearByStaffAndByPayee()
+        Dim save As FileDialog = Nothing
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        Dim lines As New List(Of String())
+        Dim docs As New List(Of XlsDocument)
+        RunMain(Sub(main)
+                    ClassDatabase.DB.Execute("INSERT INTO M_住民税納付先 (自治体コード, 市区町村名, 検索キー) VALUES (131041, '新宿区', 'ｼﾝｼﾞｭｸ')")
+                    ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 自治体コード) VALUES (102, 131041)")
+                    main.住民税支払表ToolStripMenuItem.PerformClick()
+                    main.月別ToolStripMenuItem.PerformClick()
+                End Sub,
+                Sub(d)
+                    If TypeOf d Is PPLib.frmPreview Then
+                        docs.Add(CType(d, PPLib.frmPreview).ViewerControl1.Document)
+                    ElseIf TypeOf d Is FormKyuyo_JuminzeiKobetu Then
+                        Dim f = CType(d, FormKyuyo_JuminzeiKobetu)
+                        f.ComboBoxYearMonth.SelectedItem = f.ComboBoxYearMonth.Items.Cast(Of ModuleComboListBox.ComboItem).Single(Function(i) i.Data = 202304)
+                        f.RadioButtonSyokuin.Checked = True
+                        f.ButtonPrint.PerformClick()
+                        save = f.SaveFileDialog1
+                        f.RadioButtonSyukei.Checked = True
+                        f.ButtonCsv.PerformClick()
+                        lines.Add(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932)))
+                    ElseIf TypeOf d Is FormKyuyo_JuminzeiTukibetu Then
+                        Dim m = CType(d, FormKyuyo_JuminzeiTukibetu)
+                        m.ComboBoxYearMonth.SelectedItem = m.ComboBoxYearMonth.Items.Cast(Of ModuleComboListBox.ComboItem).Single(Function(i) i.Data = 202304)
+                        save = m.SaveFileDialog1
+                        m.ButtonCsv.PerformClick()
+                        lines.Add(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932)))
+                    Else
+                        SaveTo(d, save, file)
+                        Return
+                    End If
+                    d.Close()
+                End Sub)
+        ' By staff, a page a department with its subtotal.
+        Dim pages = docs.Single().Pages
+        Assert.Equal({"山田　太郎", "153600", "所 属 合 計", "211200"}, {pages(0).Find("**氏名", 0, 1).Value, CStr(pages(0).Find("**計", 0, 1).Value), pages(0).Find("**氏名", 0, 2).Value, CStr(pages(0).Find("**計", 0, 2).Value)})
+        Assert.Equal({"新宿区", "55200", "309600"}, {pages(1).Find("**自治体名", 0, 0).Value, CStr(pages(1).Find("**計", 0, 1).Value), CStr(pages(1).Find("**計", 0, 4).Value)})
+        ' By payee (個別's 自治体毎 and 月別 alike): 新宿区, those with none, the total.
+        Dim months = Function(a As String, b As String) String.Join(",", Enumerable.Repeat(a, 6).Concat(Enumerable.Repeat(b, 6)))
+        For Each l In lines
+            Assert.Equal(4, l.Length)
+            Assert.EndsWith(",新宿区," & months("10000", "10000") & ",120000", l(1))
+            Assert.EndsWith("," & months("38000", "28800") & ",400800", l(2))
+            Assert.EndsWith("," & months("48000", "38800") & ",520800", l(3))
+        Next
     End Sub
 
 End Class
