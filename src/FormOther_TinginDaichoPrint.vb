@@ -865,7 +865,7 @@ Public Class FormOther_TinginDaichoPrint
 			strSql.AppendLine("      採用年月日,")
 			strSql.AppendLine("      被保険者整理番号")
 			strSql.AppendLine("    FROM")
-			strSql.AppendLine("      M_職員 IN '" & ClassDatabase.DB_DIR & "\" & ClassDatabase.DB_NAME & "') AS T_COOP ON T_GETUJI.職員ID = T_COOP.職員ID)")
+			strSql.AppendLine("      M_職員 IN '" & ClassDatabase.DB.Properties.Item(7).Value.ToString & "') AS T_COOP ON T_GETUJI.職員ID = T_COOP.職員ID)")
 
 			' strwhere here always holds either the name condition or the status condition, so a
 			' WHERE clause is always written.
