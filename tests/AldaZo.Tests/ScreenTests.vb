@@ -95,7 +95,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaff()
+    Public Sub HijoukinBonusTotalsContractHoursOfPartTimeStaffAndPaysThemByTheHour()
         TestData.OpenSample()
         ' A year of attendance for full-time 101 and part-time 105: contract hours (固定勤怠17)
         ' and 100% overtime (固定勤怠18) each month. Either bonus period takes six of the months.
@@ -110,8 +110,23 @@ Public Class ScreenTests
             Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
             Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
             Assert.Equal("非常勤", rows(0).Cells(4).Value)
+            ' 実績履歴 lists the six months with their contract and 100% overtime hours.
+            Dim history As Double()() = Nothing
+            Answer(Of FormSyoyo_HijoukinJikanView)(Sub(d)
+                                                       history = d.gridRoudouJikan.Rows.Cast(Of DataGridViewRow).Select(Function(r) New Double() {CDbl(r.Cells(1).Value), CDbl(r.Cells(2).Value)}).ToArray
+                                                       d.Close()
+                                                   End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
+            Assert.Equal(6, history.Length)
+            Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
+            ' 一括計算 for all staff: the hourly rate times the hours.
+            f.TextBoxTanka.Text = "1,000"
+            Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
+                                                          d.RadioButtonAllPerson.Checked = True
+                                                          d.ButtonOk.PerformClick()
+                                                      End Sub, Sub() f.ButtonKeisan.PerformClick())
         End Using
         Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
+        Assert.Equal(510000, CInt(TestData.Scalar("SELECT 賞与支給額 FROM R_賞与非常勤 WHERE 職員ID = 105")))
     End Sub
 
     <Fact>
@@ -253,27 +268,34 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub SikakuSyutokuPrintsTheNoticeOfStaffInsuredInThePeriod()
+    Public Sub SikakuNoticesPrintTheStaffWhoseDateFallsInThePeriod()
         TestData.OpenSample()
         ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格取得年月日) VALUES (104, 20240401)")
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格喪失年月日) VALUES (106, 20231001)")
         ' The office as 事業所情報 registers it.
         ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 事業主名, 郵便番号, 所在地, 電話番号, 厚生年金_事業所番号) VALUES (1, 'さくら会', '桜 一郎', '160-0023', '東京都新宿区', '03-1234-5678', '12345')")
-        ' As FormMainMenu opens it: the period, the staff found in it, then the screen.
-        Dim f As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}
-        Assert.True(ClassDatabase.SetSikakuSyutokuSousituSyokuin(ClassDatabase.enumHokenSikakuSousitu.Sikaku, f.StartDate, f.EndDate, False))
-        Using main As Form = ShowChild(f)
-            Assert.Equal({104}, f.gridSyutoku.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)).ToArray)
-            Dim preview As PPLib.frmPreview = Nothing
-            Answer(Of PPLib.frmPreview)(Sub(p)
-                                            preview = p
-                                            p.Close()
-                                        End Sub, Sub() f.ButtonPrint.PerformClick())
-            Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
-            Assert.Equal("被保険者資格取得届", page.SheetName)
-            Assert.Equal("さくら会", page.Find("**事業所名称").Value)
-            Assert.Equal("高橋 美咲", page.Find("**被保険者氏名_1").Value)
-            preview.Dispose()
-        End Using
+        ' As FormMainMenu opens each: the period, the staff found in it, then the screen, whose
+        ' print fills the notice.
+        Dim syutoku As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}
+        Dim sousitu As New FormHoken_SikakuSousitu With {.StartDate = 20231001, .EndDate = 20231031}
+        For Each c In {New With {.Form = CType(syutoku, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sikaku, .Grid = "gridSyutoku", .Sheet = "被保険者資格取得届", .Name = "高橋 美咲"},
+                       New With {.Form = CType(sousitu, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sousitu, .Grid = "gridSousitu", .Sheet = "被保険者資格喪失届", .Name = "伊藤 健"}}
+            Dim f As Form = c.Form
+            Assert.True(ClassDatabase.SetSikakuSyutokuSousituSyokuin(c.Mode, CInt(CallByName(f, "StartDate", CallType.Get)), CInt(CallByName(f, "EndDate", CallType.Get)), False))
+            Using main As Form = ShowChild(f)
+                Assert.Equal(1, CType(f.Controls.Find(c.Grid, True)(0), DataGridView).Rows.Count)
+                Dim preview As PPLib.frmPreview = Nothing
+                Answer(Of PPLib.frmPreview)(Sub(p)
+                                                preview = p
+                                                p.Close()
+                                            End Sub, Sub() CType(f.Controls.Find("ButtonPrint", True)(0), Button).PerformClick())
+                Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+                Assert.Equal(c.Sheet, page.SheetName)
+                Assert.Equal("さくら会", page.Find("**事業所名称").Value)
+                Assert.Equal(c.Name, page.Find("**被保険者氏名_1").Value)
+                preview.Dispose()
+            End Using
+        Next
     End Sub
 
     <Fact>
@@ -326,6 +348,115 @@ Public Class ScreenTests
                                          f.Close()
                                      End Sub)
         Assert.Equal(New String("あ"c, 127), TestData.Scalar("SELECT 備考 FROM R_契約勤務形態 WHERE 職員ID = 105 AND 処理年度 = 2024"))
+    End Sub
+
+    <Fact>
+    Public Sub YukyuKanriEditCountsWorkDaysForPartTimeAndDaysOffForFullTime()
+        TestData.OpenSample()
+        Using f As New FormOther_YukyuKanri, main As Form = ShowChild(f)
+            For Each c In {New With {.ID = 105, .Text = "出勤日数計算"}, New With {.ID = 101, .Text = "公休計算"}}
+                Dim r As DataGridViewRow = f.gridYukyu.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = c.ID)
+                Dim shown As String = Nothing
+                f.gridYukyu.CurrentCell = r.Cells(1)
+                Answer(Of FormOther_YukyuKanriEdit)(Sub(d)
+                                                        shown = d.ButtonSyukkin.Text
+                                                        d.Close()
+                                                    End Sub, Sub() Raise(f.gridYukyu, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, r.Index)))
+                Assert.Equal(c.Text, shown)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KyuyoKaizenSyozokuKeepsTheDepartmentsLeftOut()
+        TestData.OpenSample()
+        Dim f As New FormOther_KyuyoKaizenSyozoku
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(f, Sub()
+                                                                       f.gridSyozoku.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "本部").Cells(0).Value = False
+                                                                       f.ButtonOk.PerformClick()
+                                                                   End Sub))
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT 除外 FROM S_給与改善所属 WHERE 所属名 = '本部'")))
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT 除外 FROM S_給与改善所属 WHERE 所属名 = '第一事業所'")))
+        f = New FormOther_KyuyoKaizenSyozoku
+        MenuDialogTests.ShowModal(f, Sub()
+                                         Assert.Equal({False, True, True}, f.gridSyozoku.Rows.Cast(Of DataGridViewRow).Select(Function(r) CBool(r.Cells(0).Value)).ToArray)
+                                         f.Close()
+                                     End Sub)
+    End Sub
+
+    ''' <summary>Types text into a box key by key, as far as its KeyPress handlers let each key in.</summary>
+    Private Shared Sub Type(ByVal box As TextBox, ByVal text As String)
+        For Each c As Char In text
+            Dim e As New KeyPressEventArgs(c)
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
+            If Not e.Handled AndAlso Not Char.IsControl(c) Then box.SelectedText = c
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PrintMarginKeepsTheSignedOffsetsTyped()
+        TestData.OpenSample()
+        Using f As New FormNen_Sinkoku
+            f.Show()
+            Answer(Of FormPrint_Margin)(Sub(d)
+                                            d.TextBoxLeft.Clear()
+                                            d.TextBoxTop.Clear()
+                                            Type(d.TextBoxLeft, "-3" & vbCr)
+                                            Type(d.TextBoxTop, "12" & vbCr)
+                                            Assert.Equal({"-3", "12"}, {d.TextBoxLeft.Text, d.TextBoxTop.Text})
+                                            d.TextBoxTop.Text = "5"
+                                            d.ButtonOk.PerformClick()
+                                        End Sub, Sub() f.ButtonPrintMargin.PerformClick())
+        End Using
+        Assert.Equal({"-3", "5"}, {ModuleIniFile.GetiniFile("NENCHO", "MARGIN_LEFT", ""), ModuleIniFile.GetiniFile("NENCHO", "MARGIN_TOP", "")})
+    End Sub
+
+    <Fact>
+    Public Sub TinginDaichoShiharaiBiKeepsThePayDaysChanged()
+        TestData.OpenSample()
+        Dim days = Function() As String()
+                       Dim shown As String() = Nothing
+                       Dim f As New FormOther_TinginDaichoShiharaiBi With {.SyoriYear = 2024}
+                       MenuDialogTests.ShowModal(f, Sub()
+                                                        shown = f.gridKyuyo.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString & ":" & If(r.Cells(1).Value, "").ToString).ToArray
+                                                        f.gridKyuyo.Rows(0).Cells(1).Value = 20
+                                                        f.Close()
+                                                    End Sub)
+                       Return shown
+                   End Function
+        ' The office's pay day (25th) for every month until one is changed; the change is kept.
+        Assert.Equal(Enumerable.Range(1, 12).Select(Function(m) (202400 + m).ToString & ":25").ToArray, days())
+        Assert.Equal({"202401:20", "202402:25"}, days().Take(2).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub MentenanceEmptiesTheLinkageTablesButKeepsTheReferenceOnes()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 備考) VALUES (101, 'x')")
+        Dim grades As Integer = CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額"))
+        Dim f As New FormMentenance
+        MenuDialogTests.ShowModal(f, Sub()
+                                         Assert.Equal(2, FileFormTests.Answering(DialogResult.Yes, Sub() f.buttonDbInitialize.PerformClick()).Count)
+                                         f.Close()
+                                     End Sub)
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_職員")))
+        Assert.Equal(grades, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額")))
+        Assert.True(grades > 0)
+    End Sub
+
+    <Fact>
+    Public Sub NoticePeriodDialogTakesTheDatesTyped()
+        Dim f As New FormHoken_SyutokuSousitu_Kikan
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(f, Sub()
+                                                                       f.TextBoxStartDate.Clear()
+                                                                       f.TextBoxEndDate.Clear()
+                                                                       ' Letters other than the era marks are refused.
+                                                                       Type(f.TextBoxStartDate, "2024/x04/01")
+                                                                       Type(f.TextBoxEndDate, "2024.4.30")
+                                                                       Assert.Equal("2024/04/01", f.TextBoxStartDate.Text)
+                                                                       f.ButtonOk.PerformClick()
+                                                                   End Sub))
+        Assert.Equal({20240401, 20240430}, {f.StartDate, f.EndDate})
     End Sub
 
 End Class
