@@ -115,4 +115,28 @@ Public Class JobTestsB
         Assert.Equal(640000, CInt(pages(1).Find("**賞与支給合計", 0, 0).Value))
     End Sub
 
+    <Fact>
+    Public Sub KintaiSyukeiTotalsTheItemOverTheFiscalYear()
+        TestData.OpenSample()
+        ' 有給休暇 (固定勤怠2) of 山田: January is before the year's list (February 2024 to March 2025).
+        For Each r In {({202401, 3.0}), ({202404, 1.5}), ({202405, 2.0}), ({202501, 1.0})}
+            ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, " & r(0) & ", " & r(1) & ")")
+        Next
+        ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (102, 202406, 1)")
+        Dim pages As List(Of XlsDocumentPage) = Nothing
+        Using f As New FormOther_KintaiSyukei
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.RadioButtonKintai_1.Checked = True
+                                             f.ComboBoxKintai_1.SelectedIndex = Item(f.ComboBoxKintai_1, "有給休暇")
+                                             pages = Preview(Sub() f.ButtonOk.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        ' One page per department: 本部 (山田), then 第一事業所 (佐藤).
+        Assert.Equal({"本部", "第一事業所"}, pages.Select(Function(p) CStr(p.Find("**所属名").Value)).ToArray)
+        Assert.Equal("山田 太郎", pages(0).Find("**氏名", 0, 0).Value)
+        Assert.Equal({1.5, 2.0, 4.5}, {pages(0).Find("**勤怠3", 0, 0).Value, pages(0).Find("**勤怠4", 0, 0).Value, pages(0).Find("**勤怠合計", 0, 0).Value})
+        Assert.Equal(1.0, pages(1).Find("**勤怠合計", 0, 0).Value)
+    End Sub
+
 End Class
