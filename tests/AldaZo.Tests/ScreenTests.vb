@@ -429,4 +429,34 @@ Public Class ScreenTests
         Assert.Equal({"202401:20", "202402:25"}, days().Take(2).ToArray)
     End Sub
 
+    <Fact>
+    Public Sub MentenanceEmptiesTheLinkageTablesButKeepsTheReferenceOnes()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 備考) VALUES (101, 'x')")
+        Dim grades As Integer = CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額"))
+        Dim f As New FormMentenance
+        MenuDialogTests.ShowModal(f, Sub()
+                                         Assert.Equal(2, FileFormTests.Answering(DialogResult.Yes, Sub() f.buttonDbInitialize.PerformClick()).Count)
+                                         f.Close()
+                                     End Sub)
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_職員")))
+        Assert.Equal(grades, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_社会保険料額")))
+        Assert.True(grades > 0)
+    End Sub
+
+    <Fact>
+    Public Sub NoticePeriodDialogTakesTheDatesTyped()
+        Dim f As New FormHoken_SyutokuSousitu_Kikan
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(f, Sub()
+                                                                       f.TextBoxStartDate.Clear()
+                                                                       f.TextBoxEndDate.Clear()
+                                                                       ' Letters other than the era marks are refused.
+                                                                       Type(f.TextBoxStartDate, "2024/x04/01")
+                                                                       Type(f.TextBoxEndDate, "2024.4.30")
+                                                                       Assert.Equal("2024/04/01", f.TextBoxStartDate.Text)
+                                                                       f.ButtonOk.PerformClick()
+                                                                   End Sub))
+        Assert.Equal({20240401, 20240430}, {f.StartDate, f.EndDate})
+    End Sub
+
 End Class
