@@ -119,12 +119,12 @@ Module ModuleDateTime
     End Function
     ''' <summary>和暦構造体の元年を１年へ変換し節句以降を取り出す</summary>
     Public Function WarekiStructureToSeireki(ByVal wareki As String) As Integer
-        ' Returns -1 unless the text has exactly three slash-separated parts and starts with one
-        ' of the Kigou letters. An empty string splits into one part.
+        ' Returns -1 unless the text has exactly three slash-separated parts after its leading
+        ' Kigou letter, e.g. "H18/3/1" gives 20060301. An empty string splits into one part.
         Dim result As Integer
         result = -1
         Dim chkWareki() As String
-        Dim tmp As String = Mid(wareki, 1)
+        Dim tmp As String = Mid(wareki, 2)
         chkWareki = tmp.Split("/"c)
         If chkWareki.Length = 3 Then
             Dim ii As Integer = -1
@@ -440,7 +440,7 @@ Module ModuleDateTime
                 wErr = True
                 'return fail
             End Try
-            If wErr = False Then
+            If wErr = True Then
                 Return WarekiStructureToSeireki(tStr)
             End If
         End If

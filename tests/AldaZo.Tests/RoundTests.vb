@@ -16,4 +16,15 @@ Public Class RoundTests
         Assert.Equal(200611, GetKintaiSyoriMonth(200612))
         Assert.Equal("≪勤怠処理１２月≫", StrKintaiSyoriMonth(200512))
     End Sub
+
+    ' Date boxes take western dates, yyyymmdd digits, and era dates such as the notice-period
+    ' dialog's default "H18.3.1"; anything else is -1.
+    <Fact>
+    Public Sub InputDatesAreReadInEveryFormTheDialogsOffer()
+        Assert.Equal(20060301, InputDateToInteger("2006/3/1"))
+        Assert.Equal(20060301, InputDateToInteger("20060301"))
+        Assert.Equal(20060301, InputDateToInteger("H18.3.1"))
+        Assert.Equal(-1, InputDateToInteger("20060230"))
+        Assert.Equal(-1, InputDateToInteger("X18.3.1"))
+    End Sub
 End Class
