@@ -134,8 +134,9 @@ Public Class JobTestsA
                 End Sub)
     End Sub
 
-    ' Saves to file in Mono's save dialog d, the form of save.
-    Private Shared Sub SaveTo(d As Form, save As FileDialog, file As String)
+    ' Saves to file in Mono's save dialog, the form d.
+    Private Shared Sub SaveTo(d As Form, file As String)
+        Dim save As Object = d.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
         Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(save)
         CType(field("fileNameComboBox"), ComboBox).Text = file
         CType(field("openSaveButton"), Button).PerformClick()
@@ -146,7 +147,6 @@ Public Class JobTestsA
     ' September) 6 × 9,200, 鈴木 12 × 11,200, 高橋 (from April 2024) none.
     <Fact>
     Public Sub ResidentTaxTablesListTheYearByStaffAndByPayee()
-        Dim save As FileDialog = Nothing
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
         Dim lines As New List(Of String())
         Dim docs As New List(Of XlsDocument)
@@ -164,18 +164,16 @@ Public Class JobTestsA
                         f.ComboBoxYearMonth.SelectedItem = f.ComboBoxYearMonth.Items.Cast(Of ModuleComboListBox.ComboItem).Single(Function(i) i.Data = 202304)
                         f.RadioButtonSyokuin.Checked = True
                         f.ButtonPrint.PerformClick()
-                        save = f.SaveFileDialog1
                         f.RadioButtonSyukei.Checked = True
                         f.ButtonCsv.PerformClick()
                         lines.Add(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932)))
                     ElseIf TypeOf d Is FormKyuyo_JuminzeiTukibetu Then
                         Dim m = CType(d, FormKyuyo_JuminzeiTukibetu)
                         m.ComboBoxYearMonth.SelectedItem = m.ComboBoxYearMonth.Items.Cast(Of ModuleComboListBox.ComboItem).Single(Function(i) i.Data = 202304)
-                        save = m.SaveFileDialog1
                         m.ButtonCsv.PerformClick()
                         lines.Add(IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932)))
                     Else
-                        SaveTo(d, save, file)
+                        SaveTo(d, file)
                         Return
                     End If
                     d.Close()
@@ -195,10 +193,12 @@ Public Class JobTestsA
     End Sub
 
     ' J41 有給付与 (2024年度): 付与日数 10 and 繰越日数 3.5 typed for 山田 are saved with 合計 13.5;
-    ' 有給付与日設定 gives 2024/04/01 to those granted days without a date; the list prints them.
+    ' 有給付与日設定 gives 2024/04/01 to those granted days without a date; the list prints them, and
+    ' its CSV.
     <Fact>
     Public Sub PaidLeaveGrantsAreSavedAndPrinted()
         Dim doc As XlsDocument = Nothing
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
         RunMain(Sub(main)
                     main.有休付与サブToolStripMenuItem.PerformClick()
                     Dim f = Child(Of FormOther_YukyuFuyo)(main)
@@ -209,8 +209,10 @@ Public Class JobTestsA
                     Assert.Equal(13.5, CDbl(rows(1).Cells(12).Value))
                     f.ButtonSyutokubi.PerformClick()
                     doc = Preview(Sub() f.ButtonPrint.PerformClick())
+                    f.ButtonCsvOut.PerformClick()
                 End Sub,
                 Sub(d)
+                    If d.GetType().Name = "DialogForm" Then SaveTo(d, file)
                     If TypeOf d Is FormOther_YukyuFuyoDate Then
                         Dim fd = CType(d, FormOther_YukyuFuyoDate)
                         fd.TextBoxMonth.Text = "4"
@@ -221,6 +223,45 @@ Public Class JobTestsA
         Assert.Equal("10|3.5|13.5|20240401", TestData.Scalar("SELECT 付与日数 || '|' || 繰越日数 || '|' || 合計日数 || '|' || 付与年月日 FROM R_有給管理 WHERE 職員ID = 101 AND 処理年度 = 2024"))
         Dim page As XlsDocumentPage = doc.Pages.Single()
         Assert.Equal({"本部", "山田 太郎", "3.5", "10", "13.5"}, {"**所属名", "**氏名", "**繰越日数", "**付与日数", "**総日数"}.Select(Function(n) Convert.ToString(page.Find(n).Value)).ToArray())
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
+        Assert.Equal(3, lines.Length)
+        Assert.StartsWith("本部,事務,山田 太郎,", lines(2))
+        Assert.EndsWith(",10,13.5,", lines(2))
+    End Sub
+
+    ' J42 定期昇給 (2024年): full-time staff's attendance of 2023/02 to 2024/01 is summed once;
+    ' 山田's 固定勤怠1 2 + 1.5 (2024/02 is outside). 固定勤怠2 typed is saved; the list and the CSV
+    ' print the items and their sum.
+    <Fact>
+    Public Sub PeriodicRaiseSumsTheYearsAttendance()
+        Dim doc As XlsDocument = Nothing
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        RunMain(Sub(main)
+                    ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠1) VALUES (101, 202302, 2), (101, 202401, 1.5), (101, 202402, 9)")
+                    main.定期昇給TToolStripMenuItem.PerformClick()
+                    Dim f = Child(Of FormOther_TeikiSyoukyu)(main)
+                    Dim rows = f.gridTeikiSyoukyu.Rows.Cast(Of DataGridViewRow).ToList()
+                    Assert.Equal({101, 102, 104, 103}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
+                    Assert.Equal(3.5, CDbl(rows(0).Cells(4).Value))
+                    Type(f.gridTeikiSyoukyu, rows(0).Cells(5), "2", rows(1).Cells(5))
+                    f.ButtonListPrint.PerformClick()
+                    f.ButtonCsv.PerformClick()
+                End Sub,
+                Sub(d)
+                    If d.GetType().Name = "DialogForm" Then SaveTo(d, file)
+                    If TypeOf d Is FormOther_TeikiSyoukyuPrint Then
+                        CType(d, FormOther_TeikiSyoukyuPrint).RadioButtonYousiki_1.Checked = True
+                        CType(d, FormOther_TeikiSyoukyuPrint).ButtonOk.PerformClick()
+                    End If
+                    If TypeOf d Is PPLib.frmPreview Then
+                        doc = CType(d, PPLib.frmPreview).ViewerControl1.Document
+                        d.Close()
+                    End If
+                End Sub)
+        Assert.Equal("3.5|2.0", TestData.Scalar("SELECT 固定勤怠1 || '|' || 固定勤怠2 FROM R_定期昇給 WHERE 職員ID = 101 AND 処理年 = 2024"))
+        Dim page As XlsDocumentPage = doc.Pages(0)
+        Assert.Equal({"山田 太郎", "3.500", "5.500"}, {page.Find("**氏名").Value, page.Find("**勤怠1").Value, page.Find("**勤怠合計").Value})
+        Assert.Contains("101,本部,事務,山田 太郎,3.500,2.00,,,,,,,,,,,,5.5,", IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932)))
     End Sub
 
 End Class
