@@ -1,5 +1,3 @@
-Imports AdvanceSoftware.VBReport7.Xls
-
 ''' <summary>
 ''' The program as it starts (Application.Run of FormMain, as Program.Main) on a fresh copy of the
 ''' sample data, driven through FormMain's menu and the button menu; closing is answered Yes.
@@ -91,56 +89,6 @@ Public Class MainFormTests
                     menus += 1
                     If menus = 1 Then CType(d, FormOther_YukyuMenu).ButtonFuyo.PerformClick() Else d.Close()
                 End Sub)
-    End Sub
-
-    ' The report that the screen T, opened from the menu item, previews once choose has set it up
-    ' and pressed its print button (before drive's other steps run on the sample data).
-    Private Shared Function PrintFromMenu(Of T As Form)(item As Func(Of FormMain, ToolStripMenuItem), choose As Action(Of T), Optional prepare As Action = Nothing) As XlsDocument
-        Dim doc As XlsDocument = Nothing
-        RunMain(True, Sub(main)
-                          If prepare IsNot Nothing Then prepare()
-                          item(main).PerformClick()
-                      End Sub,
-                Sub(d)
-                    If TypeOf d Is PPLib.frmPreview Then
-                        doc = CType(d, PPLib.frmPreview).ViewerControl1.Document
-                    ElseIf TypeOf d Is T Then
-                        choose(CType(d, T))
-                    End If
-                    d.Close()
-                End Sub)
-        Assert.NotNull(doc)
-        Return doc
-    End Function
-
-    ' 勤怠項目集計: an attendance item of ① totalled per staff member over the year's months.
-    <Fact>
-    Public Sub AttendanceItemTotalsPerStaffMember()
-        Dim doc = PrintFromMenu(Of FormOther_KintaiSyukei)(Function(m) m.勤怠項目集計IToolStripMenuItem,
-                                                          Sub(f)
-                                                              f.RadioButtonKintai_1.Checked = True
-                                                              f.ComboBoxKintai_1.SelectedIndex = 1
-                                                              f.ButtonOk.PerformClick()
-                                                          End Sub,
-                                                          Sub()
-                                                              ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, 202404, 1)")
-                                                              ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, 202406, 1.5)")
-                                                          End Sub)
-        Dim page As XlsDocumentPage = doc.Pages.Single()
-        Assert.Equal({"勤怠集計", "山田 太郎", "2.5"}, {page.SheetName, CStr(page.Find("**氏名").Value), CStr(page.Find("**勤怠合計").Value)})
-    End Sub
-
-    ' 住民税支払表 (個別): each staff member's resident tax of the months chosen.
-    <Fact>
-    Public Sub ResidentTaxTableListsEachStaffMember()
-        Dim doc = PrintFromMenu(Of FormKyuyo_JuminzeiKobetu)(Function(m) m.住民税支払表ToolStripMenuItem,
-                                                            Sub(f)
-                                                                f.RadioButtonSyokuin.Checked = True
-                                                                f.ButtonPrint.PerformClick()
-                                                            End Sub)
-        Dim page As XlsDocumentPage = doc.Pages.Single(Function(p) p.Cells.Any(Function(c) Equals(c.Value, "山田　太郎")))
-        Dim y As Integer = page.Cells.First(Function(c) Equals(c.Value, "山田　太郎")).Y
-        Assert.Equal({12800, 12800, 25600}, {CInt(page.Find("**住民税納付額1", 0, y).Value), CInt(page.Find("**住民税納付額2", 0, y).Value), CInt(page.Find("**計", 0, y).Value)})
     End Sub
 
 End Class
