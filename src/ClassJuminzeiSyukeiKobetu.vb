@@ -108,9 +108,9 @@ Public Class ClassJuminzeiSyukeiKobetu
         RecordSet.Open(SQLStr.ToString, DB)
         Try
             If RecordSet.EOF = False Then
-                ' Column name is 控除 plus 明細項目 minus 24, e.g. 30 gives 控除6. Returns "" when no row
-                ' matches.
-                GetJuminZeiMeisaiNo = "控除" & (CInt(RecordSet.Fields("明細項目").Value) - 24)
+                ' Column name is 控除 plus 明細項目 minus the 明細数 (24 or 30), e.g. 35 under 30 gives 控除5.
+                ' Returns "" when no row matches.
+                GetJuminZeiMeisaiNo = "控除" & (CInt(RecordSet.Fields("明細項目").Value) - ModuleMeisai.GetMeisaiCount(DB))
             End If
         Finally
             RecordSet.Close()

@@ -10,8 +10,6 @@ Imports AldaZo.ModuleMessages
 ''' </summary>
 Public Class FormKyuyo_Syukei
 
-    ' 給与明細テーブルの明細項目のうち、24までが支給、それより後は控除（明細項目 - 24）
-    Private Const KOJO_MEISAI As Integer = 24
     Private SikyuItem As New List(Of ModuleItem.stKyuyoItem)
     Private KojoItem As New List(Of ModuleItem.stKyuyoItem)
     ' 所属毎の集計（所属名、人数、支給n、控除n、支給合計、控除合計、差引支給額）
@@ -21,7 +19,8 @@ Public Class FormKyuyo_Syukei
         Me.Cursor = Cursors.WaitCursor
         Try
             LabelSyoriMonth.Text = SyoriYear.ToString & "年" & SyoriMonth.ToString & "月処理"
-            Call LoadMeisaiItem(DB_KYUYO(0).KYUYO, "給与明細テーブル", KOJO_MEISAI, SikyuItem, KojoItem)
+            ' 給与明細テーブルの明細項目のうち、明細数（24または30）までが支給、それより後は控除（明細項目 - 明細数）
+            Call LoadMeisaiItem(DB_KYUYO(0).KYUYO, "給与明細テーブル", ModuleMeisai.GetMeisaiCount(DB_KYUYO(0).KYUYO), SikyuItem, KojoItem)
             Call SetSyukei(SyoriMonth)
             Call SetGridSyukei(gridSyukei, Syukei, SikyuItem, KojoItem)
         Finally

@@ -1,6 +1,6 @@
 -- Stand-in for the payroll product's KYUYO file of one year: office data, item tables, staff pay
 -- masters, monthly pay and bonuses. The office's 処理年 and the latest 計算月 of 給与（月次） give
--- the processing month. Pay layout: 30 items (明細24 off, 明細数 30); 控除n is 明細項目 24+n.
+-- the processing month. Pay layout: 30 items (明細24 off, 明細数 30); 控除n is 明細項目 30+n.
 CREATE TABLE 事業所データ (
   事業所名 VARCHAR(50), 処理年 INTEGER, 郵便番号 VARCHAR(10), 住所1 VARCHAR(100), 住所2 VARCHAR(100), 電話番号 VARCHAR(20),
   給与支給日 INTEGER, 賞与支給日1（月） INTEGER, 賞与支給日1（日） INTEGER, 賞与支給日2（月） INTEGER, 賞与支給日2（日） INTEGER, 賞与支給日3（月） INTEGER, 賞与支給日3（日） INTEGER, 賞与支給日4（月） INTEGER, 賞与支給日4（日） INTEGER, 賞与支給日5（月） INTEGER, 賞与支給日5（日） INTEGER, 賞与支給日6（月） INTEGER, 賞与支給日6（日） INTEGER,
@@ -41,7 +41,7 @@ INSERT INTO 勤怠登録テーブル VALUES (1, '出勤日数'), (2, '欠勤日�
 INSERT INTO 給与登録テーブル VALUES (1, '基本給', 1), (2, '処遇改善手当', 1), (3, '通勤手当', 2),
   (21, '健康保険', 5), (22, '厚生年金', 5), (23, '雇用保険', 6), (24, '所得税', 7), (29, '住民税', 8);
 INSERT INTO 給与明細テーブル VALUES (1, '基本給', 0, 1), (2, '処遇改善手当', 0, 2), (3, '通勤手当', 2, 3),
-  (25, '健康保険', 1, 21), (26, '厚生年金', 1, 22), (27, '雇用保険', 3, 23), (28, '所得税', 0, 24), (29, '住民税', 0, 29);
+  (31, '健康保険', 1, 21), (32, '厚生年金', 1, 22), (33, '雇用保険', 3, 23), (34, '所得税', 0, 24), (35, '住民税', 0, 29);
 INSERT INTO 賞与明細テーブル VALUES (1, '賞与', 0), (21, '健康保険', 27), (22, '厚生年金', 28), (23, '雇用保険', 23), (24, '所得税', 24);
 -- 控除金額3 holds the resident tax (item 29 less 26).
 INSERT INTO 給与マスター (職員ID, 俸給表コード, 俸給表_級, 俸給表_号, 単価金額1, 単価金額2, 単価金額3, 控除金額3, [6月住民税])

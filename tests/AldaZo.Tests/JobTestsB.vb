@@ -91,9 +91,6 @@ Public Class JobTestsB
     <Fact>
     Public Sub TinginDaichoPrintsTheYearsPayWithTheHireDateFromTheLinkageDatabase()
         TestData.OpenSample()
-        ' The sample numbers its deductions from 25 (控除n is 明細項目 24 + n): the 24-item layout,
-        ' which this ledger splits at 明細数.
-        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("UPDATE 事業所データ SET 明細数 = 24")
         ' The linkage database is the one opened, not one beside the program.
         ClassDatabase.DB.Execute("DELETE FROM M_職員 WHERE 職員ID = 101")
         ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 採用年月日, 被保険者整理番号) VALUES (101, #2000/04/01#, '12')")
@@ -108,7 +105,7 @@ Public Class JobTestsB
                                          End Sub)
         End Using
         ' January to July 2024: 基本給 7 x 320,000, 住民税 7 x 12,800.
-        Assert.Equal({"賃金台帳_1", "賃金台帳_2"}, pages.Select(Function(p) p.SheetName).ToArray)
+        Assert.Equal({"賃金台帳_1(30)", "賃金台帳_2"}, pages.Select(Function(p) p.SheetName).ToArray)
         Assert.Equal(2240000, CInt(pages(0).Find("**給与支給合計", 0, 0).Value))
         Assert.Equal(89600, CInt(pages(0).Find("**給与控除合計", 0, 4).Value))
         Assert.Equal("12", pages(1).Find("**厚年整理番号").Value)

@@ -94,8 +94,8 @@ Public Class MonthlyFormTests
         Assert.Equal(18592.0, CDbl(TestData.Scalar("SELECT 健保_個人 FROM R_給与月次_社会保険 WHERE 職員ID = 101 AND 処理年月 = 202407")))
     End Sub
 
-    ' July 2024 pay of 101-105 (106 left in 2023): 基本給 = 支給1, 健康保険 (明細項目 25) = 控除1,
-    ' 厚生年金 (26) = 控除2 = (基本給 + 手当) × 915 / 10000, cut to yen: 本部 31,110 + 10,980.
+    ' July 2024 pay of 101-105 (106 left in 2023): 基本給 = 支給1, 健康保険 (明細項目 31) = 控除1,
+    ' 厚生年金 (32) = 控除2 = (基本給 + 手当) × 915 / 10000, cut to yen: 本部 31,110 + 10,980.
     <Fact>
     Public Sub PayrollSummaryTotalsEachItemByDepartmentAndAll()
         TestData.OpenSample()
