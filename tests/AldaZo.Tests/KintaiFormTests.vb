@@ -14,27 +14,6 @@ Public Class KintaiFormTests
         Return main
     End Function
 
-    ' Answers each message box opened while act runs and returns their texts in order.
-    Private Shared Function Answering(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = answer
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
-
     Private Shared Function KintaiMonth() As Integer
         Return ModuleDateTime.GetKintaiSyoriMonth(ClassApplication.SyoriYear * 100 + ClassApplication.SyoriMonth)
     End Function
@@ -55,7 +34,7 @@ Public Class KintaiFormTests
             g.Rows(0).Cells("固定勤怠2").Value = "1.5"
             g.Rows(1).Cells("固定勤怠2").Value = "0.75"
             g.Rows(1).Cells("固定勤怠16").Value = "20"
-            Assert.Equal({"有給休暇は0.25単位で入力してください。"}, Answering(Sub() g.Rows(0).Cells("固定勤怠2").Value = "1.3"))
+            Assert.Equal({"有給休暇は0.25単位で入力してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() g.Rows(0).Cells("固定勤怠2").Value = "1.3"))
             Assert.Equal(1.5, g.Rows(0).Cells("固定勤怠2").Value)
             Assert.Equal(2.25, g.Rows(g.Rows.Count - 1).Cells("固定勤怠2").Value)
             MenuDialogTests.WhenOpen(Of FormKyuyo_Kintai_1_ItemSet)(Sub(d)
@@ -98,7 +77,7 @@ Public Class KintaiFormTests
                                                                        r.Selected = {"101", "102"}.Contains(CStr(r.Cells(0).Value))
                                                                    Next
                                                                    d.ButtonMonthAdd.PerformClick()
-                                                                   Answering(Sub() d.ButtonOk.PerformClick(), DialogResult.Yes)
+                                                                   FileFormTests.Answering(DialogResult.Yes, Sub() d.ButtonOk.PerformClick())
                                                                End Sub, Sub() f.ButtonSyokuin.PerformClick())
             Dim g As DataGridView = f.gridKintai
             Assert.Equal({101, 102}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
@@ -112,7 +91,7 @@ Public Class KintaiFormTests
                                                               page = v.ViewerControl1.Document.Pages(0)
                                                               v.Close()
                                                           End Sub, Sub() f.ButtonPrint.PerformClick())
-            Assert.Equal({"ＣＳＶデータを作成しました。"}, Answering(Sub() GetType(FormKyuyo_Kintai_3).GetMethod("CsvOut", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {csv})))
+            Assert.Equal({"ＣＳＶデータを作成しました。"}, FileFormTests.Answering(DialogResult.OK, Sub() GetType(FormKyuyo_Kintai_3).GetMethod("CsvOut", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {csv})))
         End Using
         Assert.Equal(1000.0, CDbl(TestData.Scalar("SELECT 任意勤怠3 FROM R_勤怠③ WHERE 職員ID = 102 AND 任意勤怠ID = 1 AND 処理年月 = " & KintaiMonth())))
         Assert.Equal("任意勤怠", page.SheetName)
@@ -135,7 +114,7 @@ Public Class KintaiFormTests
         ClassDatabase.DB.Execute("INSERT INTO R_勤怠③ (職員ID, 氏名, 処理年月, 任意勤怠ID, 任意勤怠1) VALUES (101, '山田 太郎', " & before & ", 1, 4)")
         Dim s As New FormKyuyo_Kintai_Select
         Dim texts As List(Of String) = Nothing
-        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(s, Sub() texts = Answering(Sub() s.ButtonOk.PerformClick(), DialogResult.Yes)))
+        Assert.Equal(DialogResult.OK, MenuDialogTests.ShowModal(s, Sub() texts = FileFormTests.Answering(DialogResult.Yes, Sub() s.ButtonOk.PerformClick())))
         Assert.Equal({"前月分（" & (before \ 100) & "年" & (before Mod 100) & "月分）をコピーしますか？"}, texts)
         ClassApplication.SelectNiniKintai = s.SelectKintaiNo
         Using f As New FormKyuyo_Kintai_3(s.SyoriMonth), main As Form = ShowChild(f)

@@ -7,27 +7,6 @@ Imports AdvanceSoftware.VBReport7.Xls
 ''' </summary>
 Public Class MasterFormTests
 
-    ' Answers each message box opened while act runs and returns their texts in order.
-    Private Shared Function Answering(answer As DialogResult, act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = answer
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
-
     Private Shared Sub Click(f As Form, name As String)
         CType(f.Controls.Find(name, True)(0), Button).PerformClick()
     End Sub
@@ -57,7 +36,7 @@ Public Class MasterFormTests
         MenuDialogTests.ShowModal(f, Sub()
                                          AddRow(f, "ButtonAdd", f.gridBusyo, "総務部")
                                          AddRow(f, "ButtonAdd", f.gridBusyo, "")
-                                         Assert.Equal({"部署名を入力してください。"}, Answering(DialogResult.OK, Sub() Click(f, "buttonOk")))
+                                         Assert.Equal({"部署名を入力してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() Click(f, "buttonOk")))
                                          f.gridBusyo.CurrentRow.Cells(1).Value = "経理部"
                                          AddRow(f, "ButtonAdd", f.gridBusyo, "施設部", True)
                                          Click(f, "buttonOk")
@@ -68,7 +47,7 @@ Public Class MasterFormTests
         MenuDialogTests.ShowModal(f, Sub()
                                          f.gridBusyo.Rows(0).Cells(1).Value = "総務課"
                                          f.gridBusyo.CurrentCell = f.gridBusyo.Rows(1).Cells(1)
-                                         Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
+                                         FileFormTests.Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
                                          Click(f, "buttonOk")
                                      End Sub)
         Assert.Equal({"総務課"}, BusyoCombo())
@@ -90,7 +69,7 @@ Public Class MasterFormTests
             Assert.Equal("131041", f.TextBoxCode.Text)
             Assert.Equal("160-8484", f.TextBoxPostNo.Text)
             f.TextBoxName.Text = " "
-            Assert.Equal({"市区町村名を入力してください。"}, Answering(DialogResult.OK, Sub() Click(f, "ButtonSave")))
+            Assert.Equal({"市区町村名を入力してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() Click(f, "ButtonSave")))
             f.TextBoxName.Text = "新宿区"
             f.TextBoxKensakuKey.Text = "ｼﾝｼﾞｭｸ"
             Click(f, "ButtonSave")
@@ -109,7 +88,7 @@ Public Class MasterFormTests
                 s2.Show()
                 Assert.Equal({"新宿区"}, s2.gridCity.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
             End Using
-            Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
+            FileFormTests.Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
             f.Close()
         End Sub)
         Assert.Equal("住民税納付先一覧", page.SheetName)
@@ -135,7 +114,7 @@ Public Class MasterFormTests
                                          AddRow(f, "ButtonAdd", f.gridKintai3, "送迎", "送迎")
                                          Click(f, "ButtonSubAdd")
                                          f.gridKintai3Sub.EndEdit()
-                                         Assert.Equal({"列名を入力してください。"}, Answering(DialogResult.OK, Sub() Click(f, "buttonOk")))
+                                         Assert.Equal({"列名を入力してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() Click(f, "buttonOk")))
                                          f.gridKintai3Sub.Rows(0).Cells(0).Value = "回数"
                                          Click(f, "buttonOk")
                                      End Sub)
@@ -156,7 +135,7 @@ Public Class MasterFormTests
         MenuDialogTests.ShowModal(f, Sub()
                                          f.TabControl1.SelectedTab = f.TabPage2
                                          f.gridKintai2.CurrentCell = f.gridKintai2.Rows(0).Cells(1)
-                                         Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
+                                         FileFormTests.Answering(DialogResult.Yes, Sub() Click(f, "ButtonDelete"))
                                          Click(f, "buttonOk")
                                      End Sub)
         Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_勤怠項目②")))

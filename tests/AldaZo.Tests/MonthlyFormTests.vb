@@ -7,27 +7,6 @@ Imports AdvanceSoftware.VBReport7.Xls
 ''' </summary>
 Public Class MonthlyFormTests
 
-    ' Runs act while each message box that shows is answered OK; returns their texts.
-    Private Shared Function Messages(act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = DialogResult.OK
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
-
     ' The document of the preview that click ends in (FormPrint_Syozoku, when it asks, answered
     ' with byDept).
     Private Shared Function Print(click As Action, Optional byDept As Boolean = False) As XlsDocument
@@ -71,7 +50,7 @@ Public Class MonthlyFormTests
     <Fact>
     Public Sub SyahoComputesTheMonthsPremiumsAndPrintsThem()
         TestData.OpenSample()
-        Assert.Equal({"社会保険料を計算する職員がありませんでした。"}, Messages(Sub()
+        Assert.Equal({"社会保険料を計算する職員がありませんでした。"}, FileFormTests.Answering(DialogResult.OK, Sub()
                                                                           Using f As New FormKyuyo_Syaho, main As Form = ShowChild(f)
                                                                               Assert.Equal(0, f.gridSyaho.Rows.Count)
                                                                           End Using
@@ -113,7 +92,7 @@ Public Class MonthlyFormTests
         ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DELETE FROM 給与（月次） WHERE 計算月 = 7")
         Using f As New FormKyuyo_Syukei
             f.Show()
-            Assert.Equal({"印刷するデータがありませんでした。"}, Messages(Sub() f.ButtonPrint.PerformClick()).ToArray())
+            Assert.Equal({"印刷するデータがありませんでした。"}, FileFormTests.Answering(DialogResult.OK, Sub() f.ButtonPrint.PerformClick()).ToArray())
         End Using
     End Sub
 
@@ -131,7 +110,7 @@ Public Class MonthlyFormTests
             Assert.Equal({"厚生年金", "193980"}, {CStr(page.Find("**控除項目名", 0, 1).Value), CStr(page.Find("**控除金額", 0, 1).Value)})
         End Using
         ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DELETE FROM 賞与")
-        Assert.Equal({"賞与支払はありませんでした。", "印刷するデータがありませんでした。"}, Messages(Sub()
+        Assert.Equal({"賞与支払はありませんでした。", "印刷するデータがありませんでした。"}, FileFormTests.Answering(DialogResult.OK, Sub()
                                                                                          Using f As New FormSyoyo_KeisanHyou
                                                                                              f.Show()
                                                                                              f.ButtonPrint.PerformClick()
@@ -146,7 +125,7 @@ Public Class MonthlyFormTests
         TestData.OpenSample()
         Using f As New FormKaikei_Shiharai
             f.Show()
-            Assert.Equal({"7月の社会保険料が計算されていません。" & vbNewLine & "月次処理の社会保険で計算してください。"}, Messages(Sub() f.ButtonPrint.PerformClick()).ToArray())
+            Assert.Equal({"7月の社会保険料が計算されていません。" & vbNewLine & "月次処理の社会保険で計算してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() f.ButtonPrint.PerformClick()).ToArray())
         End Using
         For Each v As String In {"101, 202407, 37184, 18592, 18592, 58560, 29280, 29280", "104, 202407, 21956, 10978, 10978, 40260, 20130, 20130"}
             ClassDatabase.DB.Execute("INSERT INTO R_給与月次_社会保険 (職員ID, 処理年月, 健保_全額, 健保_事業主, 健保_個人, 厚年_全額, 厚年_事業主, 厚年_個人) VALUES (" & v & ")")

@@ -61,27 +61,6 @@ Public Class OtherFormTests
         End Using
     End Sub
 
-    ' Answers each message box opened while act runs with OK; returns their texts.
-    Private Shared Function Messages(act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = DialogResult.OK
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
-
     ' Saves to file in the save dialog that run opens (Mono's file dialog, through its own fields).
     Private Shared Sub SaveAs(d As SaveFileDialog, file As String, run As Action)
         Dim t As New Timer With {.Interval = 50}
@@ -109,7 +88,7 @@ Public Class OtherFormTests
     <Fact>
     Public Sub PayImprovementSummaryAndLedgerHoldTheYearsAmounts()
         TestData.OpenSample()
-        Assert.Equal({"給与改善の本俸・給与改善手当の項目が設定されていません。"}, Messages(Sub()
+        Assert.Equal({"給与改善の本俸・給与改善手当の項目が設定されていません。"}, FileFormTests.Answering(DialogResult.OK, Sub()
                                                                                       Using f As New FormOther_KyuyoKaizenSyukei
                                                                                           f.Show()
                                                                                           Assert.Equal(0, f.gridSyukei.Rows.Count)
@@ -129,7 +108,7 @@ Public Class OtherFormTests
             f.Show()
             Assert.Equal({"101,本部,山田 太郎,Ⅱ-4,2240000,140000", "105,本部,田中 恵子,Ⅰ-8,840000,0"}, cells(f.gridDaicho))
             Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
-            Assert.Equal({"ＣＳＶデータを作成しました。"}, Messages(Sub() MenuDialogTests.WhenOpen(Of FormOther_kyuyoKaizenCsv)(Sub(d)
+            Assert.Equal({"ＣＳＶデータを作成しました。"}, FileFormTests.Answering(DialogResult.OK, Sub() MenuDialogTests.WhenOpen(Of FormOther_kyuyoKaizenCsv)(Sub(d)
                                                                                                                               d.CheckBoxSum.Checked = True
                                                                                                                               SaveAs(d.SaveFileDialog1, file, Sub() d.ButtonOk.PerformClick())
                                                                                                                           End Sub, Sub() f.ButtonCsv.PerformClick())).ToArray())
