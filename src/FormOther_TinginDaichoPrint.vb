@@ -211,6 +211,10 @@ Public Class FormOther_TinginDaichoPrint
 
 		' diff picks the year's payroll file: 0 is SyoriYear, 1 the year before, and so on. For
 		' example, SyoriYear 2021 and Year 2019 give DB_KYUYO(2).
+		' Set whichever way the pay days are found. LoadKyuyoItem splits pay items from deduction
+		' items at this count, and TinginDaicho_NextPage picks the 30-item sheet when it is 30.
+		MeisaiCount = ModuleMeisai.GetMeisaiCount(ClassDatabase.DB_KYUYO(diff).KYUYO)
+
 		Dim strSql As New System.Text.StringBuilder
 		strSql.AppendLine("SELECT")
         strSql.AppendLine("  *")
@@ -280,11 +284,6 @@ Public Class FormOther_TinginDaichoPrint
                             If day > 0 Then SyoyoSikyuDate.Add(day)
                         Catch
                         End Try
-
-                        ' MeisaiCount is assigned only on this path. LoadKyuyoItem splits pay
-                        ' items from deduction items at this count, and TinginDaicho_NextPage
-                        ' picks the 30-item sheet when it is 30.
-                        MeisaiCount = ModuleMeisai.GetMeisaiCount(ClassDatabase.DB_KYUYO(diff).KYUYO)
 
                     Else
                         For i = 1 To 12
@@ -1862,33 +1861,31 @@ Public Class FormOther_TinginDaichoPrint
                     RS.MoveNext()
                 End While
 
-                ' Here the attendance totals sit inside the bonus check, so for the last employee
-                ' they print only when that employee had a bonus row.
-                If syoyoPage = True Then
+                ' 勤怠項目
+                If Me.RadioButtonKyuyoKintai.Checked = False Then
 
-                    ' 勤怠項目
-                    If Me.RadioButtonKyuyoKintai.Checked = False Then
+                    Dim DataOn As Boolean = True    ' 全て０の場合 True
 
-                        Dim DataOn As Boolean = True    ' 全て０の場合 True
+                    For i = 0 To DaichoKintaiList.Count - 1
+                        If KintaiSum_1(i) <> 0 Then
+                            DataOn = False
+                            Exit For
+                        End If
+                    Next
 
+                    If DataOn = False Then
                         For i = 0 To DaichoKintaiList.Count - 1
-                            If KintaiSum_1(i) <> 0 Then
-                                DataOn = False
-                                Exit For
+                            kintaiItem = CType(DaichoKintaiList.Item(i), ClassKintai.stKintai)
+                            If kintaiItem.KintaiNo > 0 Then
+                                XlsReport.Cell("**勤怠合計", 0, i).Attr.Format = ClassKintai.SetKetaFormat(kintaiItem.Keta).printFormat
+                                XlsReport.Cell("**勤怠合計", 0, i).Value = KintaiSum_1(i)
                             End If
                         Next
-
-                        If DataOn = False Then
-                            For i = 0 To DaichoKintaiList.Count - 1
-                                kintaiItem = CType(DaichoKintaiList.Item(i), ClassKintai.stKintai)
-                                If kintaiItem.KintaiNo > 0 Then
-                                    XlsReport.Cell("**勤怠合計", 0, i).Attr.Format = ClassKintai.SetKetaFormat(kintaiItem.Keta).printFormat
-                                    XlsReport.Cell("**勤怠合計", 0, i).Value = KintaiSum_1(i)
-                                End If
-                            Next
-                        End If
-
                     End If
+
+                End If
+
+                If syoyoPage = True Then
 
                     For Each stSyoyo In SyoyoSikyuItem
                         If stSyoyo.Name <> "" Then

@@ -112,6 +112,29 @@ Public Class JobTestsB
         Assert.Equal(640000, CInt(pages(1).Find("**賞与支給合計", 0, 0).Value))
     End Sub
 
+    ' With the pay days saved (P_賃金台帳_支払日) the pay items still split at the office's 明細数, and
+    ' the last staff member, 田中 (no bonus), gets her 出勤日数 total like the others.
+    <Fact>
+    Public Sub TinginDaichoWithSavedPayDaysPrintsTheLastStaffsAttendanceTotal()
+        TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO P_賃金台帳_支払日 (処理年, 給与支払日1) VALUES (2024, 120)")
+        ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠16) VALUES (105, 202401, 20), (105, 202402, 19)")
+        Dim pages As List(Of XlsDocumentPage) = Nothing
+        Using f As New FormOther_TinginDaichoPrint
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.RadioButtonTinginDaicho.Checked = True
+                                             f.RadioButtonRenkeiKintai.Checked = True
+                                             f.TextBoxName.Text = "田中"
+                                             pages = Preview(Sub() f.ButtonOk.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        Assert.Equal({"賃金台帳_1(30)", "賃金台帳_2"}, pages.Select(Function(p) p.SheetName).ToArray)
+        Assert.Equal(" 1月20日", pages(0).Find("**支給月日1").Value)
+        Assert.Equal(840000, CInt(pages(0).Find("**給与支給合計", 0, 0).Value))
+        Assert.Equal(39.0, pages(1).Find("**勤怠合計", 0, 2).Value)
+    End Sub
+
     <Fact>
     Public Sub KintaiSyukeiTotalsTheItemOverTheFiscalYear()
         TestData.OpenSample()
