@@ -336,11 +336,8 @@ Public Class FormOther_RoudouTinginDaicho
                                             DaicyoMonth = keisan.AddDays(-1)
                                             ' Steps back one period. DaicyoMonth becomes the day
                                             ' before this row's start, and DaicyoMonthSub goes
-                                            ' back by that month's length. From a start of 03-01,
-                                            ' DaicyoMonth is 02-28 and DaicyoMonthSub is 02-28 −
-                                            ' 28 + 1 = 02-01.
-                                            Dim tlDaysCY As Integer = Date.DaysInMonth(DaicyoMonth.Year, DaicyoMonth.Month)
-                                            DaicyoMonthSub = DaicyoMonth.AddDays(-tlDaysCY).AddDays(1)
+                                            ' back one calendar month, so 03-01 gives 02-01.
+                                            DaicyoMonthSub = DaicyoMonthSub.AddMonths(-1)
 
                                             Line += 1
 
@@ -774,14 +771,10 @@ Public Class FormOther_RoudouTinginDaicho
                                         Dim keisan As Date
                                         Try
 
-                                            ' The CSV path finds the period start by subtracting
-                                            ' the length of DaicyoMonth's month and adding one
-                                            ' day, instead of using AddMonths from the next day.
-                                            ' For a leaving date of 03-31 that gives 03-31 − 31 +
-                                            ' 1 = 03-01, then 02-28 − 28 + 1 = 02-01.
-                                            Dim tlDays As Integer = Date.DaysInMonth(DaicyoMonth.Year, DaicyoMonth.Month)
+                                            ' As in print, the period starts on the day after
+                                            ' leaving, moved back j + 1 months.
                                             '処理すべき年月を求める。
-                                            keisan = DaicyoMonth.AddDays(-tlDays).AddDays(1)
+                                            keisan = TaisyokuMonth.AddDays(1).AddMonths(-j - 1)
 
                                             NextDayKei = DaicyoMonth
                                             ' The row is added even when the entry-date test
@@ -861,8 +854,7 @@ Public Class FormOther_RoudouTinginDaicho
 
                                         '前月の日付けを求める。
                                         DaicyoMonth = keisan.AddDays(-1)
-                                        Dim lastDay As Integer = Date.DaysInMonth(DaicyoMonth.Year, DaicyoMonth.Month)
-                                        DaicyoMonthSub = DaicyoMonth.AddDays(-lastDay).AddDays(1)
+                                        DaicyoMonthSub = DaicyoMonthSub.AddMonths(-1)
 
                                         DtTbl.Rows.Add(DrPs)
 

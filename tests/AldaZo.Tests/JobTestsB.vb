@@ -88,6 +88,35 @@ Public Class JobTestsB
         Assert.Equal(13 * 249000, CInt(p.Find("**賃金合計").Value))
     End Sub
 
+    ' 伊藤 made to leave on 20 September 2023, August's pay made 300,000: the print and its CSV give
+    ' the same periods, one calendar month each back from 21 September, with August's pay a row.
+    <Fact>
+    Public Sub RoudouTinginDaichoStepsBackOneCalendarMonthAtATime()
+        TestData.OpenSample()
+        ClassDatabase.DB_KYUYO(1).SYOKUIN.Execute("UPDATE 基本情報 SET 退職年月日 = '2023-09-20 00:00:00' WHERE 職員ID = 106")
+        ClassDatabase.DB_KYUYO(1).KYUYO.Execute("UPDATE 給与（月次） SET 支給合計 = 300000 WHERE 職員ID = 106 AND 計算月 = 8")
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        Dim p As XlsDocumentPage = Nothing
+        Using f As New FormOther_RoudouTinginDaicho
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.TextBoxYear.Text = "2023"
+                                             f.TextBoxMonth.Text = "9"
+                                             f.ButtonTaisyoku.PerformClick()
+                                             f.gridSyokuin.Rows(0).Cells(0).Value = True
+                                             p = Preview(Sub() f.ButtonPrint.PerformClick()).Single
+                                             OtherFormTests.SaveAs(f.SaveFileDialog1, file, Sub() f.ButtonCsv.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
+        IO.File.Delete(file)
+        Assert.Equal({" 7月21日", " 8月 1日", "300000"}, {p.Find("**一般開始月日", 0, 1).Value, p.Find("**賃金開始月日", 0, 1).Value, CStr(p.Find("**賃金Ａ", 0, 1).Value)})
+        Assert.Equal(300000 + 12 * 249000, CInt(p.Find("**賃金合計").Value))
+        ' The CSV's rows, after its four heading lines, give the print's periods and days.
+        Dim printed = Enumerable.Range(0, 13).Select(Function(y) String.Join(",", {"**一般開始月日", "**一般終了月日", "**賃金支払基礎日数", "**賃金開始月日", "**賃金終了月日", "**基礎日数"}.Select(Function(n) Convert.ToString(p.Find(n, 0, y).Value))))
+        Assert.Equal(printed, lines.Skip(4).Take(13).Select(Function(l) String.Join(",", l.Split(","c).Where(Function(x, i) i <> 2).Take(6))))
+    End Sub
+
     <Fact>
     Public Sub TinginDaichoPrintsTheYearsPayWithTheHireDateFromTheLinkageDatabase()
         TestData.OpenSample()

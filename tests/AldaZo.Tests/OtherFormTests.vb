@@ -62,7 +62,7 @@ Public Class OtherFormTests
     End Sub
 
     ' Saves to file in the save dialog that run opens (Mono's file dialog, through its own fields).
-    Private Shared Sub SaveAs(d As SaveFileDialog, file As String, run As Action)
+    Friend Shared Sub SaveAs(d As SaveFileDialog, file As String, run As Action)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                If Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible) Then
