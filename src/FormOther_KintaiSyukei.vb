@@ -668,9 +668,8 @@ Public Class FormOther_KintaiSyukei
         PrintMonthList.Clear()
         DateProcess = Date.Parse(SyoriNendo.ToString & "/2/1")
 
-        ' The CSV loop adds 15 months, so 2024 gives 202402 through 202504, one more than the
-        ' printed report.
-        For n As Integer = 0 To 14
+        ' The same 14 months as the printed report, so 2024 gives 202402 through 202503.
+        For n As Integer = 0 To 13
             PrintMonthList.Add(DateProcess.Year * 100 + DateProcess.Month)
             DateProcess = DateProcess.AddMonths(1)
         Next

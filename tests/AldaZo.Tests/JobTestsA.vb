@@ -135,7 +135,7 @@ Public Class JobTestsA
     End Sub
 
     ' Saves to file in Mono's save dialog, the form d.
-    Private Shared Sub SaveTo(d As Form, file As String)
+    Friend Shared Sub SaveTo(d As Form, file As String)
         Dim save As Object = d.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
         Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(save)
         CType(field("fileNameComboBox"), ComboBox).Text = file

@@ -167,25 +167,31 @@ Public Class JobTestsB
     <Fact>
     Public Sub KintaiSyukeiTotalsTheItemOverTheFiscalYear()
         TestData.OpenSample()
-        ' 有給休暇 (固定勤怠2) of 山田: January is before the year's list (February 2024 to March 2025).
-        For Each r In {({202401, 3.0}), ({202404, 1.5}), ({202405, 2.0}), ({202501, 1.0})}
+        ' 有給休暇 (固定勤怠2) of 山田: January is before the year's list (February 2024 to March 2025),
+        ' the next April after it, for the print and its CSV alike.
+        For Each r In {({202401, 3.0}), ({202404, 1.5}), ({202405, 2.0}), ({202501, 1.0}), ({202504, 5.0})}
             ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (101, " & r(0) & ", " & r(1) & ")")
         Next
         ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠2) VALUES (102, 202406, 1)")
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
         Dim pages As List(Of XlsDocumentPage) = Nothing
         Using f As New FormOther_KintaiSyukei
             MenuDialogTests.ShowModal(f, Sub()
                                              f.RadioButtonKintai_1.Checked = True
                                              f.ComboBoxKintai_1.SelectedIndex = Item(f.ComboBoxKintai_1, "有給休暇")
                                              pages = Preview(Sub() f.ButtonOk.PerformClick())
+                                             FileFormTests.Answering(DialogResult.OK, Sub() f.Button1.PerformClick(), Sub(d) JobTestsA.SaveTo(d, file))
                                              f.Close()
                                          End Sub)
         End Using
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
+        IO.File.Delete(file)
         ' One page per department: 本部 (山田), then 第一事業所 (佐藤).
         Assert.Equal({"本部", "第一事業所"}, pages.Select(Function(p) CStr(p.Find("**所属名").Value)).ToArray)
         Assert.Equal("山田 太郎", pages(0).Find("**氏名", 0, 0).Value)
         Assert.Equal({1.5, 2.0, 4.5}, {pages(0).Find("**勤怠3", 0, 0).Value, pages(0).Find("**勤怠4", 0, 0).Value, pages(0).Find("**勤怠合計", 0, 0).Value})
         Assert.Equal(1.0, pages(1).Find("**勤怠合計", 0, 0).Value)
+        Assert.Equal("101,本部,事務,山田 太郎,,,1.50,2.00,,,,,,,,1.00,,,4.50", lines(3))
     End Sub
 
 End Class
