@@ -327,6 +327,7 @@ Public Class FormMain
 
         PanelKyuyoMonth.Left = (Me.ClientSize.Width - PanelKyuyoMonth.Width) / 2
         PanelKyuyoMonth.Top = (Me.ClientSize.Height - PanelKyuyoMonth.Height) / 2
+        PanelKyuyoMonth.Visible = True
 
         Dim sKyuyoMonthText As String
         Dim sMsg As String

@@ -39,6 +39,7 @@ Public Class MainFormTests
         Dim folder As String = Nothing
         Dim texts = RunMain(False, Sub(main)
                                        Assert.NotNull(MainMenu(main))
+                                       Assert.True(main.PanelKyuyoMonth.Visible)
                                        month = main.LabelKyuyoMonth.Text
                                    End Sub,
                             Sub(d)
