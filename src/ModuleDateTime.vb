@@ -475,8 +475,9 @@ Module ModuleDateTime
                 wErr = True
                 'return fail
             End Try
-            If wErr = False Then
-                Return WarekiStructureToSeireki(tStr)
+            ' The era form, e.g. "H 18. 3", read as the first of that month; yyyymm comes back.
+            If wErr = True AndAlso WarekiStructureToSeireki(tStr & "/1") > 0 Then
+                Return WarekiStructureToSeireki(tStr & "/1") \ 100
             End If
         End If
     End Function

@@ -233,9 +233,11 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    ' 適用年月, shown in era form, is saved back as the month it shows.
     <Fact>
     Public Sub SyokuinEditSavesTheStaffMembersDetailsOnOk()
         TestData.OpenSample()
+        ClassDatabase.DB.Execute("INSERT INTO R_社会保険_確定 (職員ID, 決定報酬月額（健保）, 適用年月) VALUES (102, 260000, 202404)")
         Dim f As New FormMas_SyokuinEdit With {.SyokuinID = 102}
         Dim result As DialogResult = MenuDialogTests.ShowModal(f, Sub()
                                                                       Assert.Equal("102", f.TextBoxSyokuinID.Text)
@@ -246,6 +248,7 @@ Public Class ScreenTests
         Assert.Equal(DialogResult.OK, result)
         Assert.Equal("夜勤あり", TestData.Scalar("SELECT 備考 FROM M_職員 WHERE 職員ID = 102"))
         Assert.Equal(New Date(2010, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = 102")))
+        Assert.Equal("260000|202404", TestData.Scalar("SELECT 決定報酬月額（健保） || '|' || 適用年月 FROM R_社会保険_確定 WHERE 職員ID = 102"))
     End Sub
 
     ' The staff search answers each staff screen that opened it (WM_COPYDATA, and for 定期昇給 the
