@@ -36,7 +36,8 @@ Module ModuleDateTime
         New stWareki(1, "M", "明", "明治", 18680908), _
         New stWareki(3, "T", "大", "大正", 19120730), _
         New stWareki(5, "S", "昭", "昭和", 19261225), _
-        New stWareki(7, "H", "平", "平成", 19890108) _
+        New stWareki(7, "H", "平", "平成", 19890108), _
+        New stWareki(9, "R", "令", "令和", 20190501) _
     }
 
     ''' <summary>
@@ -59,7 +60,7 @@ Module ModuleDateTime
     ''' <summary>被保険者情報和暦文字→西暦日付へ変換する</summary>
     Public Function SyahoWarekiToSeireki(ByVal wareki_no As String, ByVal wareki_yymmdd As String) As Date
         Dim iyear As Integer = 0
-        ' wareki_no minus 3 is the Gen_Data index, so only "3" to "6" are accepted and other
+        ' wareki_no minus 3 is the Gen_Data index, so only "3" to "7" are accepted and other
         ' numbers throw IndexOutOfRangeException. This number is not Gen_Data.Code.
         iyear = CType(wareki_no, Integer) - 3
         ' Example: wareki_no "6" with "180301" gives 180301 + 1988 * 10000 = 20060301.

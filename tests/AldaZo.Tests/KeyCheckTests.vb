@@ -25,11 +25,10 @@ Public Class KeyCheckTests
 
         ' Dates take digits, "/", "." and the era letters of ModuleDateTime.Gen_Data.
         Using tb As New TextBox With {.MaxLength = 10}
-            For Each c As Char In "2024/4.1Hs"
+            For Each c As Char In "2024/4.1HsR"
                 Assert.NotEqual(0, ClassShare.IsKeyDate(tb, c))
             Next
             Assert.Equal(0, ClassShare.IsKeyDate(tb, "X"c))
-            Assert.Equal(0, ClassShare.IsKeyDate(tb, "R"c))
             tb.Text = "2024/04/01"
             tb.SelectionStart = tb.Text.Length
             Assert.Equal(0, ClassShare.IsKeyDate(tb, "1"c))

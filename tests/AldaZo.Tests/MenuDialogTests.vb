@@ -167,7 +167,7 @@ Public Class MenuDialogTests
                                                                          d.ButtonOk.PerformClick()
                                                                      End Sub, Sub() f.ButtonPrintTuti.PerformClick())
             Dim page As XlsDocumentPage = doc.Pages(0)
-            Assert.Equal("平成36年10月分給与より次の通り『変更』となりましたので通知します。", page.Find("**通知_1_2").Value)
+            Assert.Equal("令和6年10月分給与より次の通り『変更』となりましたので通知します。", page.Find("**通知_1_2").Value)
             Assert.Equal("料率変更".PadRight(24), page.Find("**理由_1").Value)
             Assert.Equal("令和6年10月1日", page.Find("**印刷年月日_1").Value)
         End Using
@@ -183,7 +183,7 @@ Public Class MenuDialogTests
         ClassDatabase.DB.Execute("INSERT INTO R_社会保険_確定 (職員ID, 適用年月, 従前等級（健保）, 従前報酬月額（健保）, 決定等級（健保）, 決定報酬月額（健保）, 決定等級（厚年）, 決定報酬月額（厚年）) VALUES (101, 202409, 22, 300000, 50, 1390000, 32, 650000)")
         Using f As New FormMas_SyokuinHoken
             Dim before As String() = ExportCsv(f)
-            Assert.Contains(before, Function(l) l.StartsWith("101,") AndAlso l.Contains(",12,平成12年4月1日,300,22,,,""1,390"",50,650,32,平成36年9月"))
+            Assert.Contains(before, Function(l) l.StartsWith("101,") AndAlso l.Contains(",12,平成12年4月1日,300,22,,,""1,390"",50,650,32,令和6年9月"))
             ClassDatabase.DB.Execute("DELETE FROM R_社会保険_確定")
             ClassDatabase.DB.Execute("UPDATE M_職員 SET 被保険者整理番号 = NULL, 資格取得年月日 = NULL")
             Using import As New FormMas_SyokuinHokenImport

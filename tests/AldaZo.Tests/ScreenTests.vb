@@ -233,7 +233,7 @@ Public Class ScreenTests
         End Using
     End Sub
 
-    ' 適用年月, shown in era form, is saved back as the month it shows.
+    ' 適用年月, shown in era form (令和6年4月), is saved back as the month it shows.
     <Fact>
     Public Sub SyokuinEditSavesTheStaffMembersDetailsOnOk()
         TestData.OpenSample()
@@ -241,6 +241,7 @@ Public Class ScreenTests
         Dim f As New FormMas_SyokuinEdit With {.SyokuinID = 102}
         Dim result As DialogResult = MenuDialogTests.ShowModal(f, Sub()
                                                                       Assert.Equal("102", f.TextBoxSyokuinID.Text)
+                                                                      Assert.Equal("R  6. 4", f.TextBoxKaiteiMonth.Text)
                                                                       f.TextBoxSaiyouDate.Text = "2010/04/01"
                                                                       f.TextBoxBiko.Text = "夜勤あり"
                                                                       CType(f.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
@@ -328,6 +329,8 @@ Public Class ScreenTests
         Directory.Delete(folder, True)
         Assert.Contains(",ﾔﾏﾀﾞ ﾀﾛｳ,山田　太郎,1,0640000,", csv)
         Assert.Contains(",ﾀｶﾊｼ ﾐｻｷ,,2,0420000,", csv)
+        ' Born in 昭和 (5), paid on 30 June 2024 in 令和 (9).
+        Assert.Contains(",5,450415,9,", csv)
     End Sub
 
     <Fact>
