@@ -338,7 +338,7 @@ Public Class ClassSyakaiHokenCsv
             Dim dtShiharaiBi As Integer = RS("賞与支払日").Value
             ' The value is passed as stored, so 賞与支払日 must already be a yyyyMMdd integer.
             WkDateTime = ModuleDateTime.SeirekiToWarekiStructure(dtShiharaiBi)
-            Buff += WkDateTime.Code.ToString & "," & WkDateTime.yymmdd.ToString & ","
+            Buff += WkDateTime.Code.ToString & "," & String.Format("{0:D6}", WkDateTime.yymmdd) & ","
 
             '⑥　被保険者氏名（フリガナ）
             Buff += RS("ﾌﾘｶﾞﾅ").Value.ToString & ","

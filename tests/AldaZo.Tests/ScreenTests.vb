@@ -330,7 +330,7 @@ Public Class ScreenTests
         Assert.Contains(",ﾔﾏﾀﾞ ﾀﾛｳ,山田　太郎,1,0640000,", csv)
         Assert.Contains(",ﾀｶﾊｼ ﾐｻｷ,,2,0420000,", csv)
         ' Born in 昭和 (5), paid on 30 June 2024 in 令和 (9).
-        Assert.Contains(",5,450415,9,", csv)
+        Assert.Contains(",5,450415,9,060630,", csv)
     End Sub
 
     <Fact>
