@@ -238,15 +238,25 @@ Public Class FormMas_CityPrint
         Dim RS As ADODB.Recordset
         Dim SQL As New System.Text.StringBuilder()
 
+        ' A municipality chosen (not すべて) prints its own labels only.
+        Dim City As Integer = If(TypeOf Me.ComboBoxCity.SelectedItem Is ComboItem, CType(Me.ComboBoxCity.SelectedItem, ComboItem).Data, -1)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = ClassDatabase.DB
         SQL.AppendLine("SELECT")
         SQL.AppendLine("  *")
         SQL.AppendLine("FROM")
         SQL.AppendLine("  M_住民税納付先")
+        If City <> -1 Then
+            SQL.AppendLine("WHERE")
+            SQL.AppendLine("  自治体コード = @自治体コード")
+            cmd.Parameters.Append(cmd.CreateParameter("@自治体コード", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , City))
+        End If
         SQL.AppendLine("ORDER BY")
         SQL.AppendLine("  自治体コード")
+        cmd.CommandText = SQL.ToString()
 
         RS = New ADODB.Recordset
-        RS.Open(SQL.ToString(), ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        RS.Open(cmd, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
         Try
 

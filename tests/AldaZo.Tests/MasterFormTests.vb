@@ -55,11 +55,13 @@ Public Class MasterFormTests
     End Sub
 
     ' 住民税納付先: 追加 picks 新宿区 from M_市区町村; an empty name is refused; the saved and edited
-    ' payee is found by 住民税納付先検索 and printed in the list; 削除 removes it.
+    ' payee is found by 住民税納付先検索 and printed in the list, and alone on labels when chosen
+    ' beside 渋谷区; 削除 removes it.
     <Fact>
     Public Sub PayeesAreAddedEditedPrintedAndDeleted()
         TestData.OpenSample()
-        Dim page As XlsDocumentPage = Nothing
+        Dim page As XlsDocumentPage = Nothing, tack As XlsDocumentPage = Nothing
+        ClassDatabase.DB.Execute("INSERT INTO M_住民税納付先 (自治体コード, 市区町村名) VALUES (131130, '渋谷区')")
         Dim f As New FormMas_City
         MenuDialogTests.ShowModal(f, Sub()
             MenuDialogTests.WhenOpen(Of FormMas_CitySearch)(Sub(s)
@@ -82,6 +84,13 @@ Public Class MasterFormTests
                                                                                                                   page = v.ViewerControl1.Document.Pages(0)
                                                                                                                   v.Close()
                                                                                                               End Sub, Sub() Click(p, "ButtonPrint"))
+                                                                ' Labels of the payee chosen only.
+                                                                p.RadioButtonTack.Checked = True
+                                                                p.ComboBoxCity.SelectedIndex = 1
+                                                                MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(v)
+                                                                                                                  tack = v.ViewerControl1.Document.Pages.Single()
+                                                                                                                  v.Close()
+                                                                                                              End Sub, Sub() Click(p, "ButtonPrint"))
                                                                 p.Close()
                                                             End Sub, Sub() Click(f, "ButtonPrint"))
             Using s2 As New FormMas_CitySearch2("ｼﾝ")
@@ -96,7 +105,8 @@ Public Class MasterFormTests
         Assert.Equal("131041", page.Find("**自治体コード", 0, 0).Value)
         Assert.Equal("税務課", page.Find("**担当係名", 0, 0).Value)
         Assert.Equal("(T) 03-1111-2222" & vbCrLf, page.Find("**電話FAX", 0, 0).Value)
-        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_住民税納付先")))
+        Assert.Equal({"新宿区", Nothing}, {tack.Find("**市区町村名", 0, 0).Value, tack.Find("**市区町村名", 4, 0)})
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_住民税納付先 WHERE 自治体コード = 131041")))
     End Sub
 
     ' 勤怠項目情報: a renamed 勤怠① item, a new 勤怠② item and a new 任意勤怠 with one column are
