@@ -1279,11 +1279,8 @@ Public Class FormSyoyo_Hijoukin
         Try
             Dim Nendo As Integer = CInt(TextBoxYear.Text)
             Nendo += 1
+            ' Only the text changes; SyoriYear is applied by ButtonMonthChange.
             TextBoxYear.Text = Nendo.ToString.PadLeft(4)
-            ' SyoriYear changes at once here. The list and the rate are reloaded only by
-            ' ButtonMonthChange, the combo boxes, the search or ButtonReCalc. Saves and prints
-            ' made before that already use the new year.
-            SyoriYear = Nendo
         Catch ex As Exception
             MessageBox.Show(Me, "処理年を変更できませんでした。", Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1294,7 +1291,6 @@ Public Class FormSyoyo_Hijoukin
             Dim Nendo As Integer = CInt(TextBoxYear.Text)
             Nendo -= 1
             TextBoxYear.Text = Nendo.ToString.PadLeft(4)
-            SyoriYear = Nendo
         Catch ex As Exception
             MessageBox.Show(Me, "処理年月を変更できませんでした。", Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -19,8 +19,8 @@ Public Class FormSyoyo_Joukin
     ''' </summary>
     Private SikyuType As stSikyuType        '支給タイプ
     ''' <summary>
-    ''' This year is used by every query and save. The year buttons and TextBoxYear_Leave change it
-    ''' directly, while the grid reloads only through ButtonMonthChange.
+    ''' This year is used by every query and save. Only ButtonMonthChange changes it, and reloads
+    ''' the grid; the year buttons and TextBoxYear_Leave change the text only.
     ''' </summary>
     Private SyoriYear As Integer            ' 処理年月
 #End Region
@@ -1217,14 +1217,12 @@ Public Class FormSyoyo_Joukin
     ''' <remarks></remarks>
     Private Sub ButtonNextYear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonNextYear.Click
         Try
-            ' This local hides the SyoriYear field, which is set on the last line of the Try. CInt
-            ' throws on an empty or unparsable box; the message is shown and the field stays
-            ' unchanged.
+            ' This local hides the SyoriYear field, which only ButtonMonthChange sets. CInt throws
+            ' on an empty or unparsable box; the message is shown and the text stays unchanged.
             Dim SyoriYear As Integer = CInt(TextBoxYear.Text)
             SyoriYear = SyoriYear + 1
             ' PadLeft(4) only adds leading spaces to years below 1000.
             TextBoxYear.Text = SyoriYear.ToString.PadLeft(4)
-            Me.SyoriYear = SyoriYear
         Catch ex As Exception
             MessageBox.Show(Me, "処理年を変更できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1245,7 +1243,6 @@ Public Class FormSyoyo_Joukin
             Dim SyoriYear As Integer = CInt(TextBoxYear.Text)
             SyoriYear = SyoriYear - 1
             TextBoxYear.Text = SyoriYear.ToString.PadLeft(4)
-            Me.SyoriYear = SyoriYear
         Catch ex As Exception
             MessageBox.Show(Me, "処理年を変更できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1561,9 +1558,8 @@ Public Class FormSyoyo_Joukin
     Private Sub TextBoxYear_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxYear.Leave
         Try
             Dim SyoriYear As Integer = CInt(TextBoxYear.Text)
-            ' Tidies the text and applies the year to the field; the grid is not reloaded.
+            ' Tidies the text only; the year is applied by ButtonMonthChange.
             TextBoxYear.Text = SyoriYear.ToString.PadLeft(4)
-            Me.SyoriYear = SyoriYear
         Catch ex As Exception
             MessageBox.Show(Me, "処理年を変更できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -67,6 +67,10 @@ Public Class DataLayerTests
             Dim listed As List(Of Integer) = form.gridSyouyo.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells(0).Value)).ToList()
             Assert.Contains(101, listed)
             Assert.DoesNotContain(106, listed)
+            ' 翌年 steps the year box only: until 年変更 an edit still goes to this year's row.
+            form.ButtonNextYear.PerformClick()
+            form.gridSyouyo.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells(0).Value) = 103).Cells(5).Value = 3
+            Assert.Equal(3, CInt(TestData.Scalar("SELECT " & form.gridSyouyo.Columns(5).Name & " FROM R_賞与常勤 WHERE 職員ID = 103 AND 処理年月 = 202412")))
         End Using
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 106 AND 処理年月 = 202412")))
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))

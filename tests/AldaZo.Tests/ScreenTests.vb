@@ -118,7 +118,9 @@ Public Class ScreenTests
                                                    End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
             Assert.Equal(6, history.Length)
             Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
-            ' 一括計算 for all staff: the hourly rate times the hours.
+            ' 一括計算 for all staff: the hourly rate times the hours, into this year's rows while
+            ' 翌年 has only stepped the year box.
+            f.ButtonNextYear.PerformClick()
             f.TextBoxTanka.Text = "1,000"
             Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
                                                           d.RadioButtonAllPerson.Checked = True
