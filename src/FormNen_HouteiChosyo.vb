@@ -469,7 +469,7 @@ Public Class FormNen_HouteiChosyo
 
     ''' <summary>
     ''' Adds the salary and bonus totals for one month. On the month 12 pass it also fills the
-    ''' year-end threshold groups.
+    ''' year-end threshold groups and counts NenchoNinzu.
     ''' </summary>
     Private Sub SetGensenChousyuMonth(ByVal DbSelect As Integer, ByVal Month As Integer, ByVal SyoriYear As Integer)
 
@@ -627,6 +627,17 @@ Public Class FormNen_HouteiChosyo
                         Taisyoku250Up.SiharaiKingaku = Taisyoku250Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
                         Taisyoku250Up.ChosyuZeigaku = Taisyoku250Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
 
+                    End If
+
+                    '' 年末調整の人数：源泉徴収のない者、処理年の退職者、甲欄（年末調整をした）、それ以外（しない）
+                    If CLng(rs2.Fields("源泉所得税計").Value) = 0 Then
+                        NenchoNinzu.ZeigakuNasiNinzu = NenchoNinzu.ZeigakuNasiNinzu + 1
+                    ElseIf IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
+                        NenchoNinzu.TaisyokuNinzu = NenchoNinzu.TaisyokuNinzu + 1
+                    ElseIf CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan Then
+                        NenchoNinzu.ChouseiNinzu = NenchoNinzu.ChouseiNinzu + 1
+                    Else
+                        NenchoNinzu.ChouserNasiNinzu = NenchoNinzu.ChouserNasiNinzu + 1
                     End If
 
                 End If

@@ -32,9 +32,13 @@ Public Class ReportTests
 
     ' 法定調書合計表 for 2023 (the first year with a December): one row a month (5 paid in January,
     ' amount = taxable + social insurance), each bonus row after its month, then the subtotal.
+    ' Section 2 counts the 年調 rows: 103 without tax, 101 and 102 adjusted (甲欄), 105 not (乙欄),
+    ' 106 left in 2023.
     <Fact>
     Public Sub WithholdingTotalsReportSumsEachMonthAndBonus()
         TestData.OpenSample()
+        ClassDatabase.DB_KYUYO(1).KYUYO.Execute("UPDATE 年調 SET 源泉所得税計 = 0 WHERE 職員ID = 103")
+        ClassDatabase.DB_KYUYO(1).SYOKUIN.Execute("UPDATE 計算区分 SET 税金欄 = 2 WHERE 職員ID = 105")
         Using form As New FormNen_HouteiChosyo
             form.Show()
             Assert.Equal("2023年", form.ComboBoxYear.Text)
@@ -53,6 +57,7 @@ Public Class ReportTests
             Assert.Equal(2147040L, page.Find("**支払金額", 0, 6).Value)
             Assert.Equal(86400L, page.Find("**源泉徴収額", 0, 6).Value)
             Assert.Equal("小計", page.Find("**支給月", 0, 14).Value)
+            Assert.Equal({"1人", "2人", "1人", "1人", "5人"}, {"**源無年調人数", "**年調人数", "**年調なし人数", "**退職者", "**合計"}.Select(Function(n) page.Find(n).Value).ToArray())
             preview.Dispose()
         End Using
     End Sub
