@@ -208,15 +208,15 @@ Public Class ClassSyakaiHokenCsv
             ksKINGAKUKIN_1 = ksKINGAKUKIN_1 + CType(RS("変更届額_1").Value, Integer)
             ksKINGAKUKIN_2 = ksKINGAKUKIN_2 + CType(RS("変更届額_2").Value, Integer)
             ksKINGAKUKIN_3 = ksKINGAKUKIN_3 + CType(RS("変更届額_3").Value, Integer)
-            ' 現物
+            ' 現物 (NULL where none was entered, read as 0 as the screens read it)
 
-            Buff += String.Format("{0:D7}", CType(RS("変更届現物_1").Value, Integer)) & ","
-            Buff += String.Format("{0:D7}", CType(RS("変更届現物_2").Value, Integer)) & ","
-            Buff += String.Format("{0:D7}", CType(RS("変更届現物_3").Value, Integer)) & ","
+            Buff += String.Format("{0:D7}", If(IsDBNull(RS("変更届現物_1").Value), 0, CInt(RS("変更届現物_1").Value))) & ","
+            Buff += String.Format("{0:D7}", If(IsDBNull(RS("変更届現物_2").Value), 0, CInt(RS("変更届現物_2").Value))) & ","
+            Buff += String.Format("{0:D7}", If(IsDBNull(RS("変更届現物_3").Value), 0, CInt(RS("変更届現物_3").Value))) & ","
 
-            ksKINGAKUKIN_1 = ksKINGAKUKIN_1 + CType(RS("変更届現物_1").Value, Integer)
-            ksKINGAKUKIN_2 = ksKINGAKUKIN_2 + CType(RS("変更届現物_2").Value, Integer)
-            ksKINGAKUKIN_3 = ksKINGAKUKIN_3 + CType(RS("変更届現物_3").Value, Integer)
+            ksKINGAKUKIN_1 = ksKINGAKUKIN_1 + If(IsDBNull(RS("変更届現物_1").Value), 0, CInt(RS("変更届現物_1").Value))
+            ksKINGAKUKIN_2 = ksKINGAKUKIN_2 + If(IsDBNull(RS("変更届現物_2").Value), 0, CInt(RS("変更届現物_2").Value))
+            ksKINGAKUKIN_3 = ksKINGAKUKIN_3 + If(IsDBNull(RS("変更届現物_3").Value), 0, CInt(RS("変更届現物_3").Value))
 
             Buff += String.Format("{0:D7}", ksKINGAKUKIN_1) & ","
             Buff += String.Format("{0:D7}", ksKINGAKUKIN_2) & ","

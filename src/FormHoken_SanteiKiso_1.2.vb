@@ -239,8 +239,6 @@ Partial Public Class FormHoken_SanteiKiso_1
             LabelSanteiStart.Text = ModuleDateTime.Gengo(DateTime.Parse(CInt(SanteiMonth / 100).ToString() & "/" & (SanteiMonth Mod 100).ToString() & "/1")) & (SanteiMonth Mod 100).ToString().PadLeft(2) & "月"
             ButtonPrint.Enabled = True
             ButtonCsv.Enabled = True
-            SanteiCount = GetTaisyouNinzu()
-            LabelSanteiCount.Text = "合計 " & SanteiCount.ToString() & "名"
 
             Dim syozokuItem As ModuleComboListBox.ComboItem
             syozokuItem = ComboBoxSyozoku.Items(ComboBoxSyozoku.SelectedIndex)

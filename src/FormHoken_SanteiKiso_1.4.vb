@@ -50,6 +50,9 @@ Partial Public Class FormHoken_SanteiKiso_1
         End If
 
         SetSanteiKiso()     '算定基礎作成
+        ' Counted once the rows are made, on first open and after a recount alike.
+        SanteiCount = GetTaisyouNinzu()
+        LabelSanteiCount.Text = "合計 " & SanteiCount.ToString() & "名"
 
         Try
             gridSantei.Rows.Clear()

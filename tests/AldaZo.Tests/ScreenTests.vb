@@ -338,6 +338,19 @@ Public Class ScreenTests
             Assert.Equal(5, f.gridSantei.Rows.Count)
             Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(2).Value) = 101)
             Assert.Equal({1056000, 352000, 360, 25, 22, 202409}, {18, 19, 28, 30, 33, 34}.Select(Function(i) CInt(r.Cells(i).Value)).ToArray)
+            ' 合計 counts the rows made on opening; the e-filing file is made from them as computed
+            ' (no 現物 entered).
+            Assert.Equal("合計 5名", f.LabelSanteiCount.Text)
+            Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+            Directory.CreateDirectory(folder)
+            Assert.Contains("5件作成しました。", FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
+                                                                       Sub(d)
+                                                                           Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
+                                                                           c.ComboBoxType.SelectedIndex = 0
+                                                                           c.TextBoxFolder.Text = folder
+                                                                           c.ButtonOk.PerformClick()
+                                                                       End Sub))
+            Directory.Delete(folder, True)
         End Using
     End Sub
 
