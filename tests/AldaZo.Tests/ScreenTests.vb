@@ -377,6 +377,9 @@ Public Class ScreenTests
                                          f.TextBoxBiko.Text = New String("あ"c, 200)
                                          f.TextBoxBiko.Modified = True
                                          GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TextBoxBiko, New Object() {EventArgs.Empty})
+                                         ' 削除 on the blank row offered at the top (no 年月日 yet) removes it.
+                                         Assert.Equal({"を削除してもよろしいですか？"}, FileFormTests.Answering(DialogResult.Yes, Sub() Raise(f.gridComment, "OnCellContentClick", New DataGridViewCellEventArgs(5, 0))))
+                                         Assert.Equal(0, f.gridComment.Rows.Count)
                                          f.Close()
                                      End Sub)
         Assert.Equal(New String("あ"c, 127), TestData.Scalar("SELECT 備考 FROM R_契約勤務形態 WHERE 職員ID = 105 AND 処理年度 = 2024"))
