@@ -900,11 +900,12 @@ Public Class FormOther_YukyuFuyo
 
         Dim SyokuinID As Integer
 
-        ' Validation is skipped when the close button or any control other than the grid has
-        ' focus, so an invalid value does not block leaving.
+        ' Validation is skipped when the close button or any control other than the grid (or its
+        ' editing box, active while a cell is edited) has focus, so an invalid value does not
+        ' block leaving.
         If Me.ActiveControl Is ButtonClose Then Return
 
-        If Me.ActiveControl IsNot gridYukyu Then
+        If Me.ActiveControl IsNot gridYukyu AndAlso Me.ActiveControl IsNot gridYukyu.EditingControl Then
             Return
         End If
 

@@ -193,19 +193,26 @@ Public Class JobTestsA
     End Sub
 
     ' J41 有給付与 (2024年度): 付与日数 10 and 繰越日数 3.5 typed for 山田 are saved with 合計 13.5;
+    ' a grant date typed for 佐藤 that is no date, or outside the year, is refused with its message;
     ' 有給付与日設定 gives 2024/04/01 to those granted days without a date; the list prints them, and
     ' its CSV.
     <Fact>
     Public Sub PaidLeaveGrantsAreSavedAndPrinted()
         Dim doc As XlsDocument = Nothing
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
-        RunMain(Sub(main)
+        Dim texts = RunMain(Sub(main)
                     main.有休付与サブToolStripMenuItem.PerformClick()
                     Dim f = Child(Of FormOther_YukyuFuyo)(main)
                     Dim rows = f.gridYukyu.Rows.Cast(Of DataGridViewRow).ToList()
                     Assert.Equal({105, 101, 102, 104, 103}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
                     Type(f.gridYukyu, rows(1).Cells(11), "10", rows(1).Cells(9))
                     Type(f.gridYukyu, rows(1).Cells(9), "3.5", rows(2).Cells(11))
+                    ' A grant date typed that is no date, or outside the year, is refused.
+                    For Each d In {"20241345", "20250401"}
+                        Type(f.gridYukyu, rows(2).Cells(10), d, rows(2).Cells(11))
+                        f.gridYukyu.CancelEdit()
+                        f.gridYukyu.EndEdit()
+                    Next
                     Assert.Equal(13.5, CDbl(rows(1).Cells(12).Value))
                     f.ButtonSyutokubi.PerformClick()
                     doc = Preview(Sub() f.ButtonPrint.PerformClick())
@@ -220,6 +227,7 @@ Public Class JobTestsA
                         fd.ButtonSet.PerformClick()
                     End If
                 End Sub)
+        Assert.Equal({"付与年月日の入力を確認してください。", "付与年月日は2024年度の範囲外です。"}, texts.Where(Function(t) t.StartsWith("付与年月日")).ToArray())
         Assert.Equal("10|3.5|13.5|20240401", TestData.Scalar("SELECT 付与日数 || '|' || 繰越日数 || '|' || 合計日数 || '|' || 付与年月日 FROM R_有給管理 WHERE 職員ID = 101 AND 処理年度 = 2024"))
         Dim page As XlsDocumentPage = doc.Pages.Single()
         Assert.Equal({"本部", "山田 太郎", "3.5", "10", "13.5"}, {"**所属名", "**氏名", "**繰越日数", "**付与日数", "**総日数"}.Select(Function(n) Convert.ToString(page.Find(n).Value)).ToArray())
