@@ -704,12 +704,11 @@ Public Class ClassKintai
 
         ' Puts 出勤日数 at 1-based position JoukinSyukkinPos by padding with empty items (KintaiNo 0,
         ' KintaiName Nothing). For example, with 15 entries and position 20, four blanks go at
-        ' indexes 15 to 18 and 出勤日数 goes at index 19. If the list already holds more than the
-        ' position, the loop never runs and 出勤日数 is not added. If it holds exactly that many, 出勤日数
-        ' is added one place later.
+        ' indexes 15 to 18 and 出勤日数 goes at index 19. If the list already reaches the position,
+        ' 出勤日数 is inserted there and the items from it move one place on.
         If JoukinSyukkinPos > 0 Then
             '出勤日数項目位置が指定されていたら上記で追加された後
-            For i As Integer = JoukinKintaiList.Count To JoukinSyukkinPos '指定位置まで0で追加する
+            For i As Integer = Math.Min(JoukinKintaiList.Count, JoukinSyukkinPos - 1) To JoukinSyukkinPos '指定位置まで0で追加する
                 Dim EmptyItem As stKintai = Nothing
                 If i < (JoukinSyukkinPos - 1) Then
                     '項目位置-1まで0で追加
@@ -717,7 +716,7 @@ Public Class ClassKintai
                 Else
                     '項目位置まできたら
                     EmptyItem = syukkinitem_joukin
-                    JoukinKintaiList.Add(syukkinitem_joukin)
+                    JoukinKintaiList.Insert(JoukinSyukkinPos - 1, syukkinitem_joukin)
                     Exit For
                 End If
             Next

@@ -26,7 +26,7 @@ Public Class OtherFormTests
 
     ' 山田 (101) has 3.5 days carried over and 10 granted for 2024 (13.5); he takes 1 day in 2024/04
     ' and 1.5 in 2024/06, so 11 remain: in the list, in 有給管理表 and, month by month,
-    ' in the ledger printed from 勤怠編集, with his reasons.
+    ' in the ledger printed from 勤怠編集 (出勤日数 its 12th item), with his reasons.
     <Fact>
     Public Sub PaidLeaveRemainingDaysAreShownAndPrinted()
         TestData.OpenSample()
@@ -57,6 +57,7 @@ Public Class OtherFormTests
             Assert.Equal({12.5, 12.5, 11.0, 11.0}, Enumerable.Range(0, 4).Select(Function(m) CDbl(page.Find("**有給残", 0, m).Value)).ToArray())
             Assert.Equal(11.0, page.Find("**有給残", 0, 11).Value)
             Assert.Equal(1.5, page.Find("**勤怠", 1, 2).Value)
+            Assert.Equal("出勤日数", page.Find("**勤怠項目名", 11, 0).Value)
             Assert.Equal("通院", page.Find("**有給コメント").Value)
         End Using
     End Sub
