@@ -118,7 +118,9 @@ Public Class ScreenTests
                                                    End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
             Assert.Equal(6, history.Length)
             Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
-            ' 一括計算 for all staff: the hourly rate times the hours.
+            ' 一括計算 for all staff: the hourly rate times the hours, into this year's rows while
+            ' 翌年 has only stepped the year box.
+            f.ButtonNextYear.PerformClick()
             f.TextBoxTanka.Text = "1,000"
             Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
                                                           d.RadioButtonAllPerson.Checked = True
@@ -342,6 +344,19 @@ Public Class ScreenTests
             Assert.Equal(5, f.gridSantei.Rows.Count)
             Dim r As DataGridViewRow = f.gridSantei.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(2).Value) = 101)
             Assert.Equal({1056000, 352000, 360, 25, 22, 202409}, {18, 19, 28, 30, 33, 34}.Select(Function(i) CInt(r.Cells(i).Value)).ToArray)
+            ' 合計 counts the rows made on opening; the e-filing file is made from them as computed
+            ' (no 現物 entered).
+            Assert.Equal("合計 5名", f.LabelSanteiCount.Text)
+            Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+            Directory.CreateDirectory(folder)
+            Assert.Contains("5件作成しました。", FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
+                                                                       Sub(d)
+                                                                           Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
+                                                                           c.ComboBoxType.SelectedIndex = 0
+                                                                           c.TextBoxFolder.Text = folder
+                                                                           c.ButtonOk.PerformClick()
+                                                                       End Sub))
+            Directory.Delete(folder, True)
         End Using
     End Sub
 
@@ -368,6 +383,9 @@ Public Class ScreenTests
                                          f.TextBoxBiko.Text = New String("あ"c, 200)
                                          f.TextBoxBiko.Modified = True
                                          GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TextBoxBiko, New Object() {EventArgs.Empty})
+                                         ' 削除 on the blank row offered at the top (no 年月日 yet) removes it.
+                                         Assert.Equal({"を削除してもよろしいですか？"}, FileFormTests.Answering(DialogResult.Yes, Sub() Raise(f.gridComment, "OnCellContentClick", New DataGridViewCellEventArgs(5, 0))))
+                                         Assert.Equal(0, f.gridComment.Rows.Count)
                                          f.Close()
                                      End Sub)
         Assert.Equal(New String("あ"c, 127), TestData.Scalar("SELECT 備考 FROM R_契約勤務形態 WHERE 職員ID = 105 AND 処理年度 = 2024"))
