@@ -74,8 +74,12 @@ Public Class ClassDatabase
     '-------------------------------------------------------------------------------
     Public Shared Function Connection(ByVal FileName As String) As Boolean
         Try
-            CloseConnection(DB)
             If System.IO.File.Exists(FileName) = False Then Return False
+            ' The file is tried on a connection of its own first, so one that is refused leaves DB as it was.
+            Dim cn As New ADODB.Connection
+            cn.Open(ConnectionString(FileName))
+            cn.Close()
+            CloseConnection(DB)
             DB.Open(ConnectionString(FileName))
             Return True
         Catch ex As Exception

@@ -39,7 +39,13 @@ Public Class FormFile_Backup
             Return
         End If
 
-        System.IO.File.Copy(ClassDatabase.DB.Properties.Item(7).Value.ToString(), sBackupFile, True)
+        Try
+            System.IO.File.Copy(ClassDatabase.DB.Properties.Item(7).Value.ToString(), sBackupFile, True)
+        Catch ex As System.IO.DirectoryNotFoundException
+            MessageBox.Show(Me, "バックアップ先のフォルダが見つかりませんでした。", Me.Text, _
+                            MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End Try
 
         Dim sBackupDate As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
         Call ModuleIniFile.PutiniFile(ModuleIniFile.SEC_BACKUP, ModuleIniFile.KEY_BACKUP_FILE, sBackupFile)
@@ -74,15 +80,17 @@ Public Class FormFile_Backup
                            "現在のデータは失われます。よろしいですか？", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) _
                          <> Windows.Forms.DialogResult.Yes Then Return
 
-        ' The file is replaced while closed, then connected again as at start.
+        ' The backup is connected first, so one that is refused leaves the file in use as it was;
+        ' the file is then replaced while closed and connected again as at start.
         Dim KyuyoDataName As String = ClassDatabase.DB.Properties.Item(7).Value.ToString()
-        ClassDatabase.DB.Close()
-        System.IO.File.Copy(sBackupFile, KyuyoDataName, True)
-        If ClassDatabase.Connection(KyuyoDataName) = False Then
+        If ClassDatabase.Connection(sBackupFile) = False Then
             MessageBox.Show(Me, "給与連携データに接続できませんでした。", Me.Text, _
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
+        ClassDatabase.DB.Close()
+        System.IO.File.Copy(sBackupFile, KyuyoDataName, True)
+        ClassDatabase.Connection(KyuyoDataName)
         Call ModuleDatabaseVersionUp.CoopVersionUp(ClassDatabase.DB)
         If FormFile_KyuyoData.KyuyoDataConnection(ModuleIniFile.GetiniFile(ModuleIniFile.SEC_DATA, ModuleIniFile.KEY_KYUYO_DATA, "")) Then
             ClassKyuyoDbUpdate.StructUpdate()

@@ -103,6 +103,11 @@ Public Class FileFormTests
 
         Using f As New FormFile_CoopData
             f.Show()
+            ' A file that is not a database is refused; the one in use stays connected, links and all.
+            f.TextBoxCoopData.Text = Path.Combine(second, "2024", ClassDatabase.KYUYO & ".txt")
+            File.WriteAllText(f.TextBoxCoopData.Text, "not a database")
+            Assert.Equal({"給与連携データに接続できませんでした。"}, Answering(DialogResult.OK, Sub() f.ButtonOK.PerformClick()).ToArray())
+            Assert.Equal(6, CInt(TestData.Scalar("SELECT COUNT(*) FROM LINK_職員マスター")))
             f.TextBoxCoopData.Text = secondFile
             Assert.Empty(Answering(DialogResult.OK, Sub() f.ButtonOK.PerformClick()))
         End Using
@@ -126,6 +131,8 @@ Public Class FileFormTests
 
         Using f As New FormFile_Backup
             f.Show()
+            f.TextBoxBackupFile.Text = Path.Combine(folder, "none", "backup.MDB")
+            Assert.Equal({"バックアップ先のフォルダが見つかりませんでした。"}, Answering(DialogResult.OK, Sub() f.ButtonBackup.PerformClick()).ToArray())
             f.TextBoxBackupFile.Text = backupFile
             Assert.Equal({"バックアップが完了しました。"}, Answering(DialogResult.OK, Sub() f.ButtonBackup.PerformClick()).ToArray())
             Assert.Equal(f.LabelBackupDate.Text, Ini("BACKUP", "DATETIME"))
@@ -145,8 +152,19 @@ Public Class FileFormTests
         End Using
         Assert.Equal("経理", TestData.Scalar("SELECT 部署名 FROM M_部署").ToString())
 
+        ' A backup file that is not a database is refused; the data in use stays.
         Using f As New FormFile_Backup
             f.Show()
+            f.TextBoxBackupFile.Text = Path.Combine(folder, "2024", ClassDatabase.KYUYO & ".txt")
+            File.WriteAllText(f.TextBoxBackupFile.Text, "not a database")
+            Assert.Equal("給与連携データに接続できませんでした。", Answering(DialogResult.Yes, Sub() f.ButtonRestore.PerformClick()).Last())
+        End Using
+        Assert.Equal("経理", TestData.Scalar("SELECT 部署名 FROM M_部署").ToString())
+        Assert.Equal(6, CInt(TestData.Scalar("SELECT COUNT(*) FROM LINK_職員マスター")))
+
+        Using f As New FormFile_Backup
+            f.Show()
+            f.TextBoxBackupFile.Text = backupFile
             Dim texts = Answering(DialogResult.Yes, Sub() f.ButtonRestore.PerformClick())
             Assert.Equal("復元が完了しました。", texts.Last())
         End Using
