@@ -414,12 +414,15 @@ Partial Public Class FormMas_Jigyosyo
                    TextBoxN_SeiriKigou_2.Text.Trim = "" And _
                    TextBoxN_JigyosyoNo.Text.Trim = "" Then
                     '厚生年金タブの入力が空だったら健康保険の内容を複写
+                    ' The copy is no change by the user: the tab's modified flag stays as it was.
+                    Dim Modified As Boolean = KouseiIsModified
                     TextBoxN_SeiriKigou_1.Text = TextBoxK_SeiriKigou_1.Text
                     ' The copy overwrites the pension fields on this tab switch only. Later edits
                     ' on the health insurance tab are not carried over.
                     TextBoxN_SeiriKigou_2.Text = TextBoxK_SeiriKigou_2.Text
                     TextBoxN_SeiriKigou_3.Text = TextBoxK_SeiriKigou_3.Text
                     TextBoxN_JigyosyoNo.Text = TextBoxK_JigyosyoNo.Text
+                    KouseiIsModified = Modified
                 End If
                 If gridKouseiNenkin.Rows.Count = 0 Then
                     '履歴が存在しない場合、仮の履歴項目を挿入

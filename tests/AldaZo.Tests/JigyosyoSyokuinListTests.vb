@@ -48,7 +48,6 @@ Public Class JigyosyoSyokuinListTests
                 f.TextBoxK_SeiriKigou_1.Text = "12"
                 f.TextBoxK_SeiriKigou_2.Text = "ｱｲｳ"
                 f.TextBoxK_JigyosyoNo.Text = "345"
-                f.TextBoxKY_JigyosyoNo_1.Text = "1301"
                 ' The empty history starts a new entry.
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "3"
@@ -67,6 +66,11 @@ Public Class JigyosyoSyokuinListTests
                 Click(f, "ButtonKenkoDel")
                 Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険 WHERE 開始年月 = 202503")))
                 Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
+
+                ' The first switch to 厚生年金 copies the codes into its empty boxes: no change by the user.
+                Assert.Empty(FileFormTests.Answering(DialogResult.No, Sub() f.TabControl1.SelectedIndex = 1))
+                Assert.Equal("ｱｲｳ", f.TextBoxN_SeiriKigou_2.Text)
+                f.TextBoxKY_JigyosyoNo_1.Text = "1301"
 
                 Click(f, "buttonOk")
             End Sub)
