@@ -51,6 +51,13 @@ Public Class KintaiFormTests
             Assert.Equal({0.75, 20.0, 3.0}, {row.Cells("固定勤怠2").Value, row.Cells("固定勤怠16").Value, row.Cells("変動勤怠1").Value})
             Assert.False(f.gridKintai.Columns("固定勤怠1").Visible)
             Assert.True(f.gridKintai.Columns("変動勤怠1").Visible)
+            ' A non-number typed over a number and entered is refused with the screen's message.
+            f.gridKintai.CurrentCell = row.Cells("固定勤怠2")
+            f.gridKintai.EditingControl.Text = "abc"
+            Dim enter As New KeyEventArgs(Keys.Enter)
+            Assert.Equal({"数値を入力してください。"}, FileFormTests.Answering(DialogResult.OK, Sub() GetType(DataGridView).GetMethod("ProcessDataGridViewKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.gridKintai, {enter})))
+            Assert.Equal(0.75, row.Cells("固定勤怠2").Value)
+            Assert.False(row.Cells("固定勤怠2").IsInEditMode)
         End Using
         Dim where As String = " WHERE 処理年月 = " & KintaiMonth() & " AND 職員ID = "
         Assert.Equal(1.5, CDbl(TestData.Scalar("SELECT 固定勤怠2 FROM R_勤怠①" & where & ids(0))))

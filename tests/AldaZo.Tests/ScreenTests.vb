@@ -19,12 +19,13 @@ Public Class ScreenTests
         TestData.OpenSample()
         Using f As New FormMas_SyokuinSaiyo, main As Form = ShowChild(f)
             Assert.Equal(main.Controls.OfType(Of MdiClient).First.ClientSize, f.Size)
-            ' The form opens on the first row's 採用年月日 cell, in edit mode; the date is typed as
-            ' yyyymmdd and saved when the cell is left.
+            ' The form opens on the first row's 採用年月日 cell; the date typed over the yyyymmdd number
+            ' goes through the screen's CellParsing and is saved when the edit ends.
             Dim SyokuinID As Integer = CInt(f.GridSyokuin.CurrentRow.Cells(0).Value)
-            f.GridSyokuin.EditingControl.Text = "20240401"
+            f.GridSyokuin.BeginEdit(True)
+            f.GridSyokuin.EditingControl.Text = "2000/4/1"
             Assert.True(f.GridSyokuin.EndEdit())
-            Assert.Equal(New Date(2024, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = " & SyokuinID)))
+            Assert.Equal(New Date(2000, 4, 1), CDate(TestData.Scalar("SELECT 採用年月日 FROM M_職員 WHERE 職員ID = " & SyokuinID)))
         End Using
     End Sub
 
@@ -88,7 +89,16 @@ Public Class ScreenTests
             Assert.Equal(22, CInt(r.Cells(9).Value))
             r.Cells(10).Value = "305"
             Assert.Equal(19, CInt(r.Cells(12).Value))
+            ' Dates typed go through the screen's CellParsing as the cell is left: 資格取得 as yyyymmdd,
+            ' 改定 as yyyymm.
+            For Each c In {New With {.Column = 6, .Text = "2015/10/1"}, New With {.Column = 13, .Text = "2024/9"}}
+                f.GridSyokuin.CurrentCell = r.Cells(c.Column)
+                f.GridSyokuin.EditingControl.Text = c.Text
+                f.GridSyokuin.CurrentCell = r.Cells(4)
+            Next
         End Using
+        Assert.Equal(20151001, CInt(TestData.Scalar("SELECT 資格取得年月日 FROM M_職員 WHERE 職員ID = 101")))
+        Assert.Equal(202409, CInt(TestData.Scalar("SELECT 適用年月 FROM R_社会保険_確定 WHERE 職員ID = 101")))
         Assert.Equal(305000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
         Assert.Equal(22, CInt(TestData.Scalar("SELECT 決定等級（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
         Assert.Equal(19, CInt(TestData.Scalar("SELECT 決定等級（厚年） FROM R_社会保険_確定 WHERE 職員ID = 101")))
