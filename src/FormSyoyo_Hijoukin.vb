@@ -431,6 +431,8 @@ Public Class FormSyoyo_Hijoukin
         Dim row As DataGridViewRow = Nothing
 
         Try
+            ' The current cell is cleared first, so an edit in progress ends in its own row.
+            gridSyouyo.CurrentCell = Nothing
             gridSyouyo.Rows.Clear()
 
             rsSyouyou = CreateSyouyoSQL(Syozoku, HaiZoku, SyokuinName)

@@ -499,7 +499,8 @@ Public Class FormSyoyo_Joukin
         Try
             Dim Row As DataGridViewRow
             ' Rows are cleared only after the data step, so a failed data step leaves the old rows
-            ' on screen.
+            ' on screen. The current cell is cleared first, so an edit in progress ends in its own row.
+            gridSyouyo.CurrentCell = Nothing
             gridSyouyo.Rows.Clear()
             '対象データのレコードセットを作成する
             Dim RS As ADODB.Recordset = CreateSyouyoSQL(Syozoku, HaiZoku, SyokuinName)

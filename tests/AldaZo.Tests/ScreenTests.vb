@@ -128,12 +128,19 @@ Public Class ScreenTests
                                                    End Sub, Sub() Raise(f.gridSyouyo, "OnCellContentClick", New DataGridViewCellEventArgs(9, 0)))
             Assert.Equal(6, history.Length)
             Assert.All(history, Sub(h) Assert.Equal({80.0, 5.0}, h))
-            ' 一括計算 for all staff: the hourly rate times the hours.
+            ' 一括計算 for all staff: the hourly rate times the hours. It refills the grid while a 修正
+            ' cell is in edit; the next click on that cell opens the editor there.
+            f.gridSyouyo.CurrentCell = rows(0).Cells(7)
+            f.gridSyouyo.BeginEdit(True)
+            f.gridSyouyo.EditingControl.Text = ""
             f.TextBoxTanka.Text = "1,000"
             Answer(Of FormSyoyo_HijoukinSelectKeisan)(Sub(d)
                                                           d.RadioButtonAllPerson.Checked = True
                                                           d.ButtonOk.PerformClick()
                                                       End Sub, Sub() f.ButtonKeisan.PerformClick())
+            Dim cell As Drawing.Rectangle = f.gridSyouyo.GetCellDisplayRectangle(7, 0, False)
+            Raise(f.gridSyouyo, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))
+            Assert.Equal(0, CType(f.gridSyouyo.EditingControl, IDataGridViewEditingControl).EditingControlRowIndex)
         End Using
         Assert.Equal(510.0, CDbl(TestData.Scalar("SELECT 実績労働時間 FROM R_賞与非常勤 WHERE 職員ID = 105")))
         Assert.Equal(510000, CInt(TestData.Scalar("SELECT 賞与支給額 FROM R_賞与非常勤 WHERE 職員ID = 105")))
