@@ -67,6 +67,17 @@ Public Class DataLayerTests
             Dim listed As List(Of Integer) = form.gridSyouyo.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells(0).Value)).ToList()
             Assert.Contains(101, listed)
             Assert.DoesNotContain(106, listed)
+            ' The CSV (ButtonCsv_Click's steps after its save dialog) has the table's column order,
+            ' 区分 after 氏名.
+            Dim t As Type = GetType(FormSyoyo_Joukin)
+            Dim rs As Object = t.GetMethod("CreateSyouyoSQL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form.ComboBoxSyozoku.SelectedItem, form.ComboBoxHaizoku.SelectedItem, ""})
+            t.GetMethod("XmlExport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {rs})
+            Dim csv As String = Path.GetTempFileName()
+            Call New ClassCsvXslt("SyoyoJoukin.xslt", "SyoyoJoukin.xml", csv).CsvExport()
+            Dim lines As String() = File.ReadAllLines(csv, Text.Encoding.GetEncoding("shift-jis"))
+            File.Delete(csv)
+            Assert.StartsWith("職員ID,所属名,配属名,氏名,,", lines(2))
+            Assert.StartsWith("101,本部,事務,山田 太郎,常勤,", lines.First(Function(l) l.StartsWith("101,")))
         End Using
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 106 AND 処理年月 = 202412")))
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
