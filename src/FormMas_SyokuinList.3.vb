@@ -283,6 +283,11 @@ Partial Public Class FormMas_SyokuinList
         End If
     End Sub
 
+    ' Enter is a key for the form (編集 above), not a dialog key that the grid takes first.
+    Private Sub GridSyokuin_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles GridSyokuin.PreviewKeyDown
+        If e.KeyCode = Keys.Enter Then e.IsInputKey = True
+    End Sub
+
     Private Sub FormMas_SyokuinList_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         GridSyokuin.Focus()
     End Sub
@@ -419,7 +424,8 @@ Partial Public Class FormMas_SyokuinList
     End Function
 
     ''' <summary>
-    ''' One row per staff member: qualifications 1 to 6 and this business year's 処遇改善 data.
+    ''' One row per staff member: qualifications 1 to 6 and the 処遇改善 data, kept under
+    ''' ModuleSyoguKaizen.SyoguKaizenBaseNendo as FormMas_SyokuinEdit saves it.
     ''' </summary>
     Private Function CreateSyokuinShikakuSyogu(ByVal Joken As String, ByVal JokenParams As ArrayList) As Recordset
         Dim SQL As New StringBuilder
@@ -438,7 +444,7 @@ Partial Public Class FormMas_SyokuinList
         SQL.AppendLine("  LEFT JOIN")
         SQL.AppendLine("    (SELECT * FROM M_職員_処遇改善 WHERE 処理年度 = ?) AS T_SYOGU ON TMP_職員_退職含む.職員ID = T_SYOGU.職員ID")
         SQL.AppendLine(Joken)
-        Dim Params As New ArrayList(New Object() {SyoriNendo})
+        Dim Params As New ArrayList(New Object() {ModuleSyoguKaizen.SyoguKaizenBaseNendo})
         Params.AddRange(JokenParams)
         Return OpenJoken(SQL.ToString, Params)
     End Function
@@ -483,8 +489,9 @@ Partial Public Class FormMas_SyokuinList
                     XlsReport.Cell("**等級").Value = ClassKyuyoToukyu.GetKyuyoToukyu(SyokuinID.ToString, True)
                     XlsReport.Cell("**基礎年金番号").Value = RsList.Fields("基礎年金番号").Value.ToString
                     XlsReport.Cell("**整理番号").Value = RsList.Fields("被保険者整理番号").Value.ToString
-                    XlsReport.Cell("**資格取得年月日").Value = ConvertWarekiDate(DateToInteger(RsList.Fields("資格取得年月日").Value))
-                    XlsReport.Cell("**資格喪失年月日").Value = ConvertWarekiDate(DateToInteger(RsList.Fields("資格喪失年月日").Value))
+                    ' 資格取得/喪失年月日 are yyyymmdd numbers.
+                    XlsReport.Cell("**資格取得年月日").Value = ConvertWarekiDate(If(IsNumeric(RsList.Fields("資格取得年月日").Value), CInt(RsList.Fields("資格取得年月日").Value), 0))
+                    XlsReport.Cell("**資格喪失年月日").Value = ConvertWarekiDate(If(IsNumeric(RsList.Fields("資格喪失年月日").Value), CInt(RsList.Fields("資格喪失年月日").Value), 0))
                     If IsNumeric(RsList.Fields("適用年月").Value) Then
                         XlsReport.Cell("**改定年月").Value = ConvertWarekiMonth(CInt(RsList.Fields("適用年月").Value))
                     End If

@@ -130,6 +130,9 @@ Public Class JigyosyoSyokuinListTests
     <Fact>
     Public Sub StaffListFiltersOpensEditAndPrintsRegister()
         TestData.OpenSample()
+        ' 101's 処遇改善 where the edit form saves it, and 資格取得年月日 as the yyyymmdd number it is.
+        ClassDatabase.DB.Execute("INSERT INTO M_職員_処遇改善 (職員ID, 処理年度, 処遇改善_1) VALUES (101, " & ModuleSyoguKaizen.SyoguKaizenBaseNendo & ", 3)")
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格取得年月日) VALUES (101, 20000401)")
         Using f As New FormMas_SyokuinList
             f.Show()
             Application.DoEvents()
@@ -168,6 +171,19 @@ Public Class JigyosyoSyokuinListTests
             Assert.Equal(id, opened)
             Assert.Equal(1, one.Pages.Count)
             Assert.Equal(id, CInt(one.Pages(0).Find("**職員ID").Value))
+            ' So does Enter on the list (the key as the message loop hands it on).
+            opened = 0
+            OnModal(Function(x) TypeOf x Is FormMas_SyokuinEdit,
+                    Sub(x)
+                        opened = CType(x, FormMas_SyokuinEdit).SyokuinID
+                        x.Close()
+                    End Sub)
+            f.ActiveControl = f.GridSyokuin
+            Dim enter As Message = Message.Create(f.GridSyokuin.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+            If f.GridSyokuin.PreProcessControlMessage(enter) <> PreProcessControlState.MessageProcessed Then
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.GridSyokuin, New Object() {enter})
+            End If
+            Assert.Equal(id, opened)
 
             Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
             OnModal(Function(x) TypeOf x Is PPLib.frmPreview,
@@ -180,6 +196,9 @@ Public Class JigyosyoSyokuinListTests
             Assert.All(doc.Pages, Sub(p) Assert.Equal("職員台帳", p.SheetName))
             Assert.Equal(f.GridSyokuin.Rows(0).Cells(3).Value, doc.Pages(0).Find("**氏名").Value)
             Assert.Equal("本部", doc.Pages(0).Find("**所属名").Value)
+            Dim page101 = doc.Pages.First(Function(p) CInt(p.Find("**職員ID").Value) = 101)
+            Assert.Equal(3, page101.Find("**処遇改善")?.Value)
+            Assert.Equal(ModuleDateTime.ConvertWarekiDate(20000401), page101.Find("**資格取得年月日").Value)
 
             ' 絞込: the search window sends a reading; every filter goes back to "all".
             f.ButtonSearch.PerformClick()
