@@ -48,7 +48,6 @@ Public Class JigyosyoSyokuinListTests
                 f.TextBoxK_SeiriKigou_1.Text = "12"
                 f.TextBoxK_SeiriKigou_2.Text = "ｱｲｳ"
                 f.TextBoxK_JigyosyoNo.Text = "345"
-                f.TextBoxKY_JigyosyoNo_1.Text = "1301"
                 ' The empty history starts a new entry.
                 f.TextBoxKenkoYear.Text = "2024"
                 f.TextBoxKenkoMonth.Text = "3"
@@ -67,6 +66,11 @@ Public Class JigyosyoSyokuinListTests
                 Click(f, "ButtonKenkoDel")
                 Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険 WHERE 開始年月 = 202503")))
                 Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_健康保険")))
+
+                ' The first switch to 厚生年金 copies the codes into its empty boxes: no change by the user.
+                Assert.Empty(FileFormTests.Answering(DialogResult.No, Sub() f.TabControl1.SelectedIndex = 1))
+                Assert.Equal("ｱｲｳ", f.TextBoxN_SeiriKigou_2.Text)
+                f.TextBoxKY_JigyosyoNo_1.Text = "1301"
 
                 Click(f, "buttonOk")
             End Sub)
@@ -126,6 +130,9 @@ Public Class JigyosyoSyokuinListTests
     <Fact>
     Public Sub StaffListFiltersOpensEditAndPrintsRegister()
         TestData.OpenSample()
+        ' 101's 処遇改善 where the edit form saves it, and 資格取得年月日 as the yyyymmdd number it is.
+        ClassDatabase.DB.Execute("INSERT INTO M_職員_処遇改善 (職員ID, 処理年度, 処遇改善_1) VALUES (101, " & ModuleSyoguKaizen.SyoguKaizenBaseNendo & ", 3)")
+        ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 資格取得年月日) VALUES (101, 20000401)")
         Using f As New FormMas_SyokuinList
             f.Show()
             Application.DoEvents()
@@ -164,6 +171,19 @@ Public Class JigyosyoSyokuinListTests
             Assert.Equal(id, opened)
             Assert.Equal(1, one.Pages.Count)
             Assert.Equal(id, CInt(one.Pages(0).Find("**職員ID").Value))
+            ' So does Enter on the list (the key as the message loop hands it on).
+            opened = 0
+            OnModal(Function(x) TypeOf x Is FormMas_SyokuinEdit,
+                    Sub(x)
+                        opened = CType(x, FormMas_SyokuinEdit).SyokuinID
+                        x.Close()
+                    End Sub)
+            f.ActiveControl = f.GridSyokuin
+            Dim enter As Message = Message.Create(f.GridSyokuin.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+            If f.GridSyokuin.PreProcessControlMessage(enter) <> PreProcessControlState.MessageProcessed Then
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.GridSyokuin, New Object() {enter})
+            End If
+            Assert.Equal(id, opened)
 
             Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = Nothing
             OnModal(Function(x) TypeOf x Is PPLib.frmPreview,
@@ -176,6 +196,9 @@ Public Class JigyosyoSyokuinListTests
             Assert.All(doc.Pages, Sub(p) Assert.Equal("職員台帳", p.SheetName))
             Assert.Equal(f.GridSyokuin.Rows(0).Cells(3).Value, doc.Pages(0).Find("**氏名").Value)
             Assert.Equal("本部", doc.Pages(0).Find("**所属名").Value)
+            Dim page101 = doc.Pages.First(Function(p) CInt(p.Find("**職員ID").Value) = 101)
+            Assert.Equal(3, page101.Find("**処遇改善")?.Value)
+            Assert.Equal(ModuleDateTime.ConvertWarekiDate(20000401), page101.Find("**資格取得年月日").Value)
 
             ' 絞込: the search window sends a reading; every filter goes back to "all".
             f.ButtonSearch.PerformClick()
