@@ -1632,7 +1632,7 @@ Public Class FormHoken_SyoyoShiharai
             Dim WK_Month As String = CInt(NengappiWareki.yymmdd / 100 Mod 100).ToString().PadLeft(2, "0"c)
             Dim WK_Day As String = (NengappiWareki.yymmdd Mod 100).ToString().PadLeft(2, "0"c)
 
-            XlsReport.Cell("**" & Nen & "1" & row.ToString()).Value = If(WK_Year.Substring(0, 1) = "0", "0c", WK_Year.Substring(0, 1))
+            XlsReport.Cell("**" & Nen & "1" & row.ToString()).Value = If(WK_Year.Substring(0, 1) = "0", "0", WK_Year.Substring(0, 1))
             XlsReport.Cell("**" & Nen & "2" & row.ToString()).Value = WK_Year.Substring(1, 1)
 
             XlsReport.Cell("**" & Tuki & "1" & row.ToString()).Value = If(WK_Month.Substring(0, 1) = "0", "0", WK_Month.Substring(0, 1))

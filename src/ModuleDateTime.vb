@@ -120,7 +120,7 @@ Module ModuleDateTime
     End Function
     ''' <summary>和暦構造体の元年を１年へ変換し節句以降を取り出す</summary>
     Public Function WarekiStructureToSeireki(ByVal wareki As String) As Integer
-        ' Returns -1 unless the text has exactly three slash-separated parts after its leading
+        ' Returns -1 unless the text has exactly three slash-separated numbers after its leading
         ' Kigou letter, e.g. "H18/3/1" gives 20060301. An empty string splits into one part.
         Dim result As Integer
         result = -1
@@ -139,8 +139,11 @@ Module ModuleDateTime
                 jj += 1
             End While
             If ii >= 0 Then
-                Dim intYYYYMMDD As Integer = CInt(chkWareki(0).Trim) * 10000 + CInt(chkWareki(1).Trim) * 100 + CInt(chkWareki(2).Trim)
-                result = intYYYYMMDD + (CInt(Gen_Data(ii).start_yyyymmdd / 10000) - 1) * 10000
+                Try
+                    Dim intYYYYMMDD As Integer = CInt(chkWareki(0).Trim) * 10000 + CInt(chkWareki(1).Trim) * 100 + CInt(chkWareki(2).Trim)
+                    result = intYYYYMMDD + (CInt(Gen_Data(ii).start_yyyymmdd / 10000) - 1) * 10000
+                Catch ex As Exception
+                End Try
             End If
         End If
         Return result

@@ -26,5 +26,8 @@ Public Class RoundTests
         Assert.Equal(20060301, InputDateToInteger("H18.3.1"))
         Assert.Equal(-1, InputDateToInteger("20060230"))
         Assert.Equal(-1, InputDateToInteger("X18.3.1"))
+        ' An era date or month left unfinished is not a date either.
+        Assert.Equal(-1, InputDateToInteger("R.."))
+        Assert.Equal(-1, InputMonthToInteger("R."))
     End Sub
 End Class
