@@ -12,6 +12,9 @@ Public Class DataGridViewEx
     ' Monoが編集中の文字列を解析する間だけ値を外しておくセルと、その値
     Private _hiddenCell As DataGridViewCell
     Private _hiddenValue As Object
+    ' 編集中のチェックボックスのセルと、最後にCellValueChangedを起こした値
+    Private _checkCell As DataGridViewCell
+    Private _checkValue As Object
 
     ''' <summary>
     ''' 編集中の値が変わっていればセルに入れる。変更がなければ何もしない。.NETのDataGridViewと同じ動きで、
@@ -108,8 +111,23 @@ Public Class DataGridViewEx
         End If
     End Sub
 
+    ''' <summary>
+    ''' Monoはチェックボックスの値を画面のCommitEditで入れた後、編集を終える時にも同じ値をもう一度入れ、
+    ''' CellValueChangedを二度起こす。.NETと同じく、値が変わった時だけ起こす。
+    ''' </summary>
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        _checkCell = Me.Item(e.ColumnIndex, e.RowIndex)
+        _checkValue = _checkCell.Value
+        If Not TypeOf _checkCell Is DataGridViewCheckBoxCell Then _checkCell = Nothing
+        MyBase.OnCellBeginEdit(e)
+    End Sub
+
     Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
         If _hiddenCell IsNot Nothing AndAlso e.ColumnIndex = _hiddenCell.ColumnIndex AndAlso e.RowIndex = _hiddenCell.RowIndex Then Return
+        If _checkCell IsNot Nothing AndAlso e.ColumnIndex = _checkCell.ColumnIndex AndAlso e.RowIndex = _checkCell.RowIndex Then
+            If Object.Equals(_checkCell.Value, _checkValue) Then Return
+            _checkValue = _checkCell.Value
+        End If
         If _keptCell IsNot Nothing AndAlso e.ColumnIndex = _keptCell.ColumnIndex AndAlso e.RowIndex = _keptCell.RowIndex Then
             If Not Object.Equals(_keptCell.Value, _keptValue) Then _keptCell.Value = _keptValue
             Return
@@ -119,6 +137,7 @@ Public Class DataGridViewEx
 
     Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
         _keptCell = Nothing
+        _checkCell = Nothing
         MyBase.OnCellEndEdit(e)
     End Sub
 End Class

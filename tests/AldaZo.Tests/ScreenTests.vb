@@ -389,7 +389,15 @@ Public Class ScreenTests
                                                                            c.ButtonOk.PerformClick()
                                                                        End Sub))
             Directory.Delete(folder, True)
+            ' A click that unticks 山田's 改定 box, then a click on another cell: one tick, one less.
+            For Each c As Drawing.Rectangle In {f.gridSantei.GetCellDisplayRectangle(0, r.Index, False), f.gridSantei.GetCellDisplayRectangle(2, 0, False)}
+                For Each name As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                    Raise(f.gridSantei, name, New MouseEventArgs(MouseButtons.Left, 1, c.X + c.Width \ 2, c.Y + c.Height \ 2, 0))
+                Next
+            Next
+            Assert.Equal("合計 4名", f.LabelSanteiCount.Text)
         End Using
+        Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_月額変更届 WHERE 改定 <> 0")))
     End Sub
 
     <Fact>
