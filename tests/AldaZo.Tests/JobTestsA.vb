@@ -6,46 +6,8 @@ Imports AdvanceSoftware.VBReport7.Xls
 ''' </summary>
 Public Class JobTestsA
 
-    Private Shared Function RunMain(drive As Action(Of FormMain), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
-        Dim folder As String = TestData.NewDataFolder()
-        ModuleIniFile.GetiniFile("ENV", "COOP_DATA")
-        ModuleIniFile.PutiniFile("ENV", "COOP_DATA", Path.Combine(folder, ClassDatabase.DB_NAME))
-        ModuleIniFile.PutiniFile("ENV", "KYUYO_DATA", Path.Combine(folder, "2024"))
-        Dim main As New FormMain
-        Dim failed As Exception = Nothing
-        AddHandler main.Shown, Sub() main.BeginInvoke(New MethodInvoker(Sub()
-                                                                            Try
-                                                                                drive(main)
-                                                                            Catch ex As Exception
-                                                                                failed = ex
-                                                                            End Try
-                                                                            main.Close()
-                                                                        End Sub))
-        Dim answer As Action(Of Form) = Sub(d)
-                                            Try
-                                                dialog(d)
-                                            Catch ex As Exception
-                                                failed = ex
-                                                d.Close()
-                                            End Try
-                                        End Sub
-        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), If(dialog Is Nothing, Nothing, answer))
-        If failed IsNot Nothing Then Throw failed
-        Return texts
-    End Function
-
     Private Shared Function Child(Of T As Form)(main As FormMain) As T
         Return main.MdiChildren.OfType(Of T).Single()
-    End Function
-
-    ' The report a click ends in (its preview closed at once).
-    Private Shared Function Preview(click As Action) As XlsDocument
-        Dim doc As XlsDocument = Nothing
-        MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(p)
-                                                           doc = p.ViewerControl1.Document
-                                                           p.Close()
-                                                       End Sub, click)
-        Return doc
     End Function
 
     ' J05 メンテナンス: 1234 typed, then the status-bar icon; 初期化 answered Yes twice empties the
@@ -53,7 +15,7 @@ Public Class JobTestsA
     <Fact>
     Public Sub MaintenanceEmptiesTheLinkageTables()
         Dim counts As New List(Of Integer)
-        Dim texts = RunMain(Sub(main)
+        Dim texts = MainFormTests.RunMain(True, Sub(main)
                                 ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 給与改善) VALUES (101, 1)")
                                 For Each c As Char In "1234"
                                     GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {New KeyPressEventArgs(c)})
@@ -77,7 +39,7 @@ Public Class JobTestsA
     ' master's grades again.
     <Fact>
     Public Sub KyuyoKaizenSavesGradeAndFlagAndPrintsThem()
-        RunMain(Sub(main)
+        MainFormTests.RunMain(True, Sub(main)
                     main.給与改善KToolStripMenuItem1.PerformClick()
                     Dim f = Child(Of FormMas_SyokuinKyuyoKaizen)(main)
                     Dim row = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "102")
@@ -90,7 +52,7 @@ Public Class JobTestsA
                     row.Cells(9).Value = 0
                     Assert.Equal("2|3|45", TestData.Scalar("SELECT 修正俸給表コード || '|' || 修正俸給表_級 || '|' || 修正俸給表_号 FROM R_給与等級 WHERE 職員ID = 102 AND 処理年 = 2024"))
                     Assert.Equal(1, CInt(TestData.Scalar("SELECT 給与改善 FROM M_職員 WHERE 職員ID = 102")))
-                    Dim doc = Preview(Sub() f.ButtonPrint.PerformClick())
+                    Dim doc = OtherFormTests.Preview(Sub() f.ButtonPrint.PerformClick())
                     Dim page As XlsDocumentPage = doc.Pages(1)
                     Assert.Equal("第一事業所", page.Find("**所属名").Value)
                     Assert.Equal({"伊藤 健", "佐藤 花子", "高橋 美咲", "鈴木 一郎"}, Enumerable.Range(0, 4).Select(Function(y) page.Find("**氏名", 0, y).Value).ToArray())
@@ -115,7 +77,7 @@ Public Class JobTestsA
     ' shown by name; a key that matches two opens the search, and the one chosen there is saved.
     <Fact>
     Public Sub JuminZeiSavesThePayeeTypedOrChosen()
-        RunMain(Sub(main)
+        MainFormTests.RunMain(True, Sub(main)
                     ClassDatabase.DB.Execute("INSERT INTO M_住民税納付先 (自治体コード, 市区町村名, 検索キー) VALUES (131041, '新宿区', 'ｼﾝｼﾞｭｸ'), (131130, '渋谷区', 'ｼﾌﾞﾔ')")
                     main.住民税JToolStripMenuItem.PerformClick()
                     Dim f = Child(Of FormMas_SyokuinJuminZei)(main)
@@ -150,7 +112,7 @@ Public Class JobTestsA
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
         Dim lines As New List(Of String())
         Dim docs As New List(Of XlsDocument)
-        RunMain(Sub(main)
+        MainFormTests.RunMain(True, Sub(main)
                     ClassDatabase.DB.Execute("INSERT INTO M_住民税納付先 (自治体コード, 市区町村名, 検索キー) VALUES (131041, '新宿区', 'ｼﾝｼﾞｭｸ')")
                     ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 自治体コード) VALUES (102, 131041)")
                     main.住民税支払表ToolStripMenuItem.PerformClick()
@@ -200,7 +162,7 @@ Public Class JobTestsA
     Public Sub PaidLeaveGrantsAreSavedAndPrinted()
         Dim doc As XlsDocument = Nothing
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
-        Dim texts = RunMain(Sub(main)
+        Dim texts = MainFormTests.RunMain(True, Sub(main)
                     main.有休付与サブToolStripMenuItem.PerformClick()
                     Dim f = Child(Of FormOther_YukyuFuyo)(main)
                     Dim rows = f.gridYukyu.Rows.Cast(Of DataGridViewRow).ToList()
@@ -215,7 +177,7 @@ Public Class JobTestsA
                     Next
                     Assert.Equal(13.5, CDbl(rows(1).Cells(12).Value))
                     f.ButtonSyutokubi.PerformClick()
-                    doc = Preview(Sub() f.ButtonPrint.PerformClick())
+                    doc = OtherFormTests.Preview(Sub() f.ButtonPrint.PerformClick())
                     f.ButtonCsvOut.PerformClick()
                 End Sub,
                 Sub(d)
@@ -244,7 +206,7 @@ Public Class JobTestsA
     Public Sub PeriodicRaiseSumsTheYearsAttendance()
         Dim doc As XlsDocument = Nothing
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
-        RunMain(Sub(main)
+        MainFormTests.RunMain(True, Sub(main)
                     ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠1) VALUES (101, 202302, 2), (101, 202401, 1.5), (101, 202402, 9)")
                     main.定期昇給TToolStripMenuItem.PerformClick()
                     Dim f = Child(Of FormOther_TeikiSyoukyu)(main)

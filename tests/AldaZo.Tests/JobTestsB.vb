@@ -8,12 +8,22 @@ Public Class JobTestsB
 
     ' The pages that click ends in, from the preview it opens (closed at once).
     Private Shared Function Preview(click As Action) As List(Of XlsDocumentPage)
-        Dim doc As XlsDocument = Nothing
-        MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(p)
-                                                          doc = p.ViewerControl1.Document
-                                                          p.Close()
-                                                      End Sub, click)
-        Return doc.Pages
+        Return OtherFormTests.Preview(click).Pages
+    End Function
+
+    ' The pages 賃金台帳印刷 prints of the staff found by name, with the choices of choose.
+    Private Shared Function TinginDaicho(name As String, choose As Action(Of FormOther_TinginDaichoPrint)) As List(Of XlsDocumentPage)
+        Dim pages As List(Of XlsDocumentPage) = Nothing
+        Using f As New FormOther_TinginDaichoPrint
+            MenuDialogTests.ShowModal(f, Sub()
+                                             f.RadioButtonTinginDaicho.Checked = True
+                                             choose(f)
+                                             f.TextBoxName.Text = name
+                                             pages = Preview(Sub() f.ButtonOk.PerformClick())
+                                             f.Close()
+                                         End Sub)
+        End Using
+        Return pages
     End Function
 
     Private Shared Function Item(combo As ComboBox, text As String) As Integer
@@ -123,16 +133,7 @@ Public Class JobTestsB
         ' The linkage database is the one opened, not one beside the program.
         ClassDatabase.DB.Execute("DELETE FROM M_職員 WHERE 職員ID = 101")
         ClassDatabase.DB.Execute("INSERT INTO M_職員 (職員ID, 採用年月日, 被保険者整理番号) VALUES (101, #2000/04/01#, '12')")
-        Dim pages As List(Of XlsDocumentPage) = Nothing
-        Using f As New FormOther_TinginDaichoPrint
-            MenuDialogTests.ShowModal(f, Sub()
-                                             f.RadioButtonZaisyoku.Checked = True
-                                             f.RadioButtonTinginDaicho.Checked = True
-                                             f.TextBoxName.Text = "山田"
-                                             pages = Preview(Sub() f.ButtonOk.PerformClick())
-                                             f.Close()
-                                         End Sub)
-        End Using
+        Dim pages As List(Of XlsDocumentPage) = TinginDaicho("山田", Sub(f) f.RadioButtonZaisyoku.Checked = True)
         ' January to July 2024: 基本給 7 x 320,000, 住民税 7 x 12,800.
         Assert.Equal({"賃金台帳_1(30)", "賃金台帳_2"}, pages.Select(Function(p) p.SheetName).ToArray)
         Assert.Equal(2240000, CInt(pages(0).Find("**給与支給合計", 0, 0).Value))
@@ -148,16 +149,7 @@ Public Class JobTestsB
         TestData.OpenSample()
         ClassDatabase.DB.Execute("INSERT INTO P_賃金台帳_支払日 (処理年, 給与支払日1) VALUES (2024, 120)")
         ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠16) VALUES (105, 202401, 20), (105, 202402, 19)")
-        Dim pages As List(Of XlsDocumentPage) = Nothing
-        Using f As New FormOther_TinginDaichoPrint
-            MenuDialogTests.ShowModal(f, Sub()
-                                             f.RadioButtonTinginDaicho.Checked = True
-                                             f.RadioButtonRenkeiKintai.Checked = True
-                                             f.TextBoxName.Text = "田中"
-                                             pages = Preview(Sub() f.ButtonOk.PerformClick())
-                                             f.Close()
-                                         End Sub)
-        End Using
+        Dim pages As List(Of XlsDocumentPage) = TinginDaicho("田中", Sub(f) f.RadioButtonRenkeiKintai.Checked = True)
         Assert.Equal({"賃金台帳_1(30)", "賃金台帳_2"}, pages.Select(Function(p) p.SheetName).ToArray)
         Assert.Equal(" 1月20日", pages(0).Find("**支給月日1").Value)
         Assert.Equal(840000, CInt(pages(0).Find("**給与支給合計", 0, 0).Value))

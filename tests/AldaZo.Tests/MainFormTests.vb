@@ -5,8 +5,9 @@
 Public Class MainFormTests
 
     ' Runs FormMain until drive, called once the start-up has finished, returns; then closes it.
-    ' The message boxes' texts come back in order; other dialogs go to dialog.
-    Private Shared Function RunMain(kyuyoData As Boolean, drive As Action(Of FormMain), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
+    ' The message boxes' texts come back in order; other dialogs go to dialog (one that fails is
+    ' closed, and its failure thrown once the program has ended).
+    Friend Shared Function RunMain(kyuyoData As Boolean, drive As Action(Of FormMain), Optional dialog As Action(Of Form) = Nothing) As List(Of String)
         Dim folder As String = TestData.NewDataFolder()
         ModuleIniFile.GetiniFile("ENV", "COOP_DATA")
         File.Delete(Path.Combine(ClassApplication.UserFolder, ModuleIniFile.UserFolderName, ModuleIniFile.iniFileName))
@@ -22,7 +23,15 @@ Public Class MainFormTests
                                                                             End Try
                                                                             main.Close()
                                                                         End Sub))
-        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), dialog)
+        Dim answer As Action(Of Form) = Sub(d)
+                                            Try
+                                                dialog(d)
+                                            Catch ex As Exception
+                                                failed = ex
+                                                d.Close()
+                                            End Try
+                                        End Sub
+        Dim texts = FileFormTests.Answering(DialogResult.Yes, Sub() Application.Run(main), If(dialog Is Nothing, Nothing, answer))
         If failed IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failed).Throw()
         Return texts
     End Function

@@ -35,12 +35,9 @@ Public Class MenuDialogTests
     End Sub
 
     ' The report that a print ends in: the layout dialog answered by choose, then the preview.
-    Private Shared Function PrintWith(Of T As Form)(choose As Action(Of T), click As Action) As XlsDocument
+    Friend Shared Function PrintWith(Of T As Form)(choose As Action(Of T), click As Action) As XlsDocument
         Dim doc As XlsDocument = Nothing
-        WhenOpen(Of T)(choose, Sub() WhenOpen(Of PPLib.frmPreview)(Sub(p)
-                                                                        doc = p.ViewerControl1.Document
-                                                                        p.Close()
-                                                                    End Sub, click))
+        WhenOpen(Of T)(choose, Sub() doc = OtherFormTests.Preview(click))
         Return doc
     End Function
 

@@ -15,7 +15,7 @@ Public Class OtherFormTests
     End Function
 
     ' The document of the preview that run ends in.
-    Private Shared Function Preview(run As Action) As XlsDocument
+    Friend Shared Function Preview(run As Action) As XlsDocument
         Dim doc As XlsDocument = Nothing
         MenuDialogTests.WhenOpen(Of PPLib.frmPreview)(Sub(p)
                                                           doc = p.ViewerControl1.Document

@@ -333,17 +333,11 @@ Public Class ScreenTests
             Assert.Equal(4, f.gridSantei.Rows.Count)
             Assert.Equal({640000, 640000, 640}, {CInt(r.Cells(7).Value), CInt(r.Cells(9).Value), CInt(r.Cells(10).Value)})
             ' The printed notice gives the pay day's 令和 year one digit a box: 0 and 6.
-            Dim preview As PPLib.frmPreview = Nothing
-            Answer(Of FormHoken_SyoyoShiharai_PrintSelect)(Sub(d)
-                                                                d.RadioButtonSyoyoShiharai.Checked = True
-                                                                d.Button1.PerformClick()
-                                                            End Sub, Sub() Answer(Of PPLib.frmPreview)(Sub(p)
-                                                                                                           preview = p
-                                                                                                           p.Close()
-                                                                                                       End Sub, Sub() f.ButtonPrint.PerformClick()))
-            Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = preview.ViewerControl1.Document.Pages(0)
+            Dim page As AdvanceSoftware.VBReport7.Xls.XlsDocumentPage = MenuDialogTests.PrintWith(Of FormHoken_SyoyoShiharai_PrintSelect)(Sub(d)
+                                                                                                                                              d.RadioButtonSyoyoShiharai.Checked = True
+                                                                                                                                              d.Button1.PerformClick()
+                                                                                                                                          End Sub, Sub() f.ButtonPrint.PerformClick()).Pages(0)
             Assert.Equal({"0", "6"}, {page.Find("**年11").Value, page.Find("**年21").Value})
-            preview.Dispose()
         End Using
         Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_賞与")))
         ' The e-filing file: a name with a character outside JIS X 0208 (髙) goes without its kanji.
