@@ -987,7 +987,7 @@ Public Class FormOther_YukyuKanriComment
             Dim No As Integer = CInt(grid.Item(enumGrid.No, e.RowIndex).Value)
 
             ' The question shows the 年月日 text of the row's current cell, empty when none was typed.
-            Dim msg As String = If(grid.Item(enumGrid.NenGappi, grid.CurrentCell.RowIndex).Value Is Nothing, "", grid.Item(enumGrid.NenGappi, grid.CurrentCell.RowIndex).Value.ToString)
+            Dim msg As String = Convert.ToString(grid.Item(enumGrid.NenGappi, grid.CurrentCell.RowIndex).Value)
             msg &= "を削除してもよろしいですか？"
 
             If MessageBox.Show(Me, msg, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then

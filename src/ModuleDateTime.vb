@@ -480,8 +480,9 @@ Module ModuleDateTime
                 'return fail
             End Try
             ' The era form, e.g. "H 18. 3", read as the first of that month; yyyymm comes back.
-            If wErr = True AndAlso WarekiStructureToSeireki(tStr & "/1") > 0 Then
-                Return WarekiStructureToSeireki(tStr & "/1") \ 100
+            If wErr = True Then
+                Dim YMD As Integer = WarekiStructureToSeireki(tStr & "/1")
+                If YMD > 0 Then Return YMD \ 100
             End If
         End If
     End Function
