@@ -1340,8 +1340,8 @@ Public Class FormMas_SyokuinHoken
 		Dim RW As DataGridViewRow
 
 		For Each RW In GridSyokuin.Rows
-			' A checked cell holds True, which CInt turns into -1; a value set by
-			' ButtonAllSelect_Click is 1 or 0.
+			' A checked cell holds True, which CInt turns into -1, as do the cells set by
+			' ButtonAllSelect_Click.
 			If CInt(RW.Cells(enumGrid.Print).Value) <> 0 Then
 				PrintSet = True
 				Exit For
@@ -1811,12 +1811,12 @@ Public Class FormMas_SyokuinHoken
 	''' <remarks></remarks>
 	Private Sub ButtonAllSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAllSelect.Click
 		Dim Row As DataGridViewRow
-		Dim [Set] As Integer
+		Dim [Set] As Boolean
 
-		' The first click writes 0 (unchecked) to every row, matching the designer text 全解除; later
-		' clicks alternate. Each assignment raises CellValueChanged, so every row's 印刷 flag is
-		' saved one at a time. A value of 1 saves 0 (checked) and a value of 0 saves -1.
-		[Set] = If(PrintAll, 1, 0)
+		' The first click writes False (unchecked) to every row, matching the designer text 全解除;
+		' later clicks alternate. Each assignment raises CellValueChanged, so every row's 印刷 flag is
+		' saved one at a time. True (checked) saves 0 and False saves -1.
+		[Set] = PrintAll
 
 		For Each Row In Me.GridSyokuin.Rows
 			Row.Cells(enumGrid.Print).Value = [Set]

@@ -470,8 +470,9 @@ Public Class FormMas_SyokuinKyuyoKaizen
 
             ' The stored flag is inverted for the checkbox: 0 (有) or NULL becomes checked and 1
             ' (無) becomes unchecked. Not on an Integer flips every bit, and And 1 keeps the low
-            ' bit: Not 0 = -1, And 1 = 1; Not 1 = -2, And 1 = 0.
-            Row.Cells(enumGrid.KyuyoKaizen).Value = (Not CInt(If(IsDBNull(rs.Fields("給与改善").Value), 0, rs.Fields("給与改善").Value))) And 1
+            ' bit: Not 0 = -1, And 1 = 1; Not 1 = -2, And 1 = 0. CBool gives the cell the Boolean
+            ' that the grid draws as a tick.
+            Row.Cells(enumGrid.KyuyoKaizen).Value = CBool((Not CInt(If(IsDBNull(rs.Fields("給与改善").Value), 0, rs.Fields("給与改善").Value))) And 1)
 
             Me.GridSyokuin.Rows.Add(Row)
           Catch ex As Exception

@@ -35,7 +35,7 @@ Public Class JobTestsA
     End Sub
 
     ' J10 職員情報‑給与改善: grades come from the payroll master (山田 1-2-004); a grade typed for
-    ' 佐藤 and her 給与改善 unticked are saved at once; the list prints them; 再取得 takes the
+    ' 佐藤 and her 給与改善, ticked as 有, unticked are saved at once; the list prints them; 再取得 takes the
     ' master's grades again.
     <Fact>
     Public Sub KyuyoKaizenSavesGradeAndFlagAndPrintsThem()
@@ -44,6 +44,7 @@ Public Class JobTestsA
                     Dim f = Child(Of FormMas_SyokuinKyuyoKaizen)(main)
                     Dim row = f.GridSyokuin.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = "102")
                     Assert.Equal("1-1-005", row.Cells(8).Value)
+                    Assert.Equal(Of Object)(True, row.Cells(9).Value)
                     f.GridSyokuin.CurrentCell = row.Cells(8)
                     If f.GridSyokuin.EditingControl Is Nothing Then f.GridSyokuin.BeginEdit(False)
                     f.GridSyokuin.EditingControl.Text = "2-3-045"

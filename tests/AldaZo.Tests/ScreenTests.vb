@@ -96,6 +96,12 @@ Public Class ScreenTests
                 f.GridSyokuin.EditingControl.Text = c.Text
                 f.GridSyokuin.CurrentCell = r.Cells(4)
             Next
+            ' The first 全選択/全解除 press clears every 印刷 box, the second ticks them all (Mono draws
+            ' a tick from True only).
+            f.ButtonAllSelect.PerformClick()
+            f.ButtonAllSelect.PerformClick()
+            Assert.All(f.GridSyokuin.Rows.Cast(Of DataGridViewRow), Sub(x) Assert.Equal(Of Object)(True, x.Cells(0).Value))
+            Assert.Equal(f.GridSyokuin.Rows.Count, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_確定 WHERE 印刷 = 0")))
         End Using
         Assert.Equal(20151001, CInt(TestData.Scalar("SELECT 資格取得年月日 FROM M_職員 WHERE 職員ID = 101")))
         Assert.Equal(202409, CInt(TestData.Scalar("SELECT 適用年月 FROM R_社会保険_確定 WHERE 職員ID = 101")))
