@@ -43,8 +43,11 @@ Public Class ClassCsvXslt
 			xdoc.Load(craftLinePath & "\" & exportXmlName)
 			' The CSV is written in Shift-JIS, and any existing file at CsvPath is overwritten.
 			tw = New XmlTextWriter(Me.CsvPath, Encoding.GetEncoding(ENCODING_SHIFT_JIS))
-			xslt.Transform(xdoc.CreateNavigator(), Nothing, tw)
-			tw.Close()
+			Try
+				xslt.Transform(xdoc.CreateNavigator(), Nothing, tw)
+			Finally
+				tw.Close()
+			End Try
 		Catch ex As Exception
 			Throw
 		End Try
