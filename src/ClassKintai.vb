@@ -247,6 +247,7 @@ Public Class ClassKintai
             Next
         Catch ex As Exception
             Console.Write(ex.Message)
+            tmpList = KoteiKintai
         End Try
         ' KoteiKintai is replaced by a new list object, so a reference a caller took to the old
         ' list before this load does not see the reordered items.
