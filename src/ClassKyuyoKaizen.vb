@@ -76,6 +76,8 @@ Public Class ClassKyuyoKaizen
                     Try
                         db2.Open()
                     Catch exp As Exception
+                        rs.Close()
+                        DB.RollbackTrans()
                         Continue For
                     End Try
 
@@ -100,9 +102,9 @@ Public Class ClassKyuyoKaizen
                     ' grade-table fields arrive as Null.
                     SQL.AppendLine("  LEFT JOIN 給与マスター ON 給与（月次）.職員ID = 給与マスター.職員ID")
                     rs2 = New ADODB.Recordset
-                    rs2.Open(SQL.ToString, db2, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                     Try
+                        rs2.Open(SQL.ToString, db2, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                         Do Until rs2.EOF
                             rs.AddNew()
                             rs.Fields("職員ID").Value = rs2.Fields("職員ID").Value
@@ -126,7 +128,8 @@ Public Class ClassKyuyoKaizen
                         ' Both recordsets are closed even when the loop throws. The exception
                         ' still reaches the outer Catch.
                         rs.Close()
-                        rs2.Close()
+                        If rs2.State <> 0 Then rs2.Close()
+                        db2.Close()
                     End Try
 
                     DB.CommitTrans()
