@@ -51,7 +51,8 @@ Public Class ClassKyuyoKaizenSyoyo
                 Try
                     DB_KINMU.Open()
                 Catch ex As Exception
-                    Continue For
+                    r.Close()
+                    Throw
                 End Try
 
                 strSQL = New System.Text.StringBuilder
@@ -103,6 +104,7 @@ Public Class ClassKyuyoKaizenSyoyo
                     ' is opened on each pass.
                     r.Close()
                     s.Close()
+                    DB_KINMU.Close()
                 End Try
                 DB.CommitTrans()
             Catch ex As Exception
