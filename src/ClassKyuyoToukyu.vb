@@ -83,6 +83,7 @@ Public Class ClassKyuyoToukyu
 
                 rs_Syokuin.MoveNext()
             End While
+            result = True
         Finally
             rs_Syokuin.Close()
             rs_Toukyu.Close()
@@ -180,6 +181,8 @@ Public Class ClassKyuyoToukyu
                 End If
             End If
         End If
+
+        rs.Close()
 
         Return strResult
 
