@@ -116,6 +116,7 @@ Public Class ClassMasterHoken
             Jigyousyo.JigyousyoNo = ""
             GetKenkoHokenJigyousyoNo = False
         End If
+        objRecordset.Close()
     End Function
 
     ''' <summary>
@@ -200,8 +201,10 @@ Public Class ClassMasterHoken
             JidouKyosyutu.Rireki.yyyymm = CInt(objRecordset.Fields("開始年月").Value)
             JidouKyosyutu.Jigyounushi = CSng(objRecordset.Fields("児童拠出金_事業主").Value) / 1000
 
+            objRecordset.Close()
             Return True
         Else
+            objRecordset.Close()
             Return False
         End If
     End Function
@@ -220,7 +223,9 @@ Public Class ClassMasterHoken
         SQL.AppendLine("WHERE")
         ' The processing month is packed as year * 100 + month. Month 3 of year Y gives Y * 100 +
         ' 3, so a larger number is always a later month.
-        SQL.AppendLine("  開始年月日 <= " & (SyoriDate.Year * 100 + SyoriDate.Month))
+        SQL.AppendLine("  開始年月 <= " & (SyoriDate.Year * 100 + SyoriDate.Month))
+        SQL.AppendLine("ORDER BY")
+        SQL.AppendLine("  開始年月 DESC")
         Dim objRecordset As New ADODB.Recordset
         objRecordset.Open(SQL.ToString(), ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         If objRecordset.EOF = False Then
@@ -244,8 +249,10 @@ Public Class ClassMasterHoken
             JidouKyosyutu.Rireki.yyyymm = CInt(objRecordset.Fields("開始年月").Value)
             JidouKyosyutu.Jigyounushi = CSng(objRecordset.Fields("児童拠出金_事業主").Value) / 1000
 
+            objRecordset.Close()
             Return True
         Else
+            objRecordset.Close()
             Return False
         End If
     End Function
@@ -491,8 +498,10 @@ Public Class ClassMasterHoken
         SQL.AppendLine("  *")
         SQL.AppendLine("FROM")
         SQL.AppendLine("  M_厚生年金")
+        SQL.AppendLine("WHERE")
+        SQL.AppendLine("  開始年月 <= " & (SyoriDate.Year * 100 + SyoriDate.Month).ToString)
         SQL.AppendLine("ORDER BY")
-        SQL.AppendLine("  開始年月 >=" & (SyoriDate.Year * 100 + SyoriDate.Month).ToString)
+        SQL.AppendLine("  開始年月 DESC")
         Dim objRecordset As New ADODB.Recordset
         objRecordset.Open(SQL.ToString(), ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Try
@@ -739,8 +748,10 @@ Public Class ClassMasterHoken
             IppanKyosyutu.Rireki.yyyymm = CInt(objRecordset.Fields("開始年月").Value)
             IppanKyosyutu.Jigyounushi = CSng(objRecordset.Fields("一般拠出金_事業主").Value) / 1000
 
+            objRecordset.Close()
             Return True
         Else
+            objRecordset.Close()
             Return False
         End If
     End Function
@@ -757,9 +768,10 @@ Public Class ClassMasterHoken
         SQL.AppendLine("FROM")
         SQL.AppendLine("  M_労働保険")
         SQL.AppendLine("WHERE")
-        ' Matches only a row whose start month equals the processing month exactly. A row that
-        ' started in an earlier month is not returned.
-        SQL.AppendLine("  開始年月 = " & (SyoriDate.Year * 100 + SyoriDate.Month).ToString)
+        ' Picks the latest row whose start month is on or before the processing month.
+        SQL.AppendLine("  開始年月 <= " & (SyoriDate.Year * 100 + SyoriDate.Month).ToString)
+        SQL.AppendLine("ORDER BY")
+        SQL.AppendLine("  開始年月 DESC")
         Dim objRecordset As New ADODB.Recordset
         objRecordset.Open(SQL.ToString(), ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         If objRecordset.EOF = False Then
@@ -775,8 +787,10 @@ Public Class ClassMasterHoken
             IppanKyosyutu.Rireki.yyyymm = CInt(objRecordset.Fields("開始年月").Value)
             IppanKyosyutu.Jigyounushi = CSng(objRecordset.Fields("一般拠出金_事業主").Value) / 1000
 
+            objRecordset.Close()
             Return True
         Else
+            objRecordset.Close()
             Return False
         End If
     End Function
