@@ -634,15 +634,15 @@ Public Class ClassSyakaiHoken
                 Update.AppendLine("UPDATE R_社会保険_月額変更届 SET")
                 Update.AppendLine("  改定 = " + CStr(Kaitei) + ",") '改定
                 Dim tekiyou As Integer
-                tekiyou = System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month)
+                tekiyou = If(SanteiKingaku(0) > 0, System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month), 0)
                 Update.AppendLine("  変更届月_1 = " + tekiyou.ToString + ",") '変更届月_1
                 Update.AppendLine("  変更届額_1 = " + SanteiKingaku(0).ToString + ",") '変更届額_1
                 SanteiDate = SanteiDate.AddMonths(1)
-                tekiyou = System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month)
+                tekiyou = If(SanteiKingaku(1) > 0, System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month), 0)
                 Update.AppendLine("  変更届月_2 = " + tekiyou.ToString + ",") '変更届月_2
                 Update.AppendLine("  変更届額_2 = " + SanteiKingaku(1).ToString + ",") '変更届額_2
                 SanteiDate = SanteiDate.AddMonths(1)
-                tekiyou = System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month)
+                tekiyou = If(SanteiKingaku(2) > 0, System.DateTime.DaysInMonth(SanteiDate.Year, SanteiDate.Month), 0)
                 Update.AppendLine("  変更届月_3 = " + tekiyou.ToString + ",") '変更届月_3
                 Update.AppendLine("  変更届額_3 = " + SanteiKingaku(2).ToString + ",") '変更届額_3
                 Update.AppendLine("  総計 = " + total.ToString + ",") '総計
@@ -846,6 +846,8 @@ Public Class ClassSyakaiHoken
             ' and the 従前 columns stay empty.
             If rs.EOF Then
                 Mode = enumMode.Append
+            Else
+                Mode = enumMode.Edit
             End If
         Finally
             rs.Close()
@@ -987,6 +989,7 @@ Public Class ClassSyakaiHoken
             RecordStaff = New ADODB.Recordset
             ' A pessimistic lock is used because rows are changed in place through this recordset.
             RecordStaff.Open(Query.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
+            Try
             Do Until RecordStaff.EOF
                 Dim De As Boolean = False
                 Try
@@ -1014,10 +1017,14 @@ Public Class ClassSyakaiHoken
                 End If
                 RecordStaff.MoveNext()
             Loop
+            Finally
+                RecordStaff.Close()
+            End Try
             ClassDatabase.DB.CommitTrans()
         Catch ex As Exception
             ' Any failure undoes every row of the run.
             ClassDatabase.DB.RollbackTrans()
+            count = 0
             MsgBox("社会保険の確定処理に失敗しました。" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
 

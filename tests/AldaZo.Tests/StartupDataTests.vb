@@ -114,6 +114,9 @@ Public Class StartupDataTests
 
         hoken.ReNewSyahoKakutei(101, g, 202409)
         Assert.Equal(58000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
+        ' A later decision overwrites the row that the first one added.
+        hoken.ReNewSyahoKakutei(101, hoken.GetHousyuGetugaku(1, 1, 305000, 202404), 202410)
+        Assert.Equal(300000, CInt(TestData.Scalar("SELECT 決定報酬月額（健保） FROM R_社会保険_確定 WHERE 職員ID = 101")))
     End Sub
 
     <Fact>
