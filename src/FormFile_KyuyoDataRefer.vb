@@ -80,6 +80,7 @@ Public Class FormFile_KyuyoDataRefer
 
         'ListView1にフォルダ内のファイル一覧を表示する
         Me.listView1.BeginUpdate()
+        Try
         Me.listView1.Items.Clear()
 
         ' Paths that are not existing directories leave the file list empty.
@@ -96,10 +97,16 @@ Public Class FormFile_KyuyoDataRefer
 
         End If
 
+        Catch ex As UnauthorizedAccessException
+            ' Folders whose contents cannot be read leave the file list empty.
+        Catch ex As IOException
+            ' Folders whose contents cannot be read leave the file list empty.
+        Finally
         Me.listView1.EndUpdate()
 
         'カーソルを元に戻す
         Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
 
     End Sub
 
