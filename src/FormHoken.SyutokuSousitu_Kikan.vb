@@ -62,9 +62,6 @@ Public Class FormHoken_SyutokuSousitu_Kikan
         ElseIf e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
             Me.ButtonClose.PerformClick()
-        ElseIf e.KeyChar = ChrW(Keys.F12) Then
-            e.Handled = True
-            Me.ButtonOk.PerformClick()
         End If
     End Sub
 
