@@ -44,10 +44,10 @@ Partial Public Class FormHoken_GetugakuHenkou
             aryDisplayCondition.Add("LINK_職員マスター.勤務種別 = " & Kinmu.Data)
         End If
 
-        ' 決定データの算定人数を取得
-        SetGetugakuHenkou()
-
         Try
+
+            ' 決定データの算定人数を取得
+            SetGetugakuHenkou()
 
             ' グリッドをクリア
             gridSantei.Rows.Clear()
@@ -372,9 +372,8 @@ Partial Public Class FormHoken_GetugakuHenkou
 
         ' データがある場合
         If ComboBoxSyozoku.Items.Count > 0 Then
-            ' ComboBox.MaxDropDownItems accepts only 1 to 100, so more than 99 departments plus
-            ' the "all" item would throw.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ' ComboBox.MaxDropDownItems accepts only 1 to 100, so the value is capped at 100.
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -433,7 +432,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                 ' Selection happens before redraw resumes, unlike the department combo, which
                 ' selects after its Finally.
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
         Finally
             ' 再描画許可
