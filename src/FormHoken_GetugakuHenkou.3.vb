@@ -151,7 +151,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                         '----------- 2007.04.03 upd start -----------------------------
                         For j = LBound(SikyuMonth) To UBound(SikyuMonth)
                             '----------- 2007.04.03 upd end -------------------------------
-                            Kyuyo(j).Filter = "職員ID = " & rsKojin.Fields("職員ID").Value.ToString
+                            If Kyuyo(j).State <> ADODB.ObjectStateEnum.adStateClosed Then Kyuyo(j).Filter = "職員ID = " & rsKojin.Fields("職員ID").Value.ToString
                             ' A closed recordset or no matching row leaves that month at 0. Months
                             ' without pay data are still passed on.
                             If Kyuyo(j).State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Not Kyuyo(j).EOF Then
@@ -196,6 +196,9 @@ Partial Public Class FormHoken_GetugakuHenkou
                 If Kyuyo(2).State <> ADODB.ObjectStateEnum.adStateClosed Then Kyuyo(2).Close()
             End Try
         Finally
+            For j = LBound(Kyuyo) To UBound(Kyuyo)
+                If Kyuyo(j) IsNot Nothing AndAlso Kyuyo(j).State <> ADODB.ObjectStateEnum.adStateClosed Then Kyuyo(j).Close()
+            Next
             rsKojin.Close()
         End Try
 
@@ -233,6 +236,7 @@ Partial Public Class FormHoken_GetugakuHenkou
         If rs.EOF = False Then
             GetSanteiCount = CInt(rs.Fields("算定数").Value)
         End If
+        rs.Close()
 
     End Function
 #End Region
