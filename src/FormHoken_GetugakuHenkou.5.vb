@@ -50,7 +50,11 @@ Partial Public Class FormHoken_GetugakuHenkou
                     e.Paint(rc, e.PaintParts And DataGridViewPaintParts.Background)
 
                     '結合ヘッダー部分の描画
-                    rc = grid.GetCellDisplayRectangle(22, e.RowIndex, False)
+                    rc = e.CellBounds
+                    rc.Width = grid.Columns(22).Width
+                    For i As Integer = 22 To e.ColumnIndex - 1
+                        rc.X = rc.X - grid.Columns(i).Width
+                    Next
                     rc.X = rc.X + 1
                     rc.Y = rc.Y + 2
                     ' Width spans the three columns minus a 4 px inset. For example, widths 80, 60
@@ -67,7 +71,9 @@ Partial Public Class FormHoken_GetugakuHenkou
                     ' The upper caption is taken from the column being painted. Each column of a
                     ' group repaints the whole band, so all three entries of a group should hold
                     ' the same text, or the band shows whichever column painted last.
-                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
+                    fClr = New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor)
+                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, fClr, rc, sf)
+                    fClr.Dispose()
 
                     '非結合ヘッダー部分の描画
                     rc = e.CellBounds
@@ -153,7 +159,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                     rc = e.CellBounds
                     rc.X = rc.X + 1
                     rc.Y = rc.Y - 1
-                    rc.Width = -1
+                    rc.Width = rc.Width - 1
                     ' ヘッダー右下に隙間ができるため微調整
 
                     ' 調整後の描画範囲で描画
@@ -206,7 +212,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                     rc = e.CellBounds
                     rc.X = rc.X + 1
                     rc.Y = rc.Y - 1
-                    rc.Width = -1
+                    rc.Width = rc.Width - 1
                     ' ヘッダー右下に隙間ができるため微調整
                     ' 調整後の描画範囲で描画
                     e.Paint(rc, e.PaintParts And DataGridViewPaintParts.Background)
@@ -252,7 +258,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                     rc = e.CellBounds
                     rc.X = rc.X + 1
                     rc.Y = rc.Y - 1
-                    rc.Width = -1
+                    rc.Width = rc.Width - 1
                     ' ヘッダー右下に隙間ができるため微調整
                     ' 調整後の描画範囲で描画
                     e.Paint(rc, e.PaintParts And DataGridViewPaintParts.Background)
@@ -301,7 +307,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                     rc = e.CellBounds
                     rc.X = rc.X + 1
                     rc.Y = rc.Y - 1
-                    rc.Width = -1
+                    rc.Width = rc.Width - 1
                     ' ヘッダー右下に隙間ができるため微調整
                     ' 調整後の描画範囲で描画
                     e.Paint(rc, e.PaintParts And DataGridViewPaintParts.Background)
@@ -346,6 +352,7 @@ Partial Public Class FormHoken_GetugakuHenkou
 
             bg.Dispose()
             fg.Dispose()
+            sf.Dispose()
 
             ' This stops the grid's own header painting, which would otherwise draw over the
             ' merged bands.
