@@ -57,13 +57,9 @@ Partial Public Class FormHoken_GetugakuHenkou
                     Value = CInt(IIf(IsNumeric(Grid.Item(e.ColumnIndex, e.RowIndex).Value), Grid.Item(e.ColumnIndex, e.RowIndex).Value, 0))
                     FieldName = "改定"
                     SaveSanteiData(Syozoku, e.ColumnIndex, e.RowIndex, FieldName, Value)
-                    ' A non-zero 改定 value counts the row as marked. Setting it to 0 takes one off
-                    ' the count.
-                    If Value = 0 Then
-                        SanteiCount -= 1
-                    Else
-                        SanteiCount += 1
-                    End If
+                    ' A non-zero 改定 value counts the row as marked. The count is read again from the
+                    ' table, as on load, so it does not depend on the filters in use.
+                    SanteiCount = GetGetugakuHenkouCount()
                 Case 22 '22年の変更届
                     Value = CInt(IIf(IsNumeric(Grid.Item(e.ColumnIndex, e.RowIndex).Value), Grid.Item(e.ColumnIndex, e.RowIndex).Value, 0))
                     FieldName = "変更届月_1"
@@ -268,14 +264,18 @@ Partial Public Class FormHoken_GetugakuHenkou
             ' Opened with a pessimistic lock so the fetched row can be edited and updated in
             ' place.
             rs.Open(stbSQL.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
-            ' When there is no staff row for this ID, a new one is added holding only the ID and
-            ' the number.
-            If rs.EOF Then
-                rs.AddNew()
-                rs.Fields("職員ID").Value = SyokuinID
-            End If
-            rs.Fields("被保険者整理番号").Value = Value
-            rs.Update()
+            Try
+                ' When there is no staff row for this ID, a new one is added holding only the ID and
+                ' the number.
+                If rs.EOF Then
+                    rs.AddNew()
+                    rs.Fields("職員ID").Value = SyokuinID
+                End If
+                rs.Fields("被保険者整理番号").Value = Value
+                rs.Update()
+            Finally
+                rs.Close()
+            End Try
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
