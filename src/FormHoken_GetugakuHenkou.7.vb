@@ -219,7 +219,7 @@ Partial Public Class FormHoken_GetugakuHenkou
             If i = 0 Then
                 ' The month headers are only written on the first row of each page and use that
                 ' row's 算定処理年月.
-                Dim Ym As Integer = CInt(RS.Fields("算定処理年月").Value) Mod 100
+                Dim Ym As Integer = CInt(RS.Fields("算定処理年月").Value)
                 TmpDate = DateTime.Parse(CInt(Ym / 100).ToString & "/" & (Ym Mod 100).ToString & "/1")
                 ' Going back two months and then forward one month twice gives the two months
                 ' before TmpDate and then TmpDate's own month, e.g. June gives ４月, ５月, ６月 as
@@ -330,7 +330,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                            "." & _
                            CInt((SeinenStruct.yymmdd / 100) Mod 100).ToString.PadLeft(2, "0"c)
             Else
-                XlsReport.Cell("**適用改定年月", 0, i).Value = ""
+                XlsReport.Cell("**適用年月", 0, i).Value = ""
             End If
 
             '変更無理由
@@ -350,7 +350,9 @@ Partial Public Class FormHoken_GetugakuHenkou
 
         End While
         '最終行でEndする
-        XlsReport.Page.End()
+        If i > 0 Then
+            XlsReport.Page.End()
+        End If
         'レポート処理終わり
         XlsReport.Report.End()
         'プレビューフォームの読み込み '帳票処理終わりに行う　順不同

@@ -239,6 +239,12 @@ Public Class ScreenTests
             Assert.Equal(1056000, CInt(r.Cells(31).Value))
             Assert.Equal(352000, CInt(r.Cells(32).Value))
             Assert.Equal({360, 25, 22}, {CInt(r.Cells(15).Value), CInt(r.Cells(17).Value), CInt(r.Cells(20).Value)})
+            ' The list layout heads its columns with the three months of pay.
+            Dim doc = MenuDialogTests.PrintWith(Of FormHoken_SanteiKiso_PrintSelect)(Sub(d)
+                                                                                          d.RadioButtonList.Checked = True
+                                                                                          d.Button1.PerformClick()
+                                                                                      End Sub, Sub() f.ButtonPrint.PerformClick())
+            Assert.Equal({"５月", "６月", "７月"}, {"**月1", "**月2", "**月3"}.Select(Function(n) doc.Pages(0).Find(n).Value).ToArray())
             f.ButtonClose.PerformClick()
             Assert.True(f.IsDisposed)
         End Using
