@@ -153,7 +153,9 @@ Partial Public Class FormHoken_GetugakuHenkou
         End While
 
         'レポートの作成を終了します。
-        XlsReport.Page.End()
+        If rowNo > 1 Then
+            XlsReport.Page.End()
+        End If
         XlsReport.Report.End()
 
         _viewerControl.TotalPage = XlsReport.Page.TotalCount
