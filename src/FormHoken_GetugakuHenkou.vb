@@ -411,7 +411,7 @@ Partial Public Class FormHoken_GetugakuHenkou
             Next
 
             ComboBoxKinmuSyubetu.SelectedIndex = 0
-            ComboBoxKinmuSyubetu.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+            ComboBoxKinmuSyubetu.MaxDropDownItems = ComboBoxKinmuSyubetu.Items.Count
 
         Finally
             ModuleMessages.SetRedraw(ComboBoxKinmuSyubetu.Handle, 1)
