@@ -62,7 +62,7 @@ Public Class FormHoken_GetugakuHenkouSelect
     ''----------------------------------------------
     Public ReadOnly Property SelectMonth() As Integer
         Get
-            ' Stays -1 until a grid row becomes current, so with no months listed OK returns -1.
+            ' Stays -1 until a grid row becomes selected, so with no months listed OK returns -1.
             SelectMonth = _selectMonth
         End Get
     End Property
@@ -194,7 +194,9 @@ Public Class FormHoken_GetugakuHenkouSelect
         Dim targetgrid As DataGridView
         targetgrid = CType(sender, DataGridView)
         ' Column 0 holds the yyyymm value, and the displayed label is not used.
-        _selectMonth = targetgrid.Item(0, targetgrid.CurrentCell.RowIndex).Value
+        If targetgrid.SelectedCells.Count > 0 Then
+            _selectMonth = targetgrid.Item(0, targetgrid.SelectedCells(0).RowIndex).Value
+        End If
     End Sub
 
     Private Sub FormHoken_GetugakuHenkouSelect_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
@@ -202,7 +204,12 @@ Public Class FormHoken_GetugakuHenkouSelect
         If e.KeyChar = ChrW(Keys.Escape) Then
             Me.ButtonClose.PerformClick()
             e.Handled = True
-        ElseIf e.KeyChar = ChrW(Keys.F12) Then
+        End If
+    End Sub
+
+    Private Sub FormHoken_GetugakuHenkouSelect_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        ' F12 raises no KeyPress, so it is read here from the key code.
+        If e.KeyCode = Keys.F12 Then
             Me.ButtonOk.PerformClick()
             e.Handled = True
         End If
