@@ -298,7 +298,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxGenbutu6.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxGenbutu6.Location = New System.Drawing.Point(265, 76)
-        Me.TextBoxGenbutu6.MaxLength = 2
+        Me.TextBoxGenbutu6.MaxLength = 32767
         Me.TextBoxGenbutu6.Name = "TextBoxGenbutu6"
         Me.TextBoxGenbutu6.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxGenbutu6.TabIndex = 8
@@ -308,7 +308,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxGenbutu5.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxGenbutu5.Location = New System.Drawing.Point(265, 51)
-        Me.TextBoxGenbutu5.MaxLength = 2
+        Me.TextBoxGenbutu5.MaxLength = 32767
         Me.TextBoxGenbutu5.Name = "TextBoxGenbutu5"
         Me.TextBoxGenbutu5.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxGenbutu5.TabIndex = 5
@@ -318,7 +318,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxGenbutu4.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxGenbutu4.Location = New System.Drawing.Point(265, 26)
-        Me.TextBoxGenbutu4.MaxLength = 2
+        Me.TextBoxGenbutu4.MaxLength = 32767
         Me.TextBoxGenbutu4.Name = "TextBoxGenbutu4"
         Me.TextBoxGenbutu4.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxGenbutu4.TabIndex = 2
@@ -367,7 +367,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxKinsen6.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxKinsen6.Location = New System.Drawing.Point(126, 76)
-        Me.TextBoxKinsen6.MaxLength = 2
+        Me.TextBoxKinsen6.MaxLength = 32767
         Me.TextBoxKinsen6.Name = "TextBoxKinsen6"
         Me.TextBoxKinsen6.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxKinsen6.TabIndex = 7
@@ -377,7 +377,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxKinsen5.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxKinsen5.Location = New System.Drawing.Point(126, 51)
-        Me.TextBoxKinsen5.MaxLength = 2
+        Me.TextBoxKinsen5.MaxLength = 32767
         Me.TextBoxKinsen5.Name = "TextBoxKinsen5"
         Me.TextBoxKinsen5.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxKinsen5.TabIndex = 4
@@ -387,7 +387,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxKinsen4.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxKinsen4.Location = New System.Drawing.Point(126, 26)
-        Me.TextBoxKinsen4.MaxLength = 2
+        Me.TextBoxKinsen4.MaxLength = 32767
         Me.TextBoxKinsen4.Name = "TextBoxKinsen4"
         Me.TextBoxKinsen4.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxKinsen4.TabIndex = 1
@@ -566,7 +566,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxSyuseiHeikin.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxSyuseiHeikin.Location = New System.Drawing.Point(96, 115)
-        Me.TextBoxSyuseiHeikin.MaxLength = 2
+        Me.TextBoxSyuseiHeikin.MaxLength = 32767
         Me.TextBoxSyuseiHeikin.Name = "TextBoxSyuseiHeikin"
         Me.TextBoxSyuseiHeikin.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxSyuseiHeikin.TabIndex = 4
@@ -606,7 +606,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxSyoukyuGetugaku.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxSyoukyuGetugaku.Location = New System.Drawing.Point(96, 65)
-        Me.TextBoxSyoukyuGetugaku.MaxLength = 2
+        Me.TextBoxSyoukyuGetugaku.MaxLength = 32767
         Me.TextBoxSyoukyuGetugaku.Name = "TextBoxSyoukyuGetugaku"
         Me.TextBoxSyoukyuGetugaku.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxSyoukyuGetugaku.TabIndex = 2
@@ -626,7 +626,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxSokyu.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxSokyu.Location = New System.Drawing.Point(96, 40)
-        Me.TextBoxSokyu.MaxLength = 2
+        Me.TextBoxSokyu.MaxLength = 32767
         Me.TextBoxSokyu.Name = "TextBoxSokyu"
         Me.TextBoxSokyu.Size = New System.Drawing.Size(87, 19)
         Me.TextBoxSokyu.TabIndex = 1
@@ -634,9 +634,9 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         'TextBoxBikou
         '
-        Me.TextBoxBikou.ImeMode = System.Windows.Forms.ImeMode.Disable
+        Me.TextBoxBikou.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.TextBoxBikou.Location = New System.Drawing.Point(96, 15)
-        Me.TextBoxBikou.MaxLength = 2
+        Me.TextBoxBikou.MaxLength = 32767
         Me.TextBoxBikou.Name = "TextBoxBikou"
         Me.TextBoxBikou.Size = New System.Drawing.Size(265, 19)
         Me.TextBoxBikou.TabIndex = 0
@@ -709,7 +709,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxKousei.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxKousei.Location = New System.Drawing.Point(96, 43)
-        Me.TextBoxKousei.MaxLength = 2
+        Me.TextBoxKousei.MaxLength = 32767
         Me.TextBoxKousei.Name = "TextBoxKousei"
         Me.TextBoxKousei.Size = New System.Drawing.Size(61, 19)
         Me.TextBoxKousei.TabIndex = 1
@@ -719,7 +719,7 @@ Partial Class FormHoken_SanteiKisoEdit
         '
         Me.TextBoxKenpo.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.TextBoxKenpo.Location = New System.Drawing.Point(96, 18)
-        Me.TextBoxKenpo.MaxLength = 2
+        Me.TextBoxKenpo.MaxLength = 32767
         Me.TextBoxKenpo.Name = "TextBoxKenpo"
         Me.TextBoxKenpo.Size = New System.Drawing.Size(61, 19)
         Me.TextBoxKenpo.TabIndex = 0
