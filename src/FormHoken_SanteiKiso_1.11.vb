@@ -170,6 +170,8 @@ Partial Public Class FormHoken_SanteiKiso_1
 
                             Try
 
+                                If gsantei_Kettei.EOF Then Continue For
+
                                 '一致するレコードの検索
                                 gsantei.Filter = "職員ID = " & gsantei_Kettei.Fields("職員ID").Value.ToString
 
