@@ -246,6 +246,7 @@ Partial Public Class FormHoken_SanteiKiso_1
         If rsCnt.EOF = False Then
             cnt = CType(rsCnt.Fields("算定数").Value, Integer)
         End If
+        rsCnt.Close()
         Return cnt
     End Function
 
