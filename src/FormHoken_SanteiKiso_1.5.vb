@@ -215,7 +215,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                                                       CInt((TekiyouYM.yymmdd / 100) Mod 100).ToString.PadLeft(2, "0"c)
 
             Else
-                XlsReport.Cell("**適用改定年月", 0, RowNO).Value = ""
+                XlsReport.Cell("**適用年月", 0, RowNO).Value = ""
             End If
             XlsReport.Cell("**備考", 0, RowNO).Value = (RS("備考").Value).ToString
 
@@ -239,7 +239,9 @@ Partial Public Class FormHoken_SanteiKiso_1
             RS.MoveNext()
 
         End While
-        XlsReport.Page.End()
+        If RowNO > 0 Then
+            XlsReport.Page.End()
+        End If
 
         XlsReport.Report.End()
 
@@ -248,6 +250,7 @@ Partial Public Class FormHoken_SanteiKiso_1
         _viewerControl.ViewerControl1.Document = XlsReport.Document
 
         _viewerControl.ShowDialog(Me)
+        _viewerControl.Dispose()
 
     End Sub
 
