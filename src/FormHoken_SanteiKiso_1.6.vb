@@ -146,7 +146,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                 XlsReport.Cell("**平均額_" & index.ToString).Value = String.Format("{0:#,0}", If(IsDBNull(RS.Fields("３月平均").Value), 0, CInt(RS.Fields("３月平均").Value)))
 
                 ' The corrected average prints only when it is above zero.
-                If CInt(RS.Fields("修正平均").Value) > 0 Then
+                If Not IsDBNull(RS.Fields("修正平均").Value) AndAlso CInt(RS.Fields("修正平均").Value) > 0 Then
                     XlsReport.Cell("**修正平均額_" & index.ToString).Value = String.Format("{0:#,0}", If(IsDBNull(RS.Fields("修正平均").Value), 0, CInt(RS.Fields("修正平均").Value)))
                 End If
             End If
@@ -177,7 +177,7 @@ Partial Public Class FormHoken_SanteiKiso_1
         End While
 
         ' 最終ページの終了処理
-        XlsReport.Page.End()
+        If index > 1 Then XlsReport.Page.End()
 
         ' レポートファイル終了
         XlsReport.Report.End()
@@ -323,6 +323,7 @@ Partial Public Class FormHoken_SanteiKiso_1
             sqlstr.AppendLine("  計算月 >= 4 AND 計算月 <= 6")
             Dim tmpRs As Recordset = New Recordset
             tmpRs.Open(sqlstr.ToString, ClassDatabase.DB_KYUYO(0).KYUYO, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+            tmpRs.Close()
         Finally
             rs.Close()
         End Try
