@@ -24,6 +24,7 @@ Partial Public Class FormHoken_SanteiKiso_1
             'ヘッダーの背景色ブラシを決定
             Dim backColorBrush As New SolidBrush(grid.ColumnHeadersDefaultCellStyle.BackColor)
             Dim linePen As New Pen(grid.GridColor)
+            Dim foreBrush As New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor)
             Dim gridFont As Font = grid.DefaultCellStyle.Font
 
             Dim sf As New StringFormat() '文字描画設定
@@ -67,7 +68,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
 
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = e.CellBounds
                     ' Y is set from the height alone, not from the cell's own Y. This keeps the
@@ -76,7 +77,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     cellBound.Y = cellBound.Height / 2
                     cellBound.Height = cellBound.Height / 2
                     '小さい方のセル
-                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 12, 13, 14        '同じ値を統合する
 
@@ -101,13 +102,13 @@ Partial Public Class FormHoken_SanteiKiso_1
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
 
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = e.CellBounds
                     cellBound.Y = cellBound.Height / 2
                     cellBound.Height = cellBound.Height / 2
                     '小さい方のセル
-                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 15, 16, 17        '同じ値を統合する
 
@@ -132,13 +133,13 @@ Partial Public Class FormHoken_SanteiKiso_1
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
 
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = e.CellBounds
                     cellBound.Y = cellBound.Height / 2
                     cellBound.Height = cellBound.Height / 2
                     '小さい方のセル
-                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(e.ColumnIndex).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 21, 22, 23        '同じ値を統合する
 
@@ -149,7 +150,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     cellBound = e.CellBounds
                     cellBound.X += 1                                        '境界線半ピクセル分を修正
                     cellBound.Y -= 1                                        '境界線半ピクセル分を修正
-                    cellBound.Width = -1
+                    cellBound.Width -= 1
                     e.Paint(cellBound, (e.PaintParts And DataGridViewPaintParts.Background))
 
                     cellBound = grid.GetCellDisplayRectangle(21, e.RowIndex, False)
@@ -165,7 +166,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     ' Columns 21 and 22 share one lower box labeled with column 21's header.
                     ' Column 23 gets its own box, so column 22's HeaderText is never drawn.
@@ -177,7 +178,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
 
                     '小さい方のセル
-                    g.DrawString(grid.Columns(21).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(21).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(23, e.RowIndex, False)
                     cellBound.X += 1
@@ -187,7 +188,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(23).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(23).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 24, 25, 26        '同じ値を統合する
 
@@ -198,7 +199,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     cellBound = e.CellBounds
                     cellBound.X += 1                                        '境界線半ピクセル分を修正
                     cellBound.Y -= 1                                        '境界線半ピクセル分を修正
-                    cellBound.Width = -1
+                    cellBound.Width -= 1
                     e.Paint(cellBound, (e.PaintParts And DataGridViewPaintParts.Background))
 
                     cellBound = grid.GetCellDisplayRectangle(24, e.RowIndex, False)
@@ -211,7 +212,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     ' Columns 24 and 25 share one lower box, and column 26 gets its own.
                     cellBound = grid.GetCellDisplayRectangle(24, e.RowIndex, False)
@@ -221,7 +222,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(21).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(24).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(26, e.RowIndex, False)
                     cellBound.X += 1
@@ -231,7 +232,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(26).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(26).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 28, 29, 30        '同じ値を統合する
 
@@ -242,7 +243,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     cellBound = e.CellBounds
                     cellBound.X += 1                                        '境界線半ピクセル分を修正
                     cellBound.Y -= 1                                        '境界線半ピクセル分を修正
-                    cellBound.Width = -1
+                    cellBound.Width -= 1
                     e.Paint(cellBound, (e.PaintParts And DataGridViewPaintParts.Background))
 
                     cellBound = grid.GetCellDisplayRectangle(28, e.RowIndex, False)
@@ -256,7 +257,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(28, e.RowIndex, False)
                     cellBound.Y = cellBound.Height / 2
@@ -265,7 +266,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(28).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(28).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(30, e.RowIndex, False)
                     cellBound.X += 1
@@ -275,7 +276,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(30).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(30).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 Case 31, 32, 33        '同じ値を統合する
 
@@ -286,7 +287,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     cellBound = e.CellBounds
                     cellBound.X += 1                                        '境界線半ピクセル分を修正
                     cellBound.Y -= 1                                        '境界線半ピクセル分を修正
-                    cellBound.Width = -1
+                    cellBound.Width -= 1
                     e.Paint(cellBound, (e.PaintParts And DataGridViewPaintParts.Background))
 
                     cellBound = grid.GetCellDisplayRectangle(31, e.RowIndex, False)
@@ -298,7 +299,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(31, e.RowIndex, False)
                     cellBound.Y = cellBound.Height / 2
@@ -307,7 +308,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(31).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(31).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(33, e.RowIndex, False)
                     cellBound.X += 1
@@ -317,7 +318,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(grid.Columns(33).HeaderText, gridFont, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), cellBound, sf)
+                    g.DrawString(grid.Columns(33).HeaderText, gridFont, foreBrush, cellBound, sf)
 
                 ' Other columns paint normally, but Handled is still set below, so they must be
                 ' fully painted here.
@@ -328,6 +329,8 @@ Partial Public Class FormHoken_SanteiKiso_1
             'リソースを解放する
             backColorBrush.Dispose()
             linePen.Dispose()
+            foreBrush.Dispose()
+            sf.Dispose()
 
             'セルの描画が完了したことを知らせる
             e.Handled = True
@@ -465,6 +468,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                 ' Any exception rolls back all steps. Execution then continues to the grid reload
                 ' below in either case.
                 ClassDatabase.DB.RollbackTrans()
+                MessageBox.Show(Me, "再集計に失敗しました。" & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             ' The grid is reloaded with the current filters after the commit or the rollback.
