@@ -76,15 +76,18 @@ Partial Public Class FormHoken_SanteiKiso_1
             ' recordset is still open.
             rec.Open(sql.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
+            Try
             While rec.EOF = False
 
                 Dim SyokuinID As Integer = rec.Fields("職員ID").Value
 
                 'まず修正平均を総計に反映、新しい修正平均はゼロではじめる
-                If CInt(rec.Fields("3月平均").Value) = CInt(rec.Fields("修正平均").Value) Then
+                Dim Cleared As Boolean = False
+                If Not IsDBNull(rec.Fields("3月平均").Value) AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("3月平均").Value) = CInt(rec.Fields("修正平均").Value) Then
                     cmm1.Parameters("@職員ID").Value = SyokuinID
                     cmm1.Parameters("@修正平均").Value = 0
                     cmm1.Execute()
+                    Cleared = True
                 End If
 
                 ' An employee without an M_職員 row gets part category 0.
@@ -101,9 +104,9 @@ Partial Public Class FormHoken_SanteiKiso_1
                 GK(2) = rec.Fields("変更届額_3").Value
 
                 Dim GP(2) As Integer
-                GP(0) = rec.Fields("変更届現物_1").Value
-                GP(1) = rec.Fields("変更届現物_2").Value
-                GP(2) = rec.Fields("変更届現物_3").Value
+                GP(0) = If(IsDBNull(rec.Fields("変更届現物_1").Value), 0, CInt(rec.Fields("変更届現物_1").Value))
+                GP(1) = If(IsDBNull(rec.Fields("変更届現物_2").Value), 0, CInt(rec.Fields("変更届現物_2").Value))
+                GP(2) = If(IsDBNull(rec.Fields("変更届現物_3").Value), 0, CInt(rec.Fields("変更届現物_3").Value))
 
                 ' Soukei and Month3 come from the three months of 変更届額 and 変更届現物, with the
                 ' part-time category passed along.
@@ -127,7 +130,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     Dim keisan_gaku As Integer = Syahogaku.Month3
                     ' A positive 修正平均 replaces the three-month average as the basis for both
                     ' grades. Zero or null means there is no override.
-                    If Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("修正平均").Value) > 0 Then
+                    If Not Cleared AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("修正平均").Value) > 0 Then
                         keisan_gaku = rec.Fields("修正平均").Value
                     End If
                     '報酬額計算に計算区分追加 2018/02/19
@@ -157,6 +160,9 @@ Partial Public Class FormHoken_SanteiKiso_1
                 rec.MoveNext()
 
             End While
+            Finally
+                rec.Close()
+            End Try
 
             Dim items As ModuleComboListBox.ComboItem
             Dim itemHaizoku As ModuleComboListBox.ComboItem
@@ -479,6 +485,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                 End If
 
                 ClassDatabase.DB.CommitTrans()
+                Return True
 
             Catch ex As Exception
                 ClassDatabase.DB.RollbackTrans()

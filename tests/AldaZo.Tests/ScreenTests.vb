@@ -402,6 +402,14 @@ Public Class ScreenTests
                 Next
             Next
             Assert.Equal("合計 4名", f.LabelSanteiCount.Text)
+            ' ３月平均等の修正 takes the average again from the three months (no 現物 entered).
+            FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonSyuukei.PerformClick(),
+                                    Sub(d)
+                                        Dim s As FormHoken_ReSyukei = CType(d, FormHoken_ReSyukei)
+                                        s.RadioButton3Month.Checked = True
+                                        s.ButtonExecute.PerformClick()
+                                    End Sub)
+            Assert.Equal(352000, CInt(TestData.Scalar("SELECT [3月平均] FROM R_社会保険_月額変更届 WHERE 職員ID = 101")))
         End Using
         Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_月額変更届 WHERE 改定 <> 0")))
     End Sub
