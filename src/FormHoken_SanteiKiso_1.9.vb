@@ -74,6 +74,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                 objCom.Execute()
 
                 ClassDatabase.DB.CommitTrans()
+                Return True
 
             Catch ex As Exception
                 ' Any failure in the check or the write rolls back both and shows the error
@@ -124,6 +125,7 @@ Partial Public Class FormHoken_SanteiKiso_1
 
             Dim rs As New ADODB.Recordset
             rs.Open(sql.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockPessimistic)
+            Try
             ' If no employee row exists, one is added holding only the ID and this number.
             If rs.EOF Then
                 rs.AddNew()
@@ -133,6 +135,9 @@ Partial Public Class FormHoken_SanteiKiso_1
             ' no transaction or Catch, so errors reach the caller.
             rs.Fields("被保険者整理番号").Value = Value
             rs.Update()
+            Finally
+                rs.Close()
+            End Try
         Finally
             Me.Cursor = Cursors.Default
 
