@@ -14,7 +14,10 @@ Public Class FormHoken_SanteiKiso_CsvSelect
         If e.KeyChar = ChrW(Keys.Escape) Then
             Call ButtonClose.PerformClick()
             e.Handled = True
-        ElseIf e.KeyChar = ChrW(Keys.F12) Then
+        End If
+    End Sub
+    Private Sub FormHoken_SanteiKiso_CsvSelect_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F12 Then
             Call ButtonOk.PerformClick()
             e.Handled = True
         End If
