@@ -244,9 +244,9 @@ Public Class FormHoken_SikakuSyutoku
         ' Painting is suspended while rows are rebuilt. The Finally restores it even on the early
         ' return for an empty result.
         ModuleMessages.SetRedraw(gridSyutoku.Handle, 0)
+        Dim recRead As ADODB.Recordset = Nothing
         Try
             gridSyutoku.Rows.Clear()
-            Dim recRead As ADODB.Recordset
             'データサーチ
             recRead = CreateSQLSyutoku(Syozoku, Haizoku, enumListMode.GridMode)
             If recRead.EOF = True Then
@@ -287,6 +287,7 @@ Public Class FormHoken_SikakuSyutoku
         Finally
             ModuleMessages.SetRedraw(gridSyutoku.Handle, 1)
             gridSyutoku.Refresh()
+            If recRead IsNot Nothing Then recRead.Close()
         End Try
     End Sub
 
@@ -601,15 +602,17 @@ Public Class FormHoken_SikakuSyutoku
 
         ' When the last sheet is not full, slots row to 4 get only the printed option text. Unused
         ' boxes still show the choices, with no circles or data.
-        For i As Integer = row To 4
-            '空の欄を作る
-            XlsReport.Cell("**和暦_" & i.ToString).Value = yoko_syuhenn
-            XlsReport.Cell("**種別_" & i.ToString).Value = tate_tenntyo
-            XlsReport.Cell("**取得区分_" & i.ToString).Value = syutokukubun_top
-            XlsReport.Cell("**被扶養者_" & i.ToString).Value = hifuyousya_top
-        Next
+        If row > 1 Then
+            For i As Integer = row To 4
+                '空の欄を作る
+                XlsReport.Cell("**和暦_" & i.ToString).Value = yoko_syuhenn
+                XlsReport.Cell("**種別_" & i.ToString).Value = tate_tenntyo
+                XlsReport.Cell("**取得区分_" & i.ToString).Value = syutokukubun_top
+                XlsReport.Cell("**被扶養者_" & i.ToString).Value = hifuyousya_top
+            Next
 
-        XlsReport.Page.End()
+            XlsReport.Page.End()
+        End If
         XlsReport.Report.End()
 
         _viewerControl.TotalPage = XlsReport.Page.TotalCount
@@ -618,6 +621,7 @@ Public Class FormHoken_SikakuSyutoku
 
         ' Modal, so the method returns only after the preview is closed.
         _viewerControl.ShowDialog(Me)
+        _viewerControl.Dispose()
     End Sub
 
     Private Sub ButtonPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
@@ -647,6 +651,7 @@ Public Class FormHoken_SikakuSyutoku
                 End If
             Finally
                 Me.Cursor = Cursors.Default
+                If recShakaiHokenShikaku.State = ADODB.ObjectStateEnum.adStateOpen Then recShakaiHokenShikaku.Close()
             End Try
         Else
             MessageBox.Show(Me, "印刷する職員がありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
