@@ -20,6 +20,11 @@ Public Class FormHoken_Sort
         End Set
     End Property
 
+    Private Sub FormHoken_Sort_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The form must see keys first, as a focused control would otherwise take Escape.
+        Me.KeyPreview = True
+    End Sub
+
     Private Sub FormHoken_Sort_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' Escape goes through the cancel button so both paths set the same DialogResult. Handled
         ' stops further processing of the key.
