@@ -175,6 +175,7 @@ Public Class FormKyuyo_JuminZei
                     ' When the last page is full, the 合計 row goes onto a new page.
                     If gridLine > 51 Then
                         Call KobetuSheetFormatHasNxtPage(gridLine, 4)
+                        pageCount += 1
                         gridLine = 0
                         XlsReport.Page.End()
                         If KobetuPrint_NextPage(bumonMei, shisetuMei, pageCount) <> 0 Then
@@ -197,9 +198,9 @@ Public Class FormKyuyo_JuminZei
                 _viewerControl.TotalPage = XlsReport.Page.TotalCount
                 _viewerControl.ViewerControl1.Document = XlsReport.Document
                 _viewerControl.ShowDialog(Me)
-                _viewerControl.Dispose()
-                XlsReport.Dispose()
             Finally
+                If _viewerControl IsNot Nothing Then _viewerControl.Dispose()
+                If XlsReport IsNot Nothing Then XlsReport.Dispose()
                 Me.Cursor = Cursors.Default
             End Try
         End If
@@ -211,9 +212,12 @@ Public Class FormKyuyo_JuminZei
     Private Sub ButtonTukibetuPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonTukibetuPrint.Click
         Me.Cursor = Cursors.WaitCursor
         Try
-            Call CreateJuminzeiSyukeidatabase()
-            Call Juminzei_XLSPrint()
+            If CreateJuminzeiSyukeidatabase() Then
+                Call Juminzei_XLSPrint()
+            End If
         Finally
+            If JUMINZEI_BUMON_RS IsNot Nothing AndAlso JUMINZEI_BUMON_RS.State <> 0 Then JUMINZEI_BUMON_RS.Close()
+            If JUMINZEI_JITITAI_RS IsNot Nothing AndAlso JUMINZEI_JITITAI_RS.State <> 0 Then JUMINZEI_JITITAI_RS.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -396,9 +400,8 @@ Public Class FormKyuyo_JuminZei
         End Try
 
         If Me.ComboBoxSyozoku.Items.Count > 0 Then
-            ' MaxDropDownItems accepts only 1 to 100, so more than 99 departments plus the "all"
-            ' item would throw here.
-            Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+            ' MaxDropDownItems accepts only 1 to 100, so the item count is capped at 100 here.
+            Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(100, Me.ComboBoxSyozoku.Items.Count)
             Me.ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -434,7 +437,7 @@ Public Class FormKyuyo_JuminZei
 
             Me.ComboBoxHaizoku.SelectedIndex = 0
             ' The same 1 to 100 limit applies to the assignment list.
-            Me.ComboBoxHaizoku.MaxDropDownItems = Me.ComboBoxHaizoku.Items.Count
+            Me.ComboBoxHaizoku.MaxDropDownItems = Math.Min(100, Me.ComboBoxHaizoku.Items.Count)
 
         Finally
             Call SetRedraw(Me.ComboBoxHaizoku.Handle, 1)
@@ -474,6 +477,7 @@ Public Class FormKyuyo_JuminZei
         If checkJuminzeiField() = False Then
             msg = "住民税は取得できませんでした。" & vbCrLf & "住民税の取得列を確認してください。"
             MessageBox.Show(Me, msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Call SetRedraw(Me.gridJuminzei.Handle, 1)
             Exit Sub
         End If
         Try
@@ -1073,11 +1077,14 @@ Public Class FormKyuyo_JuminZei
             Dim r As Rectangle = e.CellBounds
             r.Inflate(-2, -2)
 
-            e.Graphics.DrawString( _
-                dataGrid.Columns(e.ColumnIndex).HeaderText, _
-                dataGrid.ColumnHeadersDefaultCellStyle.Font, _
-                New SolidBrush(dataGrid.ColumnHeadersDefaultCellStyle.ForeColor), _
-                r, format)
+            Using brush As New SolidBrush(dataGrid.ColumnHeadersDefaultCellStyle.ForeColor)
+                e.Graphics.DrawString( _
+                    dataGrid.Columns(e.ColumnIndex).HeaderText, _
+                    dataGrid.ColumnHeadersDefaultCellStyle.Font, _
+                    brush, _
+                    r, format)
+            End Using
+            format.Dispose()
 
             e.Handled = True
         End If
@@ -1322,7 +1329,7 @@ Public Class FormKyuyo_JuminZei
                 XlsReport.Page.End()
                 ' This overload fills only the department header (True) or only the municipality
                 ' header (False).
-                If TukibetuPrint_NextPage(True) <> 0 Then
+                If If(bZitaiGoukeiKakikoumi, TukibetuPrint_NextPage(True), TukibetuPrint_NextPage()) <> 0 Then
                     MessageBox.Show(Me, XlsReport.ErrorMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
@@ -1466,6 +1473,7 @@ Public Class FormKyuyo_JuminZei
         XlsReport.Cell("**市町村").Attr.HorizontalAlignment = AdvanceSoftware.VBReport7.HorizontalAlignment.Center
         XlsReport.Cell("**当月2").Attr.HorizontalAlignment = AdvanceSoftware.VBReport7.HorizontalAlignment.Center
 
+        Return XlsReport.ErrorNo
 
     End Function
 
@@ -1492,6 +1500,7 @@ Public Class FormKyuyo_JuminZei
         XlsReport.Cell("**市町村").Attr.HorizontalAlignment = AdvanceSoftware.VBReport7.HorizontalAlignment.Center
         XlsReport.Cell("**当月2").Attr.HorizontalAlignment = AdvanceSoftware.VBReport7.HorizontalAlignment.Center
 
+        Return XlsReport.ErrorNo
 
     End Function
 
@@ -1544,7 +1553,7 @@ Public Class FormKyuyo_JuminZei
         Dim rowData As DataGridViewRow = Me.gridJuminzei.CurrentRow
 
         ' Each cell edit is its own transaction. Any exception, such as an amount that will not
-        ' parse, rolls the update back and is discarded here.
+        ' parse, rolls the update back and is shown in a message here.
         DB.BeginTrans()
         Try
 
@@ -1564,6 +1573,7 @@ Public Class FormKyuyo_JuminZei
         Catch ex As Exception
 
             DB.RollbackTrans()
+            MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
