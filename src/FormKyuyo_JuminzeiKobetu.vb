@@ -86,8 +86,9 @@ Public Class FormKyuyo_JuminzeiKobetu
                 Dim Syozoku As ComboItem = CType(ComboBoxSyozoku.SelectedItem, ComboItem)
                 Dim strPivotIn As New ArrayList
                 Call SetStartYMToEndYM(sYearMonth, GetKensakuEndYearMonth(sYearMonth), strPivotIn)
-                Call CreateChousyoGokei(sYearMonth, Jititai, Syozoku, strPivotIn)
-                Call XLSPrintSyokuin(sYearMonth, strPivotIn)
+                If CreateChousyoGokei(sYearMonth, Jititai, Syozoku, strPivotIn) Then
+                    Call XLSPrintSyokuin(sYearMonth, strPivotIn)
+                End If
             Finally
                 Cursor = Cursors.Default
             End Try
@@ -100,8 +101,9 @@ Public Class FormKyuyo_JuminzeiKobetu
                 Call SetStartYMToEndYM(sYearMonth, GetKensakuEndYearMonth(sYearMonth), strPivotIn)
                 ' The municipality summary takes no department filter. Only the municipality combo
                 ' applies to it.
-                Call CreateChousyoGokei(sYearMonth, Jititai, strPivotIn)
-                Call XLSPrintSyukei(sYearMonth, strPivotIn)
+                If CreateChousyoGokei(sYearMonth, Jititai, strPivotIn) Then
+                    Call XLSPrintSyukei(sYearMonth, strPivotIn)
+                End If
             Finally
                 Cursor = Cursors.Default
             End Try
@@ -465,6 +467,7 @@ Public Class FormKyuyo_JuminzeiKobetu
         End If
 
         Try
+            If KOBETU_RS IsNot Nothing AndAlso KOBETU_RS.State <> ADODB.ObjectStateEnum.adStateClosed Then KOBETU_RS.Close()
             KOBETU_RS = New ADODB.Recordset
             KOBETU_RS.Open(Sql.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             ' MoveLast fills in RecordCount for the keyset cursor. MoveFirst then puts the cursor
@@ -474,6 +477,7 @@ Public Class FormKyuyo_JuminzeiKobetu
                 KOBETU_RS.MoveFirst()
                 CountRsSyukeiKobetu = KOBETU_RS.RecordCount
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show("R_住民税_集計データの作成エラーです。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -639,6 +643,7 @@ Public Class FormKyuyo_JuminzeiKobetu
         End If
 
         Try
+            If KOBETU_RS IsNot Nothing AndAlso KOBETU_RS.State <> ADODB.ObjectStateEnum.adStateClosed Then KOBETU_RS.Close()
             KOBETU_RS = New ADODB.Recordset
             KOBETU_RS.Open(Sql.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
             If KOBETU_RS.EOF = False Then
@@ -646,6 +651,7 @@ Public Class FormKyuyo_JuminzeiKobetu
                 KOBETU_RS.MoveFirst()
                 CountRsSyukeiKobetu = KOBETU_RS.RecordCount
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show("R_住民税_集計データの作成エラーです。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -674,9 +680,10 @@ Public Class FormKyuyo_JuminzeiKobetu
 
                     Dim strPivotIn As New ArrayList
                     Call SetStartYMToEndYM(sYearMonth, GetKensakuEndYearMonth(sYearMonth), strPivotIn)
-                    Call CreateChousyoGokei(sYearMonth, Jititai, Syozoku, strPivotIn)
-                    Call XmlExportSyokuin(sYearMonth, strPivotIn)
-                    Call CsvExport()
+                    If CreateChousyoGokei(sYearMonth, Jititai, Syozoku, strPivotIn) Then
+                        Call XmlExportSyokuin(sYearMonth, strPivotIn)
+                        Call CsvExport()
+                    End If
                 End If
             Finally
                 Cursor = Cursors.Default
@@ -691,9 +698,10 @@ Public Class FormKyuyo_JuminzeiKobetu
 
                 Dim strPivotIn As New ArrayList
                 Call SetStartYMToEndYM(sYearMonth, GetKensakuEndYearMonth(sYearMonth), strPivotIn)
-                Call CreateChousyoGokei(sYearMonth, Jititai, strPivotIn)
-                Call XmlExportSyukei(sYearMonth, strPivotIn)
-                Call CsvExport()
+                If CreateChousyoGokei(sYearMonth, Jititai, strPivotIn) Then
+                    Call XmlExportSyukei(sYearMonth, strPivotIn)
+                    Call CsvExport()
+                End If
             End If
         Else
             MessageBox.Show(Me, "印刷の種類を選択してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -980,7 +988,7 @@ Public Class FormKyuyo_JuminzeiKobetu
             While KOBETU_RS.EOF = False
                 ' A change of department closes the previous department's subtotal before the new
                 ' department's first row is added.
-                If lastBumon <> CStr(KOBETU_RS.Fields("所属名").Value()) Then
+                If lastBumon <> If(IsDBNull(KOBETU_RS.Fields("所属名").Value()), "", CStr(KOBETU_RS.Fields("所属名").Value())) Then
                     If Not idxLine Then
                         ' PageCount counts the rows of the current department and is reset at each
                         ' change. The check after the loop therefore adds the last subtotal only
@@ -1278,6 +1286,18 @@ Public Class FormKyuyo_JuminzeiKobetu
             strPivotIn.Add("計")
 
             While KOBETU_RS.EOF = False
+                ' When the page is full at a department change, the previous department continues
+                ' on a new page that holds only its subtotal, as at the end of the report.
+                If y > Y_MAX - 1 AndAlso PageCount > 0 AndAlso bumonMei <> KOBETU_RS.Fields("所属名").Value.ToString() Then
+                    Call BumonSheetFormatHasNxtPageSyokuin(y, 3)
+                    y = 0
+                    PageCount += 1
+                    XlsReport.Page.End()
+                    If NextPageSyokuin(PageCount, strPivotIn, bumonMei) <> ErrorNo.NoError Then
+                        MessageBox.Show(Me, XlsReport.ErrorMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
+                    End If
+                End If
                 ' The overflow branch is tested before the department change. y starts at Y_MAX,
                 ' so the first record always opens page 1 here, and the empty initial bumonMei
                 ' never produces a totals row. A department longer than 36 rows continues on a new
@@ -1301,7 +1321,7 @@ Public Class FormKyuyo_JuminzeiKobetu
                     ' PageCount is never reset here, so page numbers run on across departments.
                     PageCount += 1
                     XlsReport.Page.End()
-                    If NextPageSyokuin(PageCount, strPivotIn, CStr(KOBETU_RS.Fields("所属名").Value)) <> ErrorNo.NoError Then
+                    If NextPageSyokuin(PageCount, strPivotIn, If(IsDBNull(KOBETU_RS.Fields("所属名").Value()), "", CStr(KOBETU_RS.Fields("所属名").Value))) <> ErrorNo.NoError Then
                         MessageBox.Show(Me, XlsReport.ErrorMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
