@@ -97,7 +97,9 @@ Public Class FormKyuyo_JuminzeiTukibetu
             ' The month list must be filled before the query, because the PIVOT IN clause is built
             ' from it. XLSPrint then appends 計 to this same list.
             SetStartYMToEndYM(selectYearMonth, GetKensakuEndYearMonth(selectYearMonth), PivotIn)
-            CreateChousyoGokei(selectYearMonth, selectJititai, PivotIn)
+            If Not CreateChousyoGokei(selectYearMonth, selectJititai, PivotIn) Then
+                Exit Sub
+            End If
 
             XLSPrint(selectYearMonth, PivotIn)
 
@@ -124,7 +126,9 @@ Public Class FormKyuyo_JuminzeiTukibetu
 
                 Dim PivotIn As New ArrayList
                 SetStartYMToEndYM(selectYearMonth, GetKensakuEndYearMonth(selectYearMonth), PivotIn)
-                CreateChousyoGokei(selectYearMonth, selectJititai, PivotIn)
+                If Not CreateChousyoGokei(selectYearMonth, selectJititai, PivotIn) Then
+                    Exit Sub
+                End If
 
                 ' CsvExport reads the XML that XmlExport writes, so these two calls must stay in
                 ' this order.
@@ -218,9 +222,8 @@ Public Class FormKyuyo_JuminzeiTukibetu
 
         ' 取得したデータの数によってコンボボックスの表示数を設定し、インデックスを設定
         If ComboBoxJititai.Items.Count > 0 Then
-            ' MaxDropDownItems accepts 1 to 100. More than 99 municipalities plus the "すべての所属"
-            ' entry would make this assignment throw.
-            ComboBoxJititai.MaxDropDownItems = ComboBoxJititai.Items.Count
+            ' MaxDropDownItems accepts 1 to 100, so the item count is capped at 100 here.
+            ComboBoxJititai.MaxDropDownItems = Math.Min(ComboBoxJititai.Items.Count, 100)
             ComboBoxJititai.SelectedIndex = 0
         End If
 
@@ -706,6 +709,9 @@ Public Class FormKyuyo_JuminzeiTukibetu
         Try
             ' KOBETU_RS is shared by XLSPrint and XmlExport, and both read it through to EOF. Each
             ' button click reopens it here before reading.
+            If KOBETU_RS IsNot Nothing AndAlso (KOBETU_RS.State And ObjectStateEnum.adStateOpen) <> 0 Then
+                KOBETU_RS.Close()
+            End If
             KOBETU_RS = New Recordset
             ' A keyset cursor is needed for MoveLast and MoveFirst; a forward-only cursor cannot
             ' move back.
@@ -727,7 +733,7 @@ Public Class FormKyuyo_JuminzeiTukibetu
 
         End Try
 
-        Return False
+        Return True
 
     End Function
 
