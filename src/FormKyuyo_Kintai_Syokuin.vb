@@ -92,13 +92,17 @@ Public Class FormKyuyo_Kintai_Syokuin
       ' bottom edges inside the panel.
       rc.Width -= 1
       rc.Height -= 1
-      e.Graphics.DrawRectangle(New Pen(Color.Green), rc)
+      Using p As New Pen(Color.Green)
+         e.Graphics.DrawRectangle(p, rc)
+      End Using
    End Sub
    Private Sub PanelTitle2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelTitle2.Paint
       Dim rc As Rectangle = e.ClipRectangle
       rc.Width -= 1
       rc.Height -= 1
-      e.Graphics.DrawRectangle(New Pen(Color.Blue), rc)
+      Using p As New Pen(Color.Blue)
+         e.Graphics.DrawRectangle(p, rc)
+      End Using
    End Sub
 
    Private Sub FormKyuyo_Kintai_Syokuin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
