@@ -434,7 +434,7 @@ Public Class FormMainMenu
                             Dim CtrlSp As Form = Nothing
                             ' Exit For leaves CtrlSp on the matching child, so Activate below
                             ' brings that form to the front.
-                            For Each CtrlSp In Me.MdiChildren
+                            For Each CtrlSp In FormMdiParent.MdiChildren
                                 If TypeOf CtrlSp Is FormHoken_GetugakuHenkou Then
                                     Exist = True
                                     Exit For
@@ -490,11 +490,13 @@ Public Class FormMainMenu
                                 Else
                                     Me.Cursor = Cursors.Default
                                     MessageBox.Show(Me, "資格届の対象となる職員は見つかりませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    FHokenSIK.Dispose()
                                     CType(sender, Button).PerformClick()
                                 End If
                             Else
                                 CType(sender, Button).PerformClick()
                             End If
+                            HokenSIK.Dispose()
 
                         Case FormHoken_Menu.enumMenu.ShikakuSousitu
                             FHoken_Menu.Dispose()
@@ -510,11 +512,13 @@ Public Class FormMainMenu
                                 Else
                                     Me.Cursor = Cursors.Default
                                     MessageBox.Show(Me, "喪失届の対象となる職員は見つかりませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    FHokenShikkakuSousitu.Dispose()
                                     CType(sender, Button).PerformClick()
                                 End If
                             Else
                                 CType(sender, Button).PerformClick()
                             End If
+                            HokenSousituKikan.Dispose()
 
                         Case Else
                     End Select
@@ -685,14 +689,18 @@ Public Class FormMainMenu
                     Case Else
                         Return
                 End Select
-                e.Graphics.FillRectangle(New SolidBrush(p), r)
+                Using br As New SolidBrush(p)
+                    e.Graphics.FillRectangle(br, r)
+                End Using
+                Using pn As New Pen(c, 1.0!)
                 ' Only the last shaded row gets a bottom edge, which closes each column into one
                 ' box. The side edges are drawn on every row.
                 If (e.Column <> 5 AndAlso (e.Row = 14)) OrElse (e.Column = 5 AndAlso (e.Row = 11)) Then
-                    e.Graphics.DrawLine(New Pen(c, 1.0!), r.Left, r.Bottom, r.Right, r.Bottom)
+                    e.Graphics.DrawLine(pn, r.Left, r.Bottom, r.Right, r.Bottom)
                 End If
-                e.Graphics.DrawLine(New Pen(c, 1.0!), r.Left, r.Top, r.Left, r.Bottom)
-                e.Graphics.DrawLine(New Pen(c, 1.0!), r.Right, r.Top, r.Right, r.Bottom)
+                e.Graphics.DrawLine(pn, r.Left, r.Top, r.Left, r.Bottom)
+                e.Graphics.DrawLine(pn, r.Right, r.Top, r.Right, r.Bottom)
+                End Using
             End If
         End If
 
