@@ -210,6 +210,7 @@ Public Class FormMas_CityPrint
                 _viewerControl.TotalPage = XlsReport.Page.TotalCount
                 _viewerControl.ViewerControl1.Document = XlsReport.Document
                 _viewerControl.ShowDialog(Me)
+                _viewerControl.Dispose()
 
             Else
                 MessageBox.Show(Me, "住民税納付先データはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
