@@ -234,6 +234,7 @@ Public Class FormMas_CitySearch
     End Sub
 
     Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
+        If gridCity.CurrentRow Is Nothing Then Exit Sub
 
         Dim Sql As New StringBuilder
         With Sql
