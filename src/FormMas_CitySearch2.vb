@@ -185,6 +185,9 @@ Public Class FormMas_CitySearch2
     ''' <remarks></remarks>
     Private Sub gridCity_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridCity.CellDoubleClick
 
+        'ヘッダーのダブルクリックは選択としない
+        If e.RowIndex < 0 Then Exit Sub
+
         ClickOK()
 
     End Sub
@@ -195,6 +198,7 @@ Public Class FormMas_CitySearch2
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ClickOK()
+        If gridCity.CurrentRow Is Nothing Then Exit Sub
 
         ' The owner must be a FormMas_SyokuinJuminZei, or the cast throws.
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
