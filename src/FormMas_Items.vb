@@ -420,7 +420,7 @@ Public Class FormMas_Items
             End Try
             ' カレントセルを設定
             If Me.gridCoopSanteiKisoItem.Rows.Count > 0 Then
-                Me.gridCoopGetugakuHenkouItem.CurrentCell = Nothing
+                Me.gridCoopSanteiKisoItem.CurrentCell = Nothing
                 Me.gridCoopSanteiKisoItem.CurrentCell = Me.gridCoopSanteiKisoItem.Rows(0).Cells(enumGridCoopItem.KyuyoItemName)
             End If
 
@@ -871,13 +871,13 @@ Public Class FormMas_Items
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim value As Integer = DirectCast(row.Cells(enumGridCoopItem.coopItemNo).Value, Integer)
-            ' CInt rounds the quotient half to even, so 2400 gives 2, 2500 gives 2 and 2600 gives
-            ' 3. The right-hand list is rebuilt only when this rounded group differs from the last
+            ' Integer division gives the thousands group, so 2400, 2500 and 2600 all give
+            ' 2. The right-hand list is rebuilt only when this group differs from the last
             ' one shown, and that group value is shared by all four tabs.
-            If Me.ViewKyuyoMeisayType <> CInt(value / 1000) Then
+            If Me.ViewKyuyoMeisayType <> value \ 1000 Then
                 '給与項目表示閲覧中の場合、表示項目の大別が変わった場合は表示をする
                 SetGridKyuyoItem(value)
-                Me.ViewKyuyoMeisayType = CInt(value / 1000)
+                Me.ViewKyuyoMeisayType = value \ 1000
             End If
         Catch
         Finally
@@ -902,12 +902,12 @@ Public Class FormMas_Items
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim value As Integer = DirectCast(row.Cells(enumGridCoopItem.coopItemNo).Value, Integer)
-            ' Same rounded grouping as on the salary tab: 2600 / 1000 rounds to 3, so it counts as
-            ' the same group as 3000 and does not rebuild the list.
-            If Me.ViewKyuyoMeisayType <> CInt(value / 1000) Then
+            ' Same grouping as on the salary tab: 2600 \ 1000 gives 2, so it counts as
+            ' a different group from 3000 and rebuilds the list.
+            If Me.ViewKyuyoMeisayType <> value \ 1000 Then
                 '給与項目表示閲覧中の場合、表示項目の大別が変わった場合は表示をする
                 SetGridSyoyoItem(value)
-                Me.ViewKyuyoMeisayType = CInt(value / 1000)
+                Me.ViewKyuyoMeisayType = value \ 1000
             End If
         Catch
         Finally
@@ -932,12 +932,12 @@ Public Class FormMas_Items
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim value As Integer = DirectCast(row.Cells(enumGridCoopItem.coopItemNo).Value, Integer)
-            ' Same rounded grouping as on the salary tab; the list is refilled only when the group
+            ' Same grouping as on the salary tab; the list is refilled only when the group
             ' changes.
-            If Me.ViewKyuyoMeisayType <> CInt(value / 1000) Then
+            If Me.ViewKyuyoMeisayType <> value \ 1000 Then
                 '給与項目表示閲覧中の場合、表示項目の大別が変わった場合は表示をする
                 SetGridGetugakuHenkouItem(value)
-                Me.ViewKyuyoMeisayType = CInt(value / 1000)
+                Me.ViewKyuyoMeisayType = value \ 1000
             End If
         Catch
         Finally
@@ -1290,12 +1290,12 @@ Public Class FormMas_Items
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim value As Integer = DirectCast(row.Cells(enumGridCoopItem.coopItemNo).Value, Integer)
-            ' Same rounded grouping as on the other tabs; the shared group value also decides
+            ' Same grouping as on the other tabs; the shared group value also decides
             ' whether this tab refreshes after another tab was used.
-            If Me.ViewKyuyoMeisayType <> CInt(value / 1000) Then
+            If Me.ViewKyuyoMeisayType <> value \ 1000 Then
                 '給与項目表示閲覧中の場合、表示項目の大別が変わった場合は表示をする
-                SetGridGetugakuHenkouItem(value)
-                Me.ViewKyuyoMeisayType = CInt(value / 1000)
+                SetGridSanteiKisoItem(value)
+                Me.ViewKyuyoMeisayType = value \ 1000
             End If
         Catch
         Finally
