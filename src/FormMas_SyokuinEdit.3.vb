@@ -239,7 +239,7 @@ Partial Public Class FormMas_SyokuinEdit
                 End If
                 ' The field is read only when a column name was set. Otherwise the July box is
                 ' cleared.
-                If JuminzeiField.Over6gatu IsNot Nothing Then
+                If JuminzeiField.Over6gatu <> "" Then
                     If IsNumeric(R.Fields(JuminzeiField.Over6gatu).Value) Then
                         TextBoxJuminZei7.Text = CInt(R.Fields(JuminzeiField.Over6gatu).Value).ToString("#,###")
                     End If
