@@ -303,46 +303,51 @@ Partial Public Class FormMas_SyokuinEdit
         Dim rs As New ADODB.Recordset
         rs.Open(SQL.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
-        If rs.EOF Then
-            SQL = New System.Text.StringBuilder
-            SQL.AppendLine("INSERT INTO M_職員_部署 (")
-            SQL.AppendLine("  職員ID,")
-            SQL.AppendLine("  部署名,")
-            SQL.AppendLine("  常勤換算")
-            SQL.AppendLine(") VALUES (")
-            SQL.AppendLine(SyokuinID.ToString & ",")
-            SQL.AppendLine("  @部署名,")
-            SQL.AppendLine("  @常勤換算")
-            SQL.AppendLine(")")
-        Else
-            SQL = New System.Text.StringBuilder
-            SQL.AppendLine("UPDATE M_職員_部署 SET")
-            SQL.AppendLine("  部署名 = @部署名,")
-            SQL.AppendLine("  常勤換算 = @常勤換算")
-            SQL.AppendLine("WHERE")
-            SQL.AppendLine("  職員ID = " & SyokuinID.ToString)
-        End If
+        Try
+            If rs.EOF Then
+                SQL = New System.Text.StringBuilder
+                SQL.AppendLine("INSERT INTO M_職員_部署 (")
+                SQL.AppendLine("  職員ID,")
+                SQL.AppendLine("  部署名,")
+                SQL.AppendLine("  常勤換算")
+                SQL.AppendLine(") VALUES (")
+                SQL.AppendLine(SyokuinID.ToString & ",")
+                SQL.AppendLine("  @部署名,")
+                SQL.AppendLine("  @常勤換算")
+                SQL.AppendLine(")")
+            Else
+                SQL = New System.Text.StringBuilder
+                SQL.AppendLine("UPDATE M_職員_部署 SET")
+                SQL.AppendLine("  部署名 = @部署名,")
+                SQL.AppendLine("  常勤換算 = @常勤換算")
+                SQL.AppendLine("WHERE")
+                SQL.AppendLine("  職員ID = " & SyokuinID.ToString)
+            End If
 
-        cm.CreateParameter("@部署名", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput)
-        cm.CreateParameter("@常勤換算", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput)
+            cm.CreateParameter("@部署名", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput)
+            cm.CreateParameter("@常勤換算", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput)
 
-        cm.CommandText = SQL.ToString
+            cm.CommandText = SQL.ToString
 
-        ' An empty department name is stored as NULL. The combo's displayed text is stored, not a
-        ' list code.
-        If Me.ComboBoxBusyo.Text <> "" Then
-            cm.Parameters("@部署名").Value = Me.ComboBoxBusyo.Text
-        Else
-            cm.Parameters("@部署名").Value = System.DBNull.Value
-        End If
-        ' Equivalence is kept as Double, so fractional values such as 0.8 are preserved.
-        If IsNumeric(Me.TextBoxJoukinKanzan.Text) Then
-            cm.Parameters("@常勤換算").Value = CDbl(Me.TextBoxJoukinKanzan.Text)
-        Else
-            cm.Parameters("@常勤換算").Value = System.DBNull.Value
-        End If
+            ' An empty department name is stored as NULL. The combo's displayed text is stored, not a
+            ' list code.
+            If Me.ComboBoxBusyo.Text <> "" Then
+                cm.Parameters("@部署名").Value = Me.ComboBoxBusyo.Text
+            Else
+                cm.Parameters("@部署名").Value = System.DBNull.Value
+            End If
+            ' Equivalence is kept as Double, so fractional values such as 0.8 are preserved.
+            If IsNumeric(Me.TextBoxJoukinKanzan.Text) Then
+                cm.Parameters("@常勤換算").Value = CDbl(Me.TextBoxJoukinKanzan.Text)
+            Else
+                cm.Parameters("@常勤換算").Value = System.DBNull.Value
+            End If
 
-        cm.Execute()
+            cm.Execute()
+
+        Finally
+            rs.Close()
+        End Try
 
     End Sub
 
