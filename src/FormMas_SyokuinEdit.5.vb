@@ -476,7 +476,7 @@ Partial Public Class FormMas_SyokuinEdit
 
 #End Region
 
-        ElseIf e.KeyCode = Keys.Right Then
+        ElseIf e.KeyCode = Keys.Left Then
 
             If Me.ActiveControl Is gridHijoukin_2 Then
                 '非常勤-2の列の先頭であれば、非常勤-1の列に動かす
