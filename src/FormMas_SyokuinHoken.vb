@@ -836,6 +836,7 @@ Public Class FormMas_SyokuinHoken
 				ClassDatabase.DB.CommitTrans()
 			Catch ex As Exception
 				ClassDatabase.DB.RollbackTrans()
+				MessageBox.Show(Me, "社会保険データの更新に失敗しました。" & vbNewLine & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 			End Try
 		Finally
 			Me.Cursor = System.Windows.Forms.Cursors.Default
@@ -979,6 +980,7 @@ Public Class FormMas_SyokuinHoken
 			'背景
 			Dim backColorBrush As New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.BackColor)
 			Dim gridLineBrush As New Pen(Grid.GridColor)
+			Dim foreColorBrush As New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor)
 			'項目名
 			Dim redrawFont As Font = Grid.DefaultCellStyle.Font
 			Dim redrawRectangle As Rectangle
@@ -999,7 +1001,7 @@ Public Class FormMas_SyokuinHoken
 					redrawRectangle = e.CellBounds
 					redrawRectangle.X = redrawRectangle.X + 1
 					redrawRectangle.Y = redrawRectangle.Y - 1
-					redrawRectangle.Width = -1
+					redrawRectangle.Width = redrawRectangle.Width - 1
 					e.Paint(redrawRectangle, (e.PaintParts And DataGridViewPaintParts.Background))
 
 					' GetCellDisplayRectangle returns an empty rectangle for a column that is not
@@ -1017,7 +1019,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(MergeCells(e.ColumnIndex), redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(MergeCells(enumGrid.KenpoGetugaku), redrawFont, foreColorBrush, redrawRectangle, sf)
 
 					redrawRectangle = Grid.GetCellDisplayRectangle(enumGrid.KenpoGetugaku, e.RowIndex, False)
 					redrawRectangle.Y = redrawRectangle.Height / 2
@@ -1028,7 +1030,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(Grid.Columns(enumGrid.KenpoGetugaku).HeaderText, redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(Grid.Columns(enumGrid.KenpoGetugaku).HeaderText, redrawFont, foreColorBrush, redrawRectangle, sf)
 
 					redrawRectangle = Grid.GetCellDisplayRectangle(enumGrid.KenpoToukyu, e.RowIndex, False)
 					redrawRectangle.X = redrawRectangle.X + 1
@@ -1041,7 +1043,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(Grid.Columns(enumGrid.KenpoToukyu).HeaderText, redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(Grid.Columns(enumGrid.KenpoToukyu).HeaderText, redrawFont, foreColorBrush, redrawRectangle, sf)
 
 				Case enumGrid.NenkinGetugaku, enumGrid.NenkinTani, enumGrid.NenkinToukyu
 
@@ -1050,7 +1052,7 @@ Public Class FormMas_SyokuinHoken
 					redrawRectangle = e.CellBounds
 					redrawRectangle.X = redrawRectangle.X + 1
 					redrawRectangle.Y = redrawRectangle.Y - 1
-					redrawRectangle.Width = -1
+					redrawRectangle.Width = redrawRectangle.Width - 1
 					e.Paint(redrawRectangle, (e.PaintParts And DataGridViewPaintParts.Background))
 
 					redrawRectangle = Grid.GetCellDisplayRectangle(enumGrid.NenkinGetugaku, e.RowIndex, False)
@@ -1067,7 +1069,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(MergeCells(e.ColumnIndex), redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(MergeCells(enumGrid.NenkinGetugaku), redrawFont, foreColorBrush, redrawRectangle, sf)
 
 					redrawRectangle = Grid.GetCellDisplayRectangle(enumGrid.NenkinGetugaku, e.RowIndex, False)
 					redrawRectangle.Y = redrawRectangle.Height / 2
@@ -1078,7 +1080,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(Grid.Columns(enumGrid.NenkinGetugaku).HeaderText, redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(Grid.Columns(enumGrid.NenkinGetugaku).HeaderText, redrawFont, foreColorBrush, redrawRectangle, sf)
 
 					redrawRectangle = Grid.GetCellDisplayRectangle(enumGrid.NenkinToukyu, e.RowIndex, False)
 					redrawRectangle.X = redrawRectangle.X + 1
@@ -1091,7 +1093,7 @@ Public Class FormMas_SyokuinHoken
 					System.Windows.Forms.ControlPaint.DrawBorder3D( _
 					e.Graphics, redrawRectangle, Border3DStyle.RaisedInner, Border3DSide.All)
 
-					e.Graphics.DrawString(Grid.Columns(enumGrid.NenkinToukyu).HeaderText, redrawFont, New SolidBrush(Grid.ColumnHeadersDefaultCellStyle.ForeColor), redrawRectangle, sf)
+					e.Graphics.DrawString(Grid.Columns(enumGrid.NenkinToukyu).HeaderText, redrawFont, foreColorBrush, redrawRectangle, sf)
 
 				Case Else
 
@@ -1101,6 +1103,8 @@ Public Class FormMas_SyokuinHoken
 
 			backColorBrush.Dispose()
 			gridLineBrush.Dispose()
+			foreColorBrush.Dispose()
+			sf.Dispose()
 
 			' Handled is set for every header cell, so columns outside the two groups are painted
 			' by the e.Paint call above rather than by the grid.
@@ -1313,12 +1317,16 @@ Public Class FormMas_SyokuinHoken
 
 		' CreatePrintList returns an open recordset; an empty one means no staff member is checked
 		' under the current filters.
-		If Not RS.EOF Then
-			Call PrintList_XLSPrint(RS)
-		Else
-			MessageBox.Show(Me, "印刷するデータはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
-			Exit Sub
-		End If
+		Try
+			If Not RS.EOF Then
+				Call PrintList_XLSPrint(RS)
+			Else
+				MessageBox.Show(Me, "印刷するデータはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+				Exit Sub
+			End If
+		Finally
+			RS.Close()
+		End Try
 
 	End Sub
 
@@ -1412,11 +1420,15 @@ Public Class FormMas_SyokuinHoken
 
 			RS = CreatePrintList(xSyozoku, xHaizoku)
 
-			If Not RS.EOF Then
-				Call PrintTuti_XLSPrint(RS)
-			Else
-				MessageBox.Show(Me, "印刷するデータはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
-			End If
+			Try
+				If Not RS.EOF Then
+					Call PrintTuti_XLSPrint(RS)
+				Else
+					MessageBox.Show(Me, "印刷するデータはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+				End If
+			Finally
+				RS.Close()
+			End Try
 
 		End If
 
@@ -1501,6 +1513,14 @@ Public Class FormMas_SyokuinHoken
 			End If
 
 			Do Until RS.EOF
+
+				' When 所属 changes while the open sheet already holds one notice, that sheet is
+				' closed first, so each 所属 starts on a sheet of its own.
+				If Syozoku <> RS.Fields("所属名").Value.ToString AndAlso Page = 2 Then
+					Page = 1
+					PageCount = PageCount + 1
+					XlsReport.Page.End()
+				End If
 
 				' Two notices share one sheet. Page is 1 or 2 and selects the _1 or _2 cells, and
 				' a new sheet starts only when Page is back to 1.
@@ -1590,12 +1610,6 @@ Public Class FormMas_SyokuinHoken
 					XlsReport.Cell("**年金保険料_今回_" & Page.ToString).Value = StrConv(String.Format("{0:#,0}", SyakaiGaku.Nenkin), VbStrConv.Wide) & " 円"
 				Else
 					XlsReport.Cell("**年金保険料_今回_" & Page.ToString).Value = ""
-				End If
-
-				' After a row whose 所属 differs from the previous row's, Page is forced to 2, so
-				' the increment below closes the sheet and the next row starts a new one.
-				If Syozoku <> RS.Fields("所属名").Value.ToString Then
-					Page = 2
 				End If
 
 				Syozoku = RS.Fields("所属名").Value.ToString
@@ -1824,7 +1838,7 @@ Public Class FormMas_SyokuinHoken
 
 		PrintAll = Not PrintAll
 
-		If PrintAll Then
+		If Not PrintAll Then
 			ButtonAllSelect.Text = "全解除(&S)"
 			ButtonAllSelect.BackColor = Color.Plum
 		Else
@@ -1877,8 +1891,11 @@ Public Class FormMas_SyokuinHoken
 
 		Else
 			MessageBox.Show(Me, "ＣＳＶ出力するデータはありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+			RS.Close()
 			Exit Sub
 		End If
+
+		RS.Close()
 
 	End Sub
 
@@ -1899,10 +1916,10 @@ Public Class FormMas_SyokuinHoken
 		NewDeleteRow.Item("氏名") = "氏名"
 		NewDeleteRow.Item("整理番号") = "整理番号"
 		NewDeleteRow.Item("取得年月日") = "取得年月日"
-		NewDeleteRow.Item("前回標準報酬月額（健康保険）") = "標準報酬月額（健康保険）"
-		NewDeleteRow.Item("前回標準報酬月額（健康保険）等級") = "標準報酬月額（健康保険）等級"
-		NewDeleteRow.Item("前回標準報酬月額（厚生年金）") = "標準報酬月額（厚生年金）"
-		NewDeleteRow.Item("前回標準報酬月額（厚生年金）等級") = "標準報酬月額（厚生年金）等級"
+		NewDeleteRow.Item("前回標準報酬月額（健康保険）") = "前回標準報酬月額（健康保険）"
+		NewDeleteRow.Item("前回標準報酬月額（健康保険）等級") = "前回標準報酬月額（健康保険）等級"
+		NewDeleteRow.Item("前回標準報酬月額（厚生年金）") = "前回標準報酬月額（厚生年金）"
+		NewDeleteRow.Item("前回標準報酬月額（厚生年金）等級") = "前回標準報酬月額（厚生年金）等級"
 		NewDeleteRow.Item("標準報酬月額（健康保険）") = "標準報酬月額（健康保険）"
 		NewDeleteRow.Item("標準報酬月額（健康保険）等級") = "標準報酬月額（健康保険）等級"
 		NewDeleteRow.Item("標準報酬月額（厚生年金）") = "標準報酬月額（厚生年金）"

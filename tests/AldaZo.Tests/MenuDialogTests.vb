@@ -167,6 +167,8 @@ Public Class MenuDialogTests
             Assert.Equal("令和6年10月分給与より次の通り『変更』となりましたので通知します。", page.Find("**通知_1_2").Value)
             Assert.Equal("料率変更".PadRight(24), page.Find("**理由_1").Value)
             Assert.Equal("令和6年10月1日", page.Find("**印刷年月日_1").Value)
+            ' Two notices a sheet; 伊藤 opens 第一事業所's first sheet and shares it with the next.
+            Assert.Equal({"田中 恵子　様", "山田 太郎　様", "伊藤 健　様", "佐藤 花子　様", "高橋 美咲　様", "鈴木 一郎　様"}, doc.Pages.SelectMany(Function(p) {p.Find("**氏名_1")?.Value, p.Find("**氏名_2")?.Value}).ToArray())
         End Using
     End Sub
 
