@@ -69,6 +69,18 @@ Public Class FormMas_SyokuinJuminZei
     ''' municipalities for rows that are being cleared or added.
     ''' </summary>
     Dim LoadingSyokuin As Boolean = False
+
+    ''' <summary>
+    ''' True once the municipality cell has entered edit mode, so that CellValidated only looks up
+    ''' and saves input that the user has edited.
+    ''' </summary>
+    Dim JuminZeiEdited As Boolean = False
+
+    Private Sub GridSyokuin_CellBeginEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles GridSyokuin.CellBeginEdit
+        If e.ColumnIndex = enumGrid.JuminZei Then
+            JuminZeiEdited = True
+        End If
+    End Sub
     Private Sub FormMas_SyokuinJuminZei_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Me.Cursor = Cursors.WaitCursor
         ' The designer size becomes the minimum before the form is resized to the MDI client area.
@@ -499,7 +511,8 @@ Public Class FormMas_SyokuinJuminZei
     Private Sub GridSyokuin_CellValidated(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridSyokuin.CellValidated
         Dim dgv As DataGridView = DirectCast(sender, DataGridView)
         Dim Jititai As stSyubetu
-        If e.RowIndex >= 0 AndAlso e.ColumnIndex = enumGrid.JuminZei Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = enumGrid.JuminZei AndAlso JuminZeiEdited Then
+            JuminZeiEdited = False
             Cursor = Cursors.WaitCursor
             Try
                 Dim rowData As System.Windows.Forms.DataGridViewRow = dgv.Rows(e.RowIndex)
@@ -615,7 +628,7 @@ Public Class FormMas_SyokuinJuminZei
             ResistJuminzei(ID, ts)
 
             ' Returns focus to the input cell of the row that was edited.
-            Me.GridSyokuin.CurrentCell = GridSyokuin.Item(enumGrid.JuminZei, eRowIndexGrdSyokuin)
+            Me.BeginInvoke(New MethodInvoker(Sub() If eRowIndexGrdSyokuin < GridSyokuin.Rows.Count Then Me.GridSyokuin.CurrentCell = GridSyokuin.Item(enumGrid.JuminZei, eRowIndexGrdSyokuin)))
         End If
 
         ' Cancel after typed input clears both cells. Cancel after the button leaves them as they
@@ -623,7 +636,9 @@ Public Class FormMas_SyokuinJuminZei
         If (enumGrid.KensakuButton <> eColIndexGrdSyokuin AndAlso frm.DialogResult = System.Windows.Forms.DialogResult.Cancel) Then
             GridSyokuin.Item(enumGrid.JititaiCode, eRowIndexGrdSyokuin).Value = ""
             GridSyokuin.Item(enumGrid.JuminZei, eRowIndexGrdSyokuin).Value = ""
+            ResistJuminzei(ID, ts)
         End If
+        frm.Dispose()
     End Sub
     ''' <summary>メニューバーの絞込ボタンが押されたときのイベントハンドラ</summary>
     Private Sub ButtonSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
