@@ -848,7 +848,7 @@ Public Class FormMas_SyokuinKyuyoKaizen
       ClassDatabase.DB.CommitTrans()
       ClassDatabase.DB_KYUYO(0).KYUYO.CommitTrans()
     Catch ex As Exception
-      ClassDatabase.DB.CommitTrans()
+      ClassDatabase.DB.RollbackTrans()
       ClassDatabase.DB_KYUYO(0).KYUYO.RollbackTrans()
       MessageBox.Show(Me, rowData.Cells(enumGrid.SyokuinName).Value.ToString & "さんの登録に失敗しました。", Me.Text, _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -918,7 +918,11 @@ MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button
       ' The report uses the grid's query without the name filter, so it can list more people than
       ' the grid shows.
       Dim rs As Recordset = CreateKyuyoKaizen(SelectSyozoku, SelectHaizoku, SelectKinmuSyubetu, SelectKinmuKeitai, SelectKyuyoKaizen)
-      KyuyoKaizen_XLSPrint(rs, SelectSyozoku, SelectHaizoku, SelectKinmuSyubetu, SelectKinmuKeitai, SelectKyuyoKaizen)
+      Try
+        KyuyoKaizen_XLSPrint(rs, SelectSyozoku, SelectHaizoku, SelectKinmuSyubetu, SelectKinmuKeitai, SelectKyuyoKaizen)
+      Finally
+        rs.Close()
+      End Try
     Finally
       Me.Cursor = Cursors.Default
     End Try
@@ -948,7 +952,9 @@ MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button
 
 
 
-    Syo = RS.Fields("所属名").Value.ToString
+    If Not RS.EOF Then
+      Syo = RS.Fields("所属名").Value.ToString
+    End If
     Do Until RS.EOF
       Syo = RS.Fields("所属名").Value.ToString
       If RecCnt = 0 Then
