@@ -1008,7 +1008,7 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
     Private Sub gridKyuyoItem_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridKyuyoItem.CellDoubleClick
         Dim grid As DataGridView = CType(sender, DataGridView)
         Dim newCoopItem As Boolean = True
-        If e.ColumnIndex = enumGridKyuyoItem.itemName Then
+        If e.ColumnIndex = enumGridKyuyoItem.itemName AndAlso e.RowIndex >= 0 Then
             Dim kyuyoItemNo As Integer = CType(grid.Item(enumGridKyuyoItem.itemNo, e.RowIndex).Value, Integer)
             Dim currentRow As DataGridViewRow = gridAldaZoItem.CurrentRow
             If currentRow.Cells(enumGridCoopItem.KyuyoItemNo).Value Is Nothing = False Then
@@ -1143,6 +1143,8 @@ Public Class FormMas_SyokuinPrintSyoguKaizen
             format.LineAlignment = StringAlignment.Center
             e.Graphics.DrawString(rowNo.ToString, _
                 grid.DefaultCellStyle.Font, brush, rect, format)
+            format.Dispose()
+            fontTobuzure.Dispose()
         End Using
     End Sub
 
