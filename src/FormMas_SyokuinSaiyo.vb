@@ -288,7 +288,7 @@ Public Class FormMas_SyokuinSaiyo
         ' This flag stops GridSyokuin_CellValueChanged from saving while rows are being added.
         LoadingSyokuin = True
         ' SelectionChanged is detached during the load so it cannot move the current cell while
-        ' rows are added. RowValidated is detached alongside it. Both are reattached after the
+        ' rows are added. RowValidated is detached alongside it. Both are reattached in the
         ' Finally block.
         RemoveHandler GridSyokuin.SelectionChanged, AddressOf GridSyokuin_SelectionChanged
         RemoveHandler GridSyokuin.RowValidated, AddressOf GridSyokuin_RowValidated
@@ -431,11 +431,11 @@ Public Class FormMas_SyokuinSaiyo
             SetRedraw(GridSyokuin.Handle, 1)
             GridSyokuin.Refresh()
             Me.Cursor = Cursors.Default
+            AddHandler GridSyokuin.SelectionChanged, AddressOf GridSyokuin_SelectionChanged
+            AddHandler GridSyokuin.RowValidated, AddressOf GridSyokuin_RowValidated
         End Try
         ' The count is left-padded to 3 characters, e.g. 42 shows as "表示人数（ 42人）".
         Me.LabelCount.Text = "表示人数（" & count.ToString.PadLeft(3) & "人）"
-        AddHandler GridSyokuin.SelectionChanged, AddressOf GridSyokuin_SelectionChanged
-        AddHandler GridSyokuin.RowValidated, AddressOf GridSyokuin_RowValidated
         If GridSyokuin.Rows.Count > 0 Then
             ' The 採用年月日 column is the only editable one, so the first row opens on it.
             GridSyokuin.CurrentCell = GridSyokuin.Item(CInt(enumGrid.SaiyoNengappi), 0)
