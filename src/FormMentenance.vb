@@ -22,6 +22,8 @@ Public Class FormMentenance
         Dim rs As New ADODB.Recordset
         rs = ClassDatabase.DB.OpenSchema(ADODB.SchemaEnum.adSchemaTables)
 
+        Try
+
         While Not rs.EOF
             If rs Is Nothing Then Return
 
@@ -49,6 +51,9 @@ Public Class FormMentenance
 
             rs.MoveNext()
         End While
+        Finally
+            rs.Close()
+        End Try
 
     End Sub
 
