@@ -22,6 +22,12 @@ Public Class FormMessagePrint
         Me.TimerBrink.Enabled = True
     End Sub
 
+    Private Sub FormMessagePrint_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        Me.TimerBrink.Enabled = False
+        RemoveHandler TimerBrink.Tick, AddressOf TimerBrink_Tick
+        Me.TimerBrink.Dispose()
+    End Sub
+
     Private Sub TimerBrink_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.LabelWaitMessage.Visible = Not Me.LabelWaitMessage.Visible
     End Sub
