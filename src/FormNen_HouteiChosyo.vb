@@ -188,6 +188,7 @@ Public Class FormNen_HouteiChosyo
     Private Sub ButtonPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPrint.Click
         Me.Cursor = Cursors.WaitCursor
         Try
+            If ComboBoxYear.SelectedIndex < 0 Then Exit Sub
             CreateChousyoGokei()
             XLSPrint()
         Finally
@@ -573,6 +574,7 @@ Public Class FormNen_HouteiChosyo
             ' Searched again for each 年調 row, so it is not opened forward-only like the other
             ' recordsets.
             rs.Open(sql.ToString, ClassDatabase.DB_KYUYO(DbSelect).SYOKUIN, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
+            Try
 
             '	年調処理（金額集計）
             sql = New StringBuilder
@@ -586,6 +588,7 @@ Public Class FormNen_HouteiChosyo
 
             Dim rs2 As New ADODB.Recordset
             rs2.Open(sql.ToString, ClassDatabase.DB_KYUYO(DbSelect).KYUYO, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+            Try
 
             Dim FilterStr As String
             Do While rs2.EOF = False
@@ -595,10 +598,10 @@ Public Class FormNen_HouteiChosyo
 
                 '' 処理年に退職した者を支払額で集計する
                 If rs.EOF = False Then
-                    ' Only employees whose 退職年月日 falls in the processing year are counted. Each
-                    ' needs a 計算区分 row, because the LEFT JOIN otherwise leaves 税金欄 Null and CInt
-                    ' throws.
-                    If CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan AndAlso IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
+                    ' 甲欄 employees who did not retire in the processing year had the year-end
+                    ' adjustment; those who did fall through to the 中途退職 group. Each needs a 計算区分
+                    ' row, because the LEFT JOIN otherwise leaves 税金欄 Null and CInt throws.
+                    If CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan AndAlso Not (IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear) Then
 
                         '// 甲欄で総支払額が500万円以上の場合
                         If CLng(rs2.Fields("総支払額").Value) >= 5000000 Then
@@ -643,6 +646,12 @@ Public Class FormNen_HouteiChosyo
                 End If
                 rs2.MoveNext()
             Loop
+            Finally
+                rs2.Close()
+            End Try
+            Finally
+                rs.Close()
+            End Try
 
         End If
 
@@ -652,6 +661,7 @@ Public Class FormNen_HouteiChosyo
 
         Me.Cursor = Cursors.WaitCursor
         Try
+            If ComboBoxYear.SelectedIndex < 0 Then Exit Sub
             CreateChousyoGokei()
 
             SaveFileDialog1.Filter = "ＣＳＶ(カンマ区切り)(*.csv)|*.csv"

@@ -39,6 +39,9 @@ Public Class ReportTests
         TestData.OpenSample()
         ClassDatabase.DB_KYUYO(1).KYUYO.Execute("UPDATE 年調 SET 源泉所得税計 = 0 WHERE 職員ID = 103")
         ClassDatabase.DB_KYUYO(1).SYOKUIN.Execute("UPDATE 計算区分 SET 税金欄 = 2 WHERE 職員ID = 105")
+        ' 101 (甲欄) stays and had the year-end adjustment; 106 (甲欄) left in September 2023.
+        ClassDatabase.DB_KYUYO(1).KYUYO.Execute("UPDATE 年調 SET 総支払額 = 6000000 WHERE 職員ID = 101")
+        ClassDatabase.DB_KYUYO(1).KYUYO.Execute("UPDATE 年調 SET 総支払額 = 3000000 WHERE 職員ID = 106")
         Using form As New FormNen_HouteiChosyo
             form.Show()
             Assert.Equal("2023年", form.ComboBoxYear.Text)
@@ -58,6 +61,8 @@ Public Class ReportTests
             Assert.Equal(86400L, page.Find("**源泉徴収額", 0, 6).Value)
             Assert.Equal("小計", page.Find("**支給月", 0, 14).Value)
             Assert.Equal({"1人", "2人", "1人", "1人", "5人"}, {"**源無年調人数", "**年調人数", "**年調なし人数", "**退職者", "**合計"}.Select(Function(n) page.Find(n).Value).ToArray())
+            ' 甲欄 of 5 million or more, and leavers of 2.5 million or more.
+            Assert.Equal({"1", 6000000L, "1", 3000000L}, {page.Find("**人数3", 0, 0).Value, page.Find("**支払金額3", 0, 0).Value, page.Find("**人数3", 0, 2).Value, page.Find("**支払金額3", 0, 2).Value})
             preview.Dispose()
         End Using
     End Sub
