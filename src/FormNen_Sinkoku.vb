@@ -244,20 +244,24 @@ Public Class FormNen_Sinkoku
 
                     RS = CreateSinkokuSQL(Syozoku)
 
-                    ' An empty result opens no preview and only reports that there was nothing to
-                    ' print.
-                    If RS.EOF = False Then
+                    Try
+                        ' An empty result opens no preview and only reports that there was nothing to
+                        ' print.
+                        If RS.EOF = False Then
 
-                        Call PrintOutFuyoKojo(RS)
+                            Call PrintOutFuyoKojo(RS)
 
-                    Else
+                        Else
 
-                        ' The cursor is reset before the message box so the box does not appear
-                        ' over a wait cursor. Finally resets it again.
-                        Me.Cursor = Cursors.Default
-                        MessageBox.Show(Me, "印刷するデータがありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            ' The cursor is reset before the message box so the box does not appear
+                            ' over a wait cursor. Finally resets it again.
+                            Me.Cursor = Cursors.Default
+                            MessageBox.Show(Me, "印刷するデータがありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-                    End If
+                        End If
+                    Finally
+                        RS.Close()
+                    End Try
 
                 Else
 
@@ -295,16 +299,20 @@ Public Class FormNen_Sinkoku
                     Syozoku = ComboBoxSyozoku.Items(ComboBoxSyozoku.SelectedIndex)
                     RS = CreateSinkokuSQL(Syozoku)
 
-                    If RS.EOF = False Then
+                    Try
+                        If RS.EOF = False Then
 
-                        Call PrintOutHokenKojo(RS)
+                            Call PrintOutHokenKojo(RS)
 
-                    Else
+                        Else
 
-                        Me.Cursor = Cursors.Default
-                        MessageBox.Show(Me, "印刷するデータがありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Me.Cursor = Cursors.Default
+                            MessageBox.Show(Me, "印刷するデータがありませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-                    End If
+                        End If
+                    Finally
+                        RS.Close()
+                    End Try
 
                 Else
 
