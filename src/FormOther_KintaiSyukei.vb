@@ -302,7 +302,7 @@ Public Class FormOther_KintaiSyukei
         Do Until RS.EOF
 
             ' A new department always starts a new page, even when the current page has room left.
-            If buffSyozoku <> RS.Fields("所属名").Value.ToString() Then
+            If RowCount > 0 AndAlso buffSyozoku <> RS.Fields("所属名").Value.ToString() Then
                 XlsReport.Page.End()
 
                 RowCount = 0
@@ -374,7 +374,9 @@ Public Class FormOther_KintaiSyukei
 
         Loop
 
-        XlsReport.Page.End()
+        If RowCount > 0 Then
+            XlsReport.Page.End()
+        End If
 
         '印刷終了
         XlsReport.Report.End()
@@ -383,6 +385,7 @@ Public Class FormOther_KintaiSyukei
         ModuleXlsReport._viewerControl.ViewerControl1.Document = ModuleXlsReport.XlsReport.Document
 
         CType(ModuleXlsReport._viewerControl, Form).ShowDialog(Me)
+        CType(ModuleXlsReport._viewerControl, Form).Dispose()
 
     End Sub
 
@@ -390,9 +393,9 @@ Public Class FormOther_KintaiSyukei
 
         Me.Cursor = Cursors.WaitCursor
 
-        Try
+        Dim RS As ADODB.Recordset = Nothing
 
-            Dim RS As ADODB.Recordset
+        Try
 
             RS = CreateKintaiList()
 
@@ -408,6 +411,7 @@ Public Class FormOther_KintaiSyukei
 
         Finally
 
+            If RS IsNot Nothing Then RS.Close()
             Me.Cursor = Cursors.Default
 
         End Try
@@ -574,9 +578,9 @@ Public Class FormOther_KintaiSyukei
 
         Me.Cursor = Cursors.WaitCursor
 
-        Try
+        Dim RS As ADODB.Recordset = Nothing
 
-            Dim RS As ADODB.Recordset
+        Try
 
             RS = CreateKintaiList()
 
@@ -595,6 +599,7 @@ Public Class FormOther_KintaiSyukei
 
         Finally
 
+            If RS IsNot Nothing Then RS.Close()
             Me.Cursor = Cursors.Default
 
         End Try
