@@ -45,7 +45,7 @@ Public Class FormOther_KyuyoKaizenSyozoku
                 rs.Update()
             Next
             SavesetSyozoku = True
-        Catch ex As System.ExecutionEngineException
+        Catch ex As Exception
             SavesetSyozoku = False
             MessageBox.Show("所属設定の登録に失敗しました。" & vbCrLf & ex.Message, Me.Text _
                            , MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -66,7 +66,11 @@ Public Class FormOther_KyuyoKaizenSyozoku
         If e.KeyChar = Chr(Keys.Escape) Then
             Me.ButtonClose.PerformClick()
             e.Handled = True
-        ElseIf e.KeyChar = Chr(Keys.F12) Then
+        End If
+    End Sub
+
+    Private Sub FormOther_KyuyoKaizenSyozoku_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.F12 Then
             Me.ButtonOk.PerformClick()
             e.Handled = True
         End If
@@ -108,8 +112,13 @@ Public Class FormOther_KyuyoKaizenSyozoku
             SQL.AppendLine("ORDER BY")
             SQL.AppendLine("  所属ID")
             rs = New ADODB.Recordset
-            rs.Open(SQL.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly _
-                , ADODB.LockTypeEnum.adLockReadOnly)
+            Try
+                rs.Open(SQL.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly _
+                    , ADODB.LockTypeEnum.adLockReadOnly)
+            Catch
+                rsKyuyo.Close()
+                Throw
+            End Try
             Try
                 Do Until rs.EOF
                     Dim row As New DataGridViewRow
@@ -142,6 +151,7 @@ Public Class FormOther_KyuyoKaizenSyozoku
                 gridSyozoku.Rows.Add(row1)
             Finally
                 rs.Close()
+                rsKyuyo.Close()
             End Try
         Finally
 
