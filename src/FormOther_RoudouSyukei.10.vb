@@ -93,6 +93,7 @@ Partial Public Class FormOther_RoudouSyukei
             ' A keyset cursor lets this recordset be scrolled both ways across the repeated
             ' ADOFindFirst lookups. The salary and bonus reads only move forward.
             KeisanRs.Open(sql.ToString(), ClassDatabase.DB_KYUYO(year).SYOKUIN, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly, -1)
+            Try
 
             sql = New System.Text.StringBuilder
             sql.AppendLine("SELECT")
@@ -339,6 +340,9 @@ Partial Public Class FormOther_RoudouSyukei
                 End If
             Finally
                 KyuyoRs.Close()
+            End Try
+            Finally
+                KeisanRs.Close()
             End Try
         Next
         '全集計
