@@ -62,14 +62,18 @@ Partial Public Class FormOther_RoudouSyukei
         SQL.AppendLine("  明細項目")
         MyRecordset = New Recordset
         MyRecordset.Open(SQL.ToString, DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-        Do Until MyRecordset.EOF
-            ' The two lists stay parallel, so the same index gives an item's number and its
-            ' printed name.
-            SikyuNo.Add(MyRecordset.Fields("明細項目").Value.ToString)
-            SikyuTitle.Add(MyRecordset.Fields("印刷明細項目名").Value.ToString)
-            Count += 1
-            MyRecordset.MoveNext()
-        Loop
+        Try
+            Do Until MyRecordset.EOF
+                ' The two lists stay parallel, so the same index gives an item's number and its
+                ' printed name.
+                SikyuNo.Add(MyRecordset.Fields("明細項目").Value.ToString)
+                SikyuTitle.Add(MyRecordset.Fields("印刷明細項目名").Value.ToString)
+                Count += 1
+                MyRecordset.MoveNext()
+            Loop
+        Finally
+            MyRecordset.Close()
+        End Try
 
 
         ' Equals each list's length, and is 0 when no item matches.
