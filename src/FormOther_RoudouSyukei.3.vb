@@ -188,7 +188,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_4 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_4 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         ' This counts months paid, not persons. An employee paid in all twelve
@@ -214,7 +214,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_5 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_5 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -237,7 +237,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_6 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_6 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -260,7 +260,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_7 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_7 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -283,7 +283,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_8 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_8 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -306,7 +306,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_9 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_9 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -330,7 +330,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_10 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_10 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -353,7 +353,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_11 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_11 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -376,7 +376,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_12 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_12 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -400,7 +400,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_1 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_1 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -423,7 +423,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_2 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_2 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -446,7 +446,7 @@ Partial Public Class FormOther_RoudouSyukei
                             roujin.EvverelSikyu.Kyuyo_3 += thresKoyou
                             roujin.EvverelSikyu.Gokei += thresKoyou
                             roujin.EvverelNinzu.Kyuyo_3 += 1
-                            Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                            roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                         End If
 
                         thresRoudou += 1
@@ -471,7 +471,7 @@ Partial Public Class FormOther_RoudouSyukei
                                 roujin.EvverelSikyu.Syouyo_1 += thresKoyou
                                 roujin.EvverelSikyu.Gokei += thresKoyou
                                 roujin.EvverelNinzu.Syouyo_1 += 1
-                                Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                                roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                             End If
 
                             thresRoudou += 1
@@ -499,7 +499,7 @@ Partial Public Class FormOther_RoudouSyukei
                                 roujin.EvverelSikyu.Syouyo_2 += thresKoyou
                                 roujin.EvverelSikyu.Gokei += thresKoyou
                                 roujin.EvverelNinzu.Syouyo_2 += 1
-                                Gokei.EvverelNinzu.Gokei = Gokei.EvverelNinzu.Gokei + 1
+                                roujin.EvverelNinzu.Gokei = roujin.EvverelNinzu.Gokei + 1
                             End If
 
                             thresRoudou += 1
@@ -584,6 +584,7 @@ Partial Public Class FormOther_RoudouSyukei
                             zengai = Nothing
                             taisyou = Nothing
                             roujin = Nothing
+                            Gokei = Nothing
 
                             SyozokuName = Recordset.Fields("所属名").Value.ToString
                             Bunrui = CType(Recordset.Fields("分類").Value, Integer)

@@ -182,7 +182,9 @@ Public Class ScreenTests
         Assert.True(i > 0)
         Assert.Equal("うち高年齢者以外,,""352,000"",""352,000"",""352,000"",""352,000"",,,,,,,,,""640,000"",,""2,048,000""", lines(i + 1))
         Assert.Equal("うち高年齢者,,""124,000"",""124,000"",""124,000"",""124,000"",,,,,,,,,,,""496,000""", lines(i + 2))
-        Assert.Equal("高年齢者人数,,1,1,1,1,,,,,,,,,,,", lines(i + 3))
+        Assert.Equal("高年齢者人数,,1,1,1,1,,,,,,,,,,,4", lines(i + 3))
+        ' 第一事業所's lines count its own staff, not 本部's as well.
+        Assert.True(Array.IndexOf(lines, "雇用保険有(高齢含む),,""807,000"",""807,000"",""807,000"",""807,000"",,,,,,,,,""1,480,000"",,""4,708,000""", i + 1) > 0)
         Using f As New FormOther_RoudouSyukei
             f.Show()
             f.RadioButtonTinginDaichou.Checked = True
