@@ -160,6 +160,7 @@ Partial Public Class FormOther_RoudouSyukei
         ' Start must come before File, so the template opened by File belongs to this report run.
         XlsReport.Report.Start()
         XlsReport.Report.File()
+        GaisanNextPage(1)
 
         ' Both End calls must come before TotalCount and Document are read, so the preview gets
         ' the finished document and the full page count.
