@@ -21,6 +21,7 @@ Partial Public Class FormOther_RoudouSyukei
         Dim EvverelFlag As Integer = -1                      '1:雇用保険該当者 0:雇用保険非該当者
         Dim EvverelGaiSikyu As New stTingin                 '雇用保険対象外の賃金(区分0)
         Dim EvverelGaiKyuyo As New stTingin                 '雇用保険対象外の賃金(区分0以外)
+        Dim ReportOpen As Boolean = False                    'レポート作成中
 
         '賞与月の配列№を取得
         For Idx As Integer = 0 To SyouyoMonthArray.Count - 1
@@ -80,6 +81,7 @@ Partial Public Class FormOther_RoudouSyukei
                 _viewerControl.ViewerControl1.Clear()
                 _viewerControl.DocumentTitle = "労働保険算定賃金台帳"
                 XlsReport.Report.Start()
+                ReportOpen = True
                 XlsReport.Report.File()
                 ' The first row's department is captured before the first page header so the
                 ' header and later break checks use the same name.
@@ -553,6 +555,7 @@ Partial Public Class FormOther_RoudouSyukei
                 ' Closes the last page before the report ends, so it is included in TotalCount.
                 XlsReport.Page.End()
                 XlsReport.Report.End()
+                ReportOpen = False
                 ' TotalPage is set before Document is assigned to the viewer.
                 _viewerControl.TotalPage = XlsReport.Page.TotalCount
                 _viewerControl.ViewerControl1.Document = XlsReport.Document
@@ -563,6 +566,11 @@ Partial Public Class FormOther_RoudouSyukei
                 XlsReport.Dispose()
             End If
         Finally
+            If ReportOpen Then
+                XlsReport.Report.End()
+                _viewerControl.Dispose()
+                XlsReport.Dispose()
+            End If
             EvverelGaiKomoku.Close()
             Tingin.Close()
         End Try
