@@ -441,7 +441,7 @@ Partial Public Class FormOther_RoudouSyukei
                                 ' One ledger row is kept per staff ID, department and insurance
                                 ' value. A person whose value differs between months gets a
                                 ' separate row for each.
-                                P_TinginRs.Filter = "職員ID = " & KyuyoNendoRs.Fields("職員ID").Value.ToString & " AND 所属名 = '" & KyuyoNendoRs.Fields("所属名").Value.ToString & "' AND 雇用保険 = " & Hoken
+                                P_TinginRs.Filter = "職員ID = " & KyuyoNendoRs.Fields("職員ID").Value.ToString & " AND 所属名 = '" & Replace(KyuyoNendoRs.Fields("所属名").Value.ToString, "'", "''") & "' AND 雇用保険 = " & Hoken
 
                                 If P_TinginRs.EOF Then
                                     P_TinginRs.AddNew()
@@ -492,7 +492,7 @@ Partial Public Class FormOther_RoudouSyukei
                                     ' One item row per department, classification and item name
                                     ' collects amounts across all staff. A new row gets its keys
                                     ' here, and each month's amount is added to its 給与 column.
-                                    P_TinginGaiRs.Filter = "所属名 = '" & P_TinginRs.Fields("所属名").Value.ToString & "' AND 分類 = " & P_TinginRs.Fields("分類").Value.ToString & " AND 項目名 = '" & KoumokumeiArray(seq).ToString & "'"
+                                    P_TinginGaiRs.Filter = "所属名 = '" & Replace(P_TinginRs.Fields("所属名").Value.ToString, "'", "''") & "' AND 分類 = " & P_TinginRs.Fields("分類").Value.ToString & " AND 項目名 = '" & Replace(KoumokumeiArray(seq).ToString, "'", "''") & "'"
 
                                     If P_TinginGaiRs.EOF Then
                                         P_TinginGaiRs.AddNew()
@@ -521,6 +521,7 @@ Partial Public Class FormOther_RoudouSyukei
                         Finally
 
                             KyuyoNendoRs.Close()
+                            KeisanKBRs.Close()
                         End Try
 
                     End If
