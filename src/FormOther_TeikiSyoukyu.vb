@@ -540,6 +540,11 @@ Public Class FormOther_TeikiSyoukyu
                   Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
+        If RsTee.EditMode <> ADODB.EditModeEnum.adEditNone Then
+            RsTee.CancelUpdate()
+        End If
+        RsTee.Close()
+
     End Sub
 
 
@@ -908,7 +913,7 @@ Public Class FormOther_TeikiSyoukyu
 
         ' Editing is blocked while the year box differs from the applied SyoriYear, so values are
         ' never saved under a year the user did not confirm.
-        Dim myear As Integer = CInt(TextBoxYear.Text)
+        Dim myear As Integer = If(IsNumeric(TextBoxYear.Text), CInt(TextBoxYear.Text), 0)
 
         If SyoriYear <> myear Then
             If MessageBox.Show(Me, "処理年は変更されています。変更するには年変更をクリックしてください。" & vbCrLf & _
@@ -1041,7 +1046,7 @@ Public Class FormOther_TeikiSyoukyu
             If RS.EOF Then
                 RS.AddNew()
                 RS.Fields("職員ID").Value = SyokuinID
-                RS.Fields("処理年月").Value = SyoriYear
+                RS.Fields("処理年").Value = SyoriYear
             End If
 
             RS.Fields(FieldName).Value = Value

@@ -42,6 +42,12 @@ Namespace ADODB
         adStateOpen = 1
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     Public Enum SchemaEnum
         adSchemaTables = 20
     End Enum
@@ -601,7 +607,14 @@ Namespace ADODB
             _adding = False
         End Sub
 
-        Private Sub CancelUpdate()
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                If Buffer Is Nothing Then Return EditModeEnum.adEditNone
+                Return If(_adding, EditModeEnum.adEditAdd, EditModeEnum.adEditInProgress)
+            End Get
+        End Property
+
+        Public Sub CancelUpdate()
             Buffer = Nothing
             _adding = False
         End Sub
