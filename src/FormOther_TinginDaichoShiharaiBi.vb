@@ -120,7 +120,7 @@ Public Class FormOther_TinginDaichoShiharaiBi
 
         Me.Cursor = Cursors.WaitCursor
         SetRedraw(Me.gridKyuyo.Handle, 0)
-        SetRedraw(Me.gridKyuyo.Handle, 0)
+        SetRedraw(Me.gridSyoyo.Handle, 0)
         Try
             Dim rs As ADODB.Recordset
 
@@ -194,7 +194,7 @@ Public Class FormOther_TinginDaichoShiharaiBi
 
         Me.Cursor = Cursors.WaitCursor
         SetRedraw(Me.gridKyuyo.Handle, 0)
-        SetRedraw(Me.gridKyuyo.Handle, 0)
+        SetRedraw(Me.gridSyoyo.Handle, 0)
         Try
             ' Exit Try still runs Finally, so redraw and the cursor are restored even when nothing
             ' is loaded.
@@ -348,10 +348,6 @@ Public Class FormOther_TinginDaichoShiharaiBi
 
         Dim grid As DataGridView = DirectCast(sender, DataGridView)
 
-        ' The other grid's current cell is cleared on CellEnter, so this skips formatting for the
-        ' grid that is not in use.
-        If grid.CurrentCell Is Nothing Then Exit Sub
-
         Select Case e.ColumnIndex
             Case enumGrid.Month '年月の文字をセット
                 If IsNumeric(e.Value) Then
@@ -362,6 +358,10 @@ Public Class FormOther_TinginDaichoShiharaiBi
             Case enumGrid.Day
                 '何もしない
         End Select
+
+        ' The other grid's current cell is cleared on CellEnter, so this skips the selection
+        ' colouring for the grid that is not in use.
+        If grid.CurrentCell Is Nothing Then Exit Sub
 
         '選択されているセル色の設定
         If Me.ActiveControl Is grid AndAlso _
@@ -460,7 +460,7 @@ Public Class FormOther_TinginDaichoShiharaiBi
                     Dim rowDD As Integer = CInt(row.Cells(enumGrid.Day).Value)
 
 
-                    If shiharaiType = enumShiharaiType.Syoyo AndAlso i = mm Then
+                    If shiharaiType = enumShiharaiType.Syoyo AndAlso i = SyoyoNo Then
                         rs.Fields("賞与支払日" & i.ToString).Value = rowMM * 100 + shiharaiDay
                     Else
                         rs.Fields("賞与支払日" & i.ToString).Value = rowMM * 100 + rowDD

@@ -511,6 +511,15 @@ Public Class ScreenTests
     <Fact>
     Public Sub TinginDaichoShiharaiBiKeepsThePayDaysChanged()
         TestData.OpenSample()
+        ' A bonus paid in February: the day changed on its row goes to that bonus, not to the bonus
+        ' whose number is the month.
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("UPDATE 事業所データ SET 賞与支給日1（月） = 2, 賞与支給日1（日） = 10")
+        Dim bonus As New FormOther_TinginDaichoShiharaiBi With {.SyoriYear = 2024}
+        MenuDialogTests.ShowModal(bonus, Sub()
+                                             bonus.gridSyoyo.Rows(0).Cells(1).Value = 20
+                                             bonus.Close()
+                                         End Sub)
+        Assert.Equal("220|1210", TestData.Scalar("SELECT 賞与支払日1 || '|' || 賞与支払日2 FROM P_賃金台帳_支払日 WHERE 処理年 = 2024"))
         Dim days = Function() As String()
                        Dim shown As String() = Nothing
                        Dim f As New FormOther_TinginDaichoShiharaiBi With {.SyoriYear = 2024}
