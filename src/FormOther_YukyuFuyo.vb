@@ -754,7 +754,7 @@ Public Class FormOther_YukyuFuyo
         ' The year box can be stepped without applying the change. Entering the grid then asks
         ' whether to revert; if not, focus goes to the apply button and the edit does not start.
         ' The default answer is No.
-        Dim selectNendo As Integer = CInt(TextBoxYear.Text)
+        Dim selectNendo As Integer = If(IsNumeric(TextBoxYear.Text), CInt(TextBoxYear.Text), 0)
 
         '年度が変更されていたら戻すかどうか確認する
         If SyoriNendo <> selectNendo Then
@@ -1004,7 +1004,7 @@ Public Class FormOther_YukyuFuyo
                                 CInt(newSaiyoDate / 100 Mod 100).ToString & "/" & _
                                 (newSaiyoDate Mod 100).ToString
 
-                Save_M_Syokuin(SyokuinID, "採用年月日", dateString)
+                Save_M_Syokuin(SyokuinID, "採用年月日", If(newSaiyoDate > 0, CObj(dateString), DBNull.Value))
 
                 gridYukyu.Refresh()
 
@@ -1439,16 +1439,20 @@ Public Class FormOther_YukyuFuyo
             kinmuSyubetu = CType(ComboBoxKinmuSyubetu.Items(ComboBoxKinmuSyubetu.SelectedIndex), ModuleComboListBox.ComboItem)
 
             rs = CreateYukyuList(syozoku, haizoku, kinmuSyubetu)
-            ' Printing needs at least one row, because YukyuList_XLSPrint reads the first record
-            ' before its loop.
-            If rs.EOF = False Then
-                YukyuList_XLSPrint(rs)
-            Else
-                MessageBox.Show(Me, _
-                        "印刷するデータはありませんでした。", Me.Text, _
-                        MessageBoxButtons.OK, _
-                        MessageBoxIcon.Information)
-            End If
+            Try
+                ' Printing needs at least one row, because YukyuList_XLSPrint reads the first record
+                ' before its loop.
+                If rs.EOF = False Then
+                    YukyuList_XLSPrint(rs)
+                Else
+                    MessageBox.Show(Me, _
+                            "印刷するデータはありませんでした。", Me.Text, _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Information)
+                End If
+            Finally
+                rs.Close()
+            End Try
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -1660,15 +1664,19 @@ Public Class FormOther_YukyuFuyo
             kinmuSyubetu = CType(ComboBoxKinmuSyubetu.Items(ComboBoxKinmuSyubetu.SelectedIndex), ModuleComboListBox.ComboItem)
 
             rs = CreateYukyuList(syozoku, haizoku, kinmuSyubetu)
-            If rs.EOF = False Then
-                CsvOutYukyuList(rs, FileName)
-            Else
-                Me.Cursor = Windows.Forms.Cursors.Default
-                MessageBox.Show(Me, _
-                        "CSV出力するデータはありませんでした。", Me.Text, _
-                        MessageBoxButtons.OK, _
-                        MessageBoxIcon.Information)
-            End If
+            Try
+                If rs.EOF = False Then
+                    CsvOutYukyuList(rs, FileName)
+                Else
+                    Me.Cursor = Windows.Forms.Cursors.Default
+                    MessageBox.Show(Me, _
+                            "CSV出力するデータはありませんでした。", Me.Text, _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Information)
+                End If
+            Finally
+                rs.Close()
+            End Try
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -1769,13 +1777,13 @@ Public Class FormOther_YukyuFuyo
     ''' reached before the failure.
     ''' </summary>
     Private Function SetZennenYukyu() As Integer
-        Dim rs As ADODB.Recordset
+        Dim rs As ADODB.Recordset = Nothing
         Dim sql As System.Text.StringBuilder
         Dim YukyuKaisKubun As Boolean = False
         Dim n As Integer
         Dim i As Integer
 
-        Dim rsZennenYukyu As ADODB.Recordset
+        Dim rsZennenYukyu As ADODB.Recordset = Nothing
 
         Dim Nissuu As Double
         Dim ZennenYukyuZan As Double
@@ -1928,6 +1936,11 @@ Public Class FormOther_YukyuFuyo
             SetRedraw(gridYukyu.Handle, 1)
             gridYukyu.Refresh()
             Me.Cursor = Cursors.Default
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+            If rsZennenYukyu IsNot Nothing AndAlso rsZennenYukyu.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                If rsZennenYukyu.EditMode <> ADODB.EditModeEnum.adEditNone Then rsZennenYukyu.CancelUpdate()
+                rsZennenYukyu.Close()
+            End If
         End Try
 
         Return n

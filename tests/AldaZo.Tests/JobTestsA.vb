@@ -177,6 +177,9 @@ Public Class JobTestsA
                         f.gridYukyu.EndEdit()
                     Next
                     Assert.Equal(13.5, CDbl(rows(1).Cells(12).Value))
+                    ' A 採用年月日 typed and then cleared is stored empty.
+                    Type(f.gridYukyu, rows(1).Cells(4), "20200401", rows(1).Cells(9))
+                    Type(f.gridYukyu, rows(1).Cells(4), "", rows(1).Cells(9))
                     f.ButtonSyutokubi.PerformClick()
                     doc = OtherFormTests.Preview(Sub() f.ButtonPrint.PerformClick())
                     f.ButtonCsvOut.PerformClick()
@@ -192,6 +195,7 @@ Public Class JobTestsA
                 End Sub)
         Assert.Equal({"付与年月日の入力を確認してください。", "付与年月日は2024年度の範囲外です。"}, texts.Where(Function(t) t.StartsWith("付与年月日")).ToArray())
         Assert.Equal("10|3.5|13.5|20240401", TestData.Scalar("SELECT 付与日数 || '|' || 繰越日数 || '|' || 合計日数 || '|' || 付与年月日 FROM R_有給管理 WHERE 職員ID = 101 AND 処理年度 = 2024"))
+        Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM M_職員 WHERE 職員ID = 101 AND 採用年月日 IS NULL")))
         Dim page As XlsDocumentPage = doc.Pages.Single()
         Assert.Equal({"本部", "山田 太郎", "3.5", "10", "13.5"}, {"**所属名", "**氏名", "**繰越日数", "**付与日数", "**総日数"}.Select(Function(n) Convert.ToString(page.Find(n).Value)).ToArray())
         Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
