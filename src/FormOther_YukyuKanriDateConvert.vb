@@ -38,7 +38,7 @@ Public Class FormOther_YukyuKanriDateConvert
                 selSQL.AppendLine("  R_有給事由")
                 selSQL.AppendLine("WHERE")
                 selSQL.AppendLine("  (NOT 年月日 IS NULL OR 年月日 <> 0)")    '1970/1/1自体はありうる。ただ、それはデータ不具合の可能性あり
-                Dim dbreader As Recordset
+                Dim dbreader As Recordset = Nothing
 
                 Try
                     dbreader = New Recordset
@@ -72,6 +72,10 @@ Public Class FormOther_YukyuKanriDateConvert
                     ClassDatabase.DB.RollbackTrans()
                     MessageBox.Show(Me, "年月日の変換に失敗しました。" & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return
+                Finally
+                    If dbreader IsNot Nothing AndAlso dbreader.State = ObjectStateEnum.adStateOpen Then
+                        dbreader.Close()
+                    End If
                 End Try
             Finally
                 ' Runs on every Return path too, so the wait cursor is always reset.
