@@ -55,7 +55,7 @@ Public Class FormSyokuin_Search
     Private Sub ButtonExec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonExec.Click
         ' Blank or whitespace-only text sends nothing, so the parent keeps its current filter.
         If Me.TextBoxSearch.Text.Trim <> "" Then
-            Dim buf() As Byte = System.Text.Encoding.Default.GetBytes(Me.TextBoxSearch.Text)
+            Dim buf() As Byte = System.Text.Encoding.Default.GetBytes(Me.TextBoxSearch.Text.Trim)
             Dim dataOne As New COPYDATASTRUCT
             Dim bufSize As Integer = buf.Length
             dataOne.dwData = &H401
@@ -86,7 +86,7 @@ Public Class FormSyokuin_Search
 
     Private Sub FormSyokuin_Search_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.WindowState = FormWindowState.Normal
-        SetWindowPos(Me.Handle, HWND_TOPMOST, Nothing, Nothing, Nothing, Nothing, SWP_NOSIZE Or SWP_NOZORDER)
+        SetWindowPos(Me.Handle, HWND_TOPMOST, Nothing, Nothing, Nothing, Nothing, SWP_NOSIZE)
         ' Replaces any Search value assigned before the form was shown.
         Me._Search = New stSearch()
 
