@@ -2,7 +2,7 @@ Imports ADODB
 
 Module ModuleADO
     Public Function ADOFindFirst(ByRef RS As ADODB.Recordset, ByRef Criteria As String) As ADODB.Recordset
-        RS.Find(Criteria)
+        If Not RS.EOF Then RS.Find(Criteria)
         ' Find scans forward from the current row, so retry from the first.
         If RS.EOF Then
             Try
