@@ -79,6 +79,7 @@ Module ModuleDatabaseVersionUp
                     ' once the first step finishes.
                     Version = 0
                 End If
+                adoVersion.Close()
             End If
         End If
 
@@ -175,6 +176,7 @@ Module ModuleDatabaseVersionUp
         adoVersion.Fields("VERSION_NO").Value = No
         adoVersion.Fields("更新日時").Value = Now
         adoVersion.Update()
+        adoVersion.Close()
     End Sub
     Private Function Version_11(ByVal DB As ADODB.Connection) As Integer
         ' This step records DB_VERSION rather than a literal number. Raising DB_VERSION without
