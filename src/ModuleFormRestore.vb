@@ -26,7 +26,7 @@ Module ModuleFormRestore
         Public WindowState As FormWindowState = FormWindowState.Normal
     End Class
     ''' <summary>
-    ''' One instance is shared by every form, so ReadFromSize falls back to whatever it last held
+    ''' One instance is shared by every form, so ReadFromSize falls back to the defaults
     ''' when a form's file is missing or unreadable.
     ''' </summary>
     Public Fsdt As New FromSizeDt
@@ -51,13 +51,13 @@ Module ModuleFormRestore
             Dim path As String = AppDomain.CurrentDomain.BaseDirectory
             ' One file per entry assembly and form, under Env in the base directory.
             Dim fp As String = path + DefaultFolderName + "\" + "WinInfo_" + Assembly.GetEntryAssembly().GetName().Name + "_" + FormName + ".xml"
-            If IO.Directory.Exists(DefaultFolderName) = False Then
+            If IO.Directory.Exists(path + DefaultFolderName) = False Then
                 IO.Directory.CreateDirectory(path + DefaultFolderName)
             End If
 
             Fsdt.WindowState = WindowState
-            ' Bounds are taken only in the Normal state. Otherwise the values Fsdt already holds
-            ' are written with the new state.
+            ' Bounds are taken only in the Normal state. Otherwise the bounds last saved for this
+            ' form are written with the new state.
             If WindowState = FormWindowState.Normal Then
                 Fsdt.Left = Left
                 Fsdt.Top = Top
@@ -65,6 +65,10 @@ Module ModuleFormRestore
                 Fsdt.Height = Height
             Else
                 '最大化最小化の場合はそのまま
+                Dim l, t, w, h As Integer
+                Dim ws As FormWindowState
+                ReadFromSize(FormName, l, t, w, h, ws)
+                Fsdt.WindowState = WindowState
             End If
 
             ' Encoding.Default is the system code page, and ReadFromSize reads with the same
@@ -101,6 +105,7 @@ Module ModuleFormRestore
             Fsdt = CType(serializer1.Deserialize(sr), FromSizeDt)
 
         Catch ex As Exception
+            Fsdt = New FromSizeDt
         Finally
             If Not sr Is Nothing Then sr.Close()
         End Try
