@@ -49,6 +49,7 @@ Module ModuleNenkinHoken
                 ' Padded to 2 with a space, e.g. "5" becomes " 5".
                 JigyousyoData.SeiriKigou_1_1 = RecordsetjigyousyoMst.Fields("厚生年金_整理記号_1").Value.ToString.PadLeft(2)
                 JigyousyoData.JigyousyoNo = RecordsetjigyousyoMst.Fields("厚生年金_事業所番号").Value.ToString
+                Load_Nenkin_Hoken_Jigyousyo = True
 
             End If
         Finally
