@@ -34,9 +34,9 @@ Public Class TextBoxEnabled
 			sf.Alignment = System.Drawing.StringAlignment.Far
 		End If
 		
-		' The text is laid out within the clip rectangle, so its position follows the area being
-		' repainted.
-		e.Graphics.DrawString(Text, Me.Font, brs, e.ClipRectangle, sf)
+		' The text is laid out within the client rectangle, so its position does not depend on the
+		' area being repainted.
+		e.Graphics.DrawString(Text, Me.Font, brs, Me.ClientRectangle, sf)
 		
 		sf.Dispose()
 		brs.Dispose()
@@ -102,18 +102,17 @@ Public Class TextBoxDrawLine
 		
 		If Me.BorderStyle = System.Windows.Forms.BorderStyle.None Then
 			If _leftLine IsNot Nothing Then
-				' Lines follow the edges of the clip rectangle, which are the control edges only
-				' when the whole control is repainted.
-				e.Graphics.DrawLine(_leftLine, e.ClipRectangle.Left, e.ClipRectangle.Top, e.ClipRectangle.Left, e.ClipRectangle.Bottom)
+				' Lines follow the edges of the client rectangle, whatever area is being repainted.
+				e.Graphics.DrawLine(_leftLine, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Left, Me.ClientRectangle.Bottom)
 			End If
 			If _topLine IsNot Nothing Then
-				e.Graphics.DrawLine(_topLine, e.ClipRectangle.Left, e.ClipRectangle.Top, e.ClipRectangle.Right, e.ClipRectangle.Top)
+				e.Graphics.DrawLine(_topLine, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Right, Me.ClientRectangle.Top)
 			End If
 			If _rightLine IsNot Nothing Then
-				e.Graphics.DrawLine(_rightLine, e.ClipRectangle.Right, e.ClipRectangle.Top, e.ClipRectangle.Right, e.ClipRectangle.Bottom)
+				e.Graphics.DrawLine(_rightLine, Me.ClientRectangle.Right, Me.ClientRectangle.Top, Me.ClientRectangle.Right, Me.ClientRectangle.Bottom)
 			End If
 			If _bottomLine IsNot Nothing Then
-				e.Graphics.DrawLine(_bottomLine, e.ClipRectangle.Left, e.ClipRectangle.Bottom, e.ClipRectangle.Right, e.ClipRectangle.Bottom)
+				e.Graphics.DrawLine(_bottomLine, Me.ClientRectangle.Left, Me.ClientRectangle.Bottom, Me.ClientRectangle.Right, Me.ClientRectangle.Bottom)
 			End If
 		End If
 		
@@ -132,7 +131,7 @@ Public Class TextBoxDrawLine
         End If
 		
 		'2015.6.17 外国人一覧で1ドットの罫線が描画されないため、位置を(0,0)から(-1,-1)に変更
-		e.Graphics.DrawString(Text, Me.Font, ForeBrush, -1, -1, DrowFormat)
+		e.Graphics.DrawString(Text, Me.Font, ForeBrush, New System.Drawing.RectangleF(-1, -1, Me.ClientSize.Width, Me.ClientSize.Height), DrowFormat)
 		
 		DrowFormat.Dispose()
 		ForeBrush.Dispose()
@@ -168,7 +167,7 @@ Public Class CustomCheckBoxCell
         ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, _
         ByVal context As System.Windows.Forms.DataGridViewDataErrorContexts) As Object
         'クリックされた値
-        If value Is Nothing Or value Is String.Empty Then ' Nothing の場合 チェックボックスはチェックなし
+        If value Is Nothing Or value Is String.Empty Or value Is System.DBNull.Value Then ' Nothing の場合 チェックボックスはチェックなし
             Return False
         Else
             Return CBool(value)
