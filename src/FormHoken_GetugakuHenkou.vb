@@ -411,7 +411,7 @@ Partial Public Class FormHoken_GetugakuHenkou
             Next
 
             ComboBoxKinmuSyubetu.SelectedIndex = 0
-            ComboBoxKinmuSyubetu.MaxDropDownItems = ComboBoxKinmuSyubetu.Items.Count
+            ComboBoxKinmuSyubetu.MaxDropDownItems = Math.Min(ComboBoxKinmuSyubetu.Items.Count, 100)
 
         Finally
             ModuleMessages.SetRedraw(ComboBoxKinmuSyubetu.Handle, 1)

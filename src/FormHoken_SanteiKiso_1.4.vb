@@ -260,7 +260,7 @@ Partial Public Class FormHoken_SanteiKiso_1
 
         If ComboBoxSyozoku.Items.Count > 0 Then
             ' The drop-down is sized to show every item without scrolling.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub
@@ -299,7 +299,7 @@ Partial Public Class FormHoken_SanteiKiso_1
 
             If ComboBoxHaizoku.Items.Count > 0 Then
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
 
         Finally

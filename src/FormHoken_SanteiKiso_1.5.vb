@@ -272,7 +272,7 @@ Partial Public Class FormHoken_SanteiKiso_1
             Next
             ComboBoxKinmuSyubetu.SelectedIndex = 0
             ' Lets the whole list drop down without a scrollbar.
-            ComboBoxKinmuSyubetu.MaxDropDownItems = ComboBoxKinmuSyubetu.Items.Count
+            ComboBoxKinmuSyubetu.MaxDropDownItems = Math.Min(ComboBoxKinmuSyubetu.Items.Count, 100)
         Finally
             SetRedraw(ComboBoxKinmuSyubetu.Handle, 1)
             ComboBoxKinmuSyubetu.Refresh()

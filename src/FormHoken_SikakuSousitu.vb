@@ -273,7 +273,7 @@ Public Class FormHoken_SikakuSousitu
 
         If ComboBoxSyozoku.Items.Count > 0 Then
             ' Sized to show every entry without scrolling. ComboBox rejects a value above 100.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub
@@ -309,7 +309,7 @@ Public Class FormHoken_SikakuSousitu
 
             If ComboBoxHaizoku.Items.Count > 0 Then
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)

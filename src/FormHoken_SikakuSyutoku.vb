@@ -324,7 +324,7 @@ Public Class FormHoken_SikakuSyutoku
             ComboBoxSyozoku.Refresh()
         End Try
         If ComboBoxSyozoku.Items.Count > 0 Then
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -360,7 +360,7 @@ Public Class FormHoken_SikakuSyutoku
             End Try
             If ComboBoxHaizoku.Items.Count > 0 Then
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
         Finally
             ModuleMessages.SetRedraw(ComboBoxHaizoku.Handle, 1)

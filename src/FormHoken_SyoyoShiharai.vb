@@ -705,7 +705,7 @@ Public Class FormHoken_SyoyoShiharai
         ' Selects the first item (the "all" entry, Data -1) and lets the drop-down show every
         ' item.
         If 0 < ComboBoxSyozoku.Items.Count Then
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub
@@ -743,7 +743,7 @@ Public Class FormHoken_SyoyoShiharai
             End Try
 
             ComboBoxHaizoku.SelectedIndex = 0
-            ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+            ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
 
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)

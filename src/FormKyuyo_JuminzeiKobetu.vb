@@ -1201,7 +1201,7 @@ Public Class FormKyuyo_JuminzeiKobetu
         End Try
         If Me.ComboBoxSyozoku.Items.Count > 0 Then
             ' Makes the drop-down show the whole list without scrolling.
-            Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+            Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(Me.ComboBoxSyozoku.Items.Count, 100)
             Me.ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -1243,7 +1243,7 @@ Public Class FormKyuyo_JuminzeiKobetu
 
         End Try
         If Me.ComboBoxJititai.Items.Count > 0 Then
-            Me.ComboBoxJititai.MaxDropDownItems = Me.ComboBoxJititai.Items.Count
+            Me.ComboBoxJititai.MaxDropDownItems = Math.Min(Me.ComboBoxJititai.Items.Count, 100)
             Me.ComboBoxJititai.SelectedIndex = 0
         End If
 

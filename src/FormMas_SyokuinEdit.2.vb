@@ -126,7 +126,7 @@ Partial Public Class FormMas_SyokuinEdit
             ' Sizes the drop-down to show every item. It is skipped on an empty list because
             ' ComboBox rejects zero.
             If Me.ComboBoxBusyo.Items.Count > 0 Then
-                Me.ComboBoxBusyo.MaxDropDownItems = Me.ComboBoxBusyo.Items.Count
+                Me.ComboBoxBusyo.MaxDropDownItems = Math.Min(Me.ComboBoxBusyo.Items.Count, 100)
             End If
         Finally
             ModuleMessages.SetRedraw(Me.ComboBoxBusyo.Handle, 1)
@@ -161,7 +161,7 @@ Partial Public Class FormMas_SyokuinEdit
                 rs.Close()
             End Try
             If Me.ComboBoxJuminZeiNoufu.Items.Count > 0 Then
-                Me.ComboBoxJuminZeiNoufu.MaxDropDownItems = Me.ComboBoxJuminZeiNoufu.Items.Count
+                Me.ComboBoxJuminZeiNoufu.MaxDropDownItems = Math.Min(Me.ComboBoxJuminZeiNoufu.Items.Count, 100)
             End If
         Finally
             ModuleMessages.SetRedraw(Me.ComboBoxJuminZeiNoufu.Handle, 1)

@@ -462,7 +462,7 @@ Public Class FormMas_SyokuinHoken
 				ComboBoxSyozoku.SelectedIndex = 0
 				' MaxDropDownItems accepts only 1 to 100, so the list, including the 'all' entry,
 				' must stay within 100 items.
-				ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+				ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
 			End If
 		Finally
 			Call SetRedraw(ComboBoxSyozoku.Handle, True)
@@ -513,7 +513,7 @@ Public Class FormMas_SyokuinHoken
 
 			If ComboBoxHaizoku.Items.Count > 0 Then
 				ComboBoxHaizoku.SelectedIndex = 0
-				ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+				ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
 			End If
 		Finally
 			Call SetRedraw(ComboBoxHaizoku.Handle, True)

@@ -311,7 +311,7 @@ Public Class FormMas_SyokuinJuminZei
             If ComboBoxSyozoku.Items.Count > 0 Then
                 ComboBoxSyozoku.SelectedIndex = 0
                 ' Sized so the drop-down lists every entry without scrolling.
-                ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+                ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             End If
 
         Finally
@@ -353,7 +353,7 @@ Public Class FormMas_SyokuinJuminZei
             End Try
             If ComboBoxHaizoku.Items.Count > 0 Then
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)

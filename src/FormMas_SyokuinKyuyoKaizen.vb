@@ -301,7 +301,7 @@ Public Class FormMas_SyokuinKyuyoKaizen
       ' MaxDropDownItems is set to the item count so the whole list drops down without scrolling.
       If Me.ComboBoxSyozoku.Items.Count > 0 Then
         Me.ComboBoxSyozoku.SelectedIndex = 0
-        Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+        Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(Me.ComboBoxSyozoku.Items.Count, 100)
       End If
     Finally
       'ドロップダウンリストの描画再開
@@ -341,7 +341,7 @@ Public Class FormMas_SyokuinKyuyoKaizen
 
       If Me.ComboBoxHaizoku.Items.Count >= 0 Then
         Me.ComboBoxHaizoku.SelectedIndex = 0
-        Me.ComboBoxHaizoku.MaxDropDownItems = Me.ComboBoxHaizoku.Items.Count
+        Me.ComboBoxHaizoku.MaxDropDownItems = Math.Min(Me.ComboBoxHaizoku.Items.Count, 100)
       End If
     Finally
       'ドロップダウンリストの描画再開

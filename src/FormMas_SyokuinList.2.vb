@@ -286,7 +286,7 @@ Partial Public Class FormMas_SyokuinList
             Me.ComboBoxHaizoku.SelectedIndex = 0
             ' Sized so the whole list opens without scrolling; Count is at least 1 because of the
             ' "all" entry, and the setter accepts only 1 to 100.
-            Me.ComboBoxHaizoku.MaxDropDownItems = Me.ComboBoxHaizoku.Items.Count
+            Me.ComboBoxHaizoku.MaxDropDownItems = Math.Min(Me.ComboBoxHaizoku.Items.Count, 100)
 
         Finally
 

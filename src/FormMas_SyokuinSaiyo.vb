@@ -230,7 +230,7 @@ Public Class FormMas_SyokuinSaiyo
             ' 最大数を設定
             If ComboBoxSyozoku.Items.Count > 0 Then
                 ComboBoxSyozoku.SelectedIndex = 0
-                ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+                ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             End If
         Finally
             SetRedraw(ComboBoxSyozoku.Handle, 1)
@@ -266,7 +266,7 @@ Public Class FormMas_SyokuinSaiyo
             ' 最大数を設定
             If ComboBoxHaizoku.Items.Count > 0 Then
                 ComboBoxHaizoku.SelectedIndex = 0
-                ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+                ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
             End If
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)

@@ -960,7 +960,7 @@ Public Class FormNen_Sinkoku
 
         If ComboBoxSyozoku.Items.Count > 0 Then
             ' Lets the drop-down show every entry without scrolling.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
 

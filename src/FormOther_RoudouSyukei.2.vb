@@ -49,7 +49,7 @@ Partial Public Class FormOther_RoudouSyukei
             ' The drop-down is sized to the item count so the whole list shows without scrolling.
             ' The check above always passes here because the all-departments entry was added
             ' first.
-            Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+            Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(Me.ComboBoxSyozoku.Items.Count, 100)
             Me.ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub

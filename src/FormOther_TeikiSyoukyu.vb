@@ -691,7 +691,7 @@ Public Class FormOther_TeikiSyoukyu
         ' This sets the index while the form load has the handlers detached, so no reload runs
         ' here.
         If ComboBoxSyozoku.Items.Count > 0 Then
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -733,7 +733,7 @@ Public Class FormOther_TeikiSyoukyu
             End Try
 
             ComboBoxHaizoku.SelectedIndex = 0
-            ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+            ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
 
         Finally
 

@@ -355,7 +355,7 @@ Public Class FormOther_TinginDaichoPrint
 
 		If Me.ComboBoxSyozoku.Items.Count > 0 Then
 			' This shows every entry without a scroll bar.
-			Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+			Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(Me.ComboBoxSyozoku.Items.Count, 100)
 			Me.ComboBoxSyozoku.SelectedIndex = 0
 		End If
 
@@ -403,7 +403,7 @@ Public Class FormOther_TinginDaichoPrint
 			End Try
 
 			Me.ComboBoxHaizoku.SelectedIndex = 0
-			Me.ComboBoxHaizoku.MaxDropDownItems = Me.ComboBoxHaizoku.Items.Count
+			Me.ComboBoxHaizoku.MaxDropDownItems = Math.Min(Me.ComboBoxHaizoku.Items.Count, 100)
 
 		Finally
 			ModuleMessages.SetRedraw(Me.ComboBoxHaizoku.Handle, True)

@@ -516,7 +516,7 @@ Public Class FormOther_YukyuFuyo
 
         If ComboBoxSyozoku.Items.Count > 0 Then
             ' Shows every entry without a scroll bar.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub
@@ -555,7 +555,7 @@ Public Class FormOther_YukyuFuyo
             End Try
 
             ComboBoxHaizoku.SelectedIndex = 0
-            ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+            ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)
             ComboBoxHaizoku.Refresh()
@@ -576,7 +576,7 @@ Public Class FormOther_YukyuFuyo
             Next
 
             ComboBoxKinmuSyubetu.SelectedIndex = 0
-            ComboBoxKinmuSyubetu.MaxDropDownItems = ComboBoxKinmuSyubetu.Items.Count
+            ComboBoxKinmuSyubetu.MaxDropDownItems = Math.Min(ComboBoxKinmuSyubetu.Items.Count, 100)
         Finally
             SetRedraw(ComboBoxKinmuSyubetu.Handle, 1)
             ComboBoxKinmuSyubetu.Refresh()

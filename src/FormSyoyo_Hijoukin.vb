@@ -554,7 +554,7 @@ Public Class FormSyoyo_Hijoukin
         If ComboBoxSyozoku.Items.Count > 0 Then
             ' MaxDropDownItems accepts 1 to 100. Listing every item this way holds while the
             ' master has at most 99 rows plus the all entry.
-            ComboBoxSyozoku.MaxDropDownItems = ComboBoxSyozoku.Items.Count
+            ComboBoxSyozoku.MaxDropDownItems = Math.Min(ComboBoxSyozoku.Items.Count, 100)
             ComboBoxSyozoku.SelectedIndex = 0
         End If
     End Sub
@@ -601,7 +601,7 @@ Public Class FormSyoyo_Hijoukin
             End Try
 
             ComboBoxHaizoku.SelectedIndex = 0
-            ComboBoxHaizoku.MaxDropDownItems = ComboBoxHaizoku.Items.Count
+            ComboBoxHaizoku.MaxDropDownItems = Math.Min(ComboBoxHaizoku.Items.Count, 100)
 
         Finally
             SetRedraw(ComboBoxHaizoku.Handle, 1)

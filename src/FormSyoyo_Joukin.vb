@@ -610,7 +610,7 @@ Public Class FormSyoyo_Joukin
         End Try
         ' ComboBox.MaxDropDownItems accepts 1 to 100, so more than 100 entries here throws.
         If Me.ComboBoxSyozoku.Items.Count > 0 Then
-            Me.ComboBoxSyozoku.MaxDropDownItems = Me.ComboBoxSyozoku.Items.Count
+            Me.ComboBoxSyozoku.MaxDropDownItems = Math.Min(Me.ComboBoxSyozoku.Items.Count, 100)
             Me.ComboBoxSyozoku.SelectedIndex = 0
         End If
 
@@ -647,7 +647,7 @@ Public Class FormSyoyo_Joukin
             Me.ComboBoxHaizoku.SelectedIndex = 0
             ' As with 所属, MaxDropDownItems accepts 1 to 100. Index 0 always exists because the
             ' "all" entry is added first.
-            Me.ComboBoxHaizoku.MaxDropDownItems = Me.ComboBoxHaizoku.Items.Count
+            Me.ComboBoxHaizoku.MaxDropDownItems = Math.Min(Me.ComboBoxHaizoku.Items.Count, 100)
         Finally
             Call ModuleMessages.SetRedraw(Me.ComboBoxHaizoku.Handle, 1)
             Me.ComboBoxHaizoku.Refresh()
