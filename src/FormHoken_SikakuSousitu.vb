@@ -596,23 +596,25 @@ Public Class FormHoken_SikakuSousitu
         End While
 
         ' 残りを空白
-        For H = Pos To 5
+        If Pos > 1 Then
+            For H = Pos To 5
 
-            ' 生年月日
-            XlsReport.Cell("**和暦_" & H.ToString).Value = Wareki
+                ' 生年月日
+                XlsReport.Cell("**和暦_" & H.ToString).Value = Wareki
 
-            ' --- 種別 ---
-            XlsReport.Cell("**種別_" & H.ToString).Value = Syubetu
+                ' --- 種別 ---
+                XlsReport.Cell("**種別_" & H.ToString).Value = Syubetu
 
-            ' 喪失原因
-            XlsReport.Cell("**喪失原因_" & H.ToString).Value = Risiyou
+                ' 喪失原因
+                XlsReport.Cell("**喪失原因_" & H.ToString).Value = Risiyou
 
-        Next
+            Next
 
-        ' ###########################################################
-        ' 初めにページ作成開始(改ページ)
-        ' ###########################################################
-        XlsReport.Page.End()
+            ' ###########################################################
+            ' 初めにページ作成開始(改ページ)
+            ' ###########################################################
+            XlsReport.Page.End()
+        End If
 
         ' ###########################################################
         ' EXCELファイル作成終了
