@@ -108,4 +108,10 @@ Public Class FormKyuyo_Kintai_12_ItemSet
         End If
     End Sub
 
+    Private Sub CheckedListBoxItem_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedListBoxItem.ItemCheck
+        If FormLoaded AndAlso CBool(ItemVisible.Item(e.Index)) <> (e.NewValue = Windows.Forms.CheckState.Checked) Then
+            IsModified = True
+        End If
+    End Sub
+
 End Class
