@@ -1532,7 +1532,7 @@ Public Class FormSyoyo_Hijoukin
             selectedSikyuType = ArraySikyuType(enumSikyuType.TOUKI - 1)
         End If
 
-        Dim Year As Integer = CInt(TextBoxYear.Text)
+        Dim Year As Integer = If(IsNumeric(TextBoxYear.Text), CInt(TextBoxYear.Text), 0)
         ' This detects a year or season that was changed but not yet applied with
         ' ButtonMonthChange. Yes restores only the year text, not the radio buttons. No moves
         ' focus to the button and skips the highlight.

@@ -1500,7 +1500,7 @@ Public Class FormSyoyo_Joukin
             selectType = ArraySikyuType(enumSikyuType.TOUKI - 1)
         End If
 
-        Dim yearOfCalendar As Integer = CInt(TextBoxYear.Text)
+        Dim yearOfCalendar As Integer = If(IsNumeric(TextBoxYear.Text), CInt(TextBoxYear.Text), 0)
         ' Compares the applied year and season with what is on screen. Yes restores only the year
         ' text, so a changed season is asked about again on the next cell. No sends focus to
         ' ButtonMonthChange and skips the highlight.
