@@ -28,17 +28,12 @@ Partial Public Class FormHoken_SanteiKiso_1
                 End If
 
             Case 0
-                ' Non-numeric input counts as 0. Each edit moves SanteiCount by one: down when the
-                ' new value is 0, up otherwise.
+                ' Non-numeric input counts as 0. SanteiCount is counted again from the saved rows.
                 SetVal = If(IsNumeric(gv(e.ColumnIndex, e.RowIndex).Value), CInt(gv(e.ColumnIndex, e.RowIndex).Value), 0)
                 testString = "改定"
                 SaveSanteiData(syainNo, e.ColumnIndex, e.RowIndex, testString, SetVal)
                 '人数の表示の更新
-                If SetVal = 0 Then
-                    SanteiCount -= 1
-                Else
-                    SanteiCount += 1
-                End If
+                SanteiCount = GetTaisyouNinzu()
                 LabelSanteiCount.Text = "合計 " + SanteiCount.ToString + "名"
 
             Case 9
