@@ -180,7 +180,7 @@ Partial Public Class FormHoken_GetugakuHenkou
                     ' This group draws the upper band with a border on all sides, while the other
                     ' groups draw only the bottom edge.
                     ControlPaint.DrawBorder3D(e.Graphics, rc, Border3DStyle.RaisedInner, Border3DSide.All)
-                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
+                    e.Graphics.DrawString(MergeCells(8), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
 
                     rc = grid.GetCellDisplayRectangle(8, e.RowIndex, False)
                     rc.Y = CInt(rc.Height / 2)
@@ -228,7 +228,7 @@ Partial Public Class FormHoken_GetugakuHenkou
 
                     e.Graphics.FillRectangle(bg, rc)
                     ControlPaint.DrawBorder3D(e.Graphics, rc, Border3DStyle.RaisedInner, Border3DSide.Bottom)
-                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
+                    e.Graphics.DrawString(MergeCells(11), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
 
                     rc = grid.GetCellDisplayRectangle(11, e.RowIndex, False)
                     rc.Y = CInt(rc.Height / 2)
@@ -276,7 +276,7 @@ Partial Public Class FormHoken_GetugakuHenkou
 
                     e.Graphics.FillRectangle(bg, rc)
                     ControlPaint.DrawBorder3D(e.Graphics, rc, Border3DStyle.RaisedInner, Border3DSide.Bottom)
-                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
+                    e.Graphics.DrawString(MergeCells(15), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
 
                     rc = grid.GetCellDisplayRectangle(15, e.RowIndex, False)
                     rc.Y = CInt(rc.Height / 2)
@@ -322,7 +322,7 @@ Partial Public Class FormHoken_GetugakuHenkou
 
                     e.Graphics.FillRectangle(bg, rc)
                     ControlPaint.DrawBorder3D(e.Graphics, rc, Border3DStyle.RaisedInner, Border3DSide.Bottom)
-                    e.Graphics.DrawString(MergeCells(e.ColumnIndex), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
+                    e.Graphics.DrawString(MergeCells(18), fnt, New SolidBrush(grid.ColumnHeadersDefaultCellStyle.ForeColor), rc, sf)
 
                     rc = grid.GetCellDisplayRectangle(18, e.RowIndex, False)
                     rc.Y = CInt(rc.Height / 2)

@@ -166,7 +166,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.All)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
+                    g.DrawString(MergeCells(21), gridFont, foreBrush, cellBound, sf)
 
                     ' Columns 21 and 22 share one lower box labeled with column 21's header.
                     ' Column 23 gets its own box, so column 22's HeaderText is never drawn.
@@ -212,7 +212,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
+                    g.DrawString(MergeCells(24), gridFont, foreBrush, cellBound, sf)
 
                     ' Columns 24 and 25 share one lower box, and column 26 gets its own.
                     cellBound = grid.GetCellDisplayRectangle(24, e.RowIndex, False)
@@ -257,7 +257,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
+                    g.DrawString(MergeCells(28), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(28, e.RowIndex, False)
                     cellBound.Y = cellBound.Height / 2
@@ -299,7 +299,7 @@ Partial Public Class FormHoken_SanteiKiso_1
                     g.FillRectangle(backColorBrush, cellBound)
                     ControlPaint.DrawBorder3D(g, cellBound, Border3DStyle.RaisedInner, Border3DSide.Bottom)
                     '小さい方のセル
-                    g.DrawString(MergeCells(e.ColumnIndex), gridFont, foreBrush, cellBound, sf)
+                    g.DrawString(MergeCells(31), gridFont, foreBrush, cellBound, sf)
 
                     cellBound = grid.GetCellDisplayRectangle(31, e.RowIndex, False)
                     cellBound.Y = cellBound.Height / 2
