@@ -990,33 +990,33 @@ Public Class ClassSyakaiHoken
             ' A pessimistic lock is used because rows are changed in place through this recordset.
             RecordStaff.Open(Query.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
             Try
-            Do Until RecordStaff.EOF
-                Dim De As Boolean = False
-                Try
-                    ' The parse depends only on SyoriMonth, so either every selected row is moved
-                    ' over or none is.
-                    Dim Tekiyou As Date = Date.Parse(CInt(SyoriMonth / 100).ToString + "/" + (SyoriMonth Mod 100).ToString + "/1")
-                    De = True
-                Catch ex As Exception
-                End Try
-                If De Then
-                    ' These copies must happen before the 決定 columns are set to NULL below.
-                    RecordStaff.Fields("従前報酬月額（健保）").Value = RecordStaff.Fields("決定報酬月額（健保）").Value
-                    RecordStaff.Fields("従前等級（健保）").Value = RecordStaff.Fields("決定等級（健保）").Value
-                    RecordStaff.Fields("従前報酬月額（厚年）").Value = RecordStaff.Fields("決定報酬月額（厚年）").Value
-                    RecordStaff.Fields("従前等級（厚年）").Value = RecordStaff.Fields("決定等級（厚年）").Value
-                    RecordStaff.Fields("従前改定年月").Value = RecordStaff.Fields("適用年月").Value
+                Do Until RecordStaff.EOF
+                    Dim De As Boolean = False
+                    Try
+                        ' The parse depends only on SyoriMonth, so either every selected row is moved
+                        ' over or none is.
+                        Dim Tekiyou As Date = Date.Parse(CInt(SyoriMonth / 100).ToString + "/" + (SyoriMonth Mod 100).ToString + "/1")
+                        De = True
+                    Catch ex As Exception
+                    End Try
+                    If De Then
+                        ' These copies must happen before the 決定 columns are set to NULL below.
+                        RecordStaff.Fields("従前報酬月額（健保）").Value = RecordStaff.Fields("決定報酬月額（健保）").Value
+                        RecordStaff.Fields("従前等級（健保）").Value = RecordStaff.Fields("決定等級（健保）").Value
+                        RecordStaff.Fields("従前報酬月額（厚年）").Value = RecordStaff.Fields("決定報酬月額（厚年）").Value
+                        RecordStaff.Fields("従前等級（厚年）").Value = RecordStaff.Fields("決定等級（厚年）").Value
+                        RecordStaff.Fields("従前改定年月").Value = RecordStaff.Fields("適用年月").Value
 
-                    RecordStaff.Fields("決定報酬月額（健保）").Value = System.DBNull.Value
-                    RecordStaff.Fields("決定等級（健保）").Value = System.DBNull.Value
-                    RecordStaff.Fields("決定報酬月額（厚年）").Value = System.DBNull.Value
-                    RecordStaff.Fields("決定等級（厚年）").Value = System.DBNull.Value
-                    RecordStaff.Fields("適用年月").Value = System.DBNull.Value
-                    RecordStaff.Update()
-                    count += 1
-                End If
-                RecordStaff.MoveNext()
-            Loop
+                        RecordStaff.Fields("決定報酬月額（健保）").Value = System.DBNull.Value
+                        RecordStaff.Fields("決定等級（健保）").Value = System.DBNull.Value
+                        RecordStaff.Fields("決定報酬月額（厚年）").Value = System.DBNull.Value
+                        RecordStaff.Fields("決定等級（厚年）").Value = System.DBNull.Value
+                        RecordStaff.Fields("適用年月").Value = System.DBNull.Value
+                        RecordStaff.Update()
+                        count += 1
+                    End If
+                    RecordStaff.MoveNext()
+                Loop
             Finally
                 RecordStaff.Close()
             End Try

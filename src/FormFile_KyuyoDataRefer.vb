@@ -81,21 +81,21 @@ Public Class FormFile_KyuyoDataRefer
         'ListView1にフォルダ内のファイル一覧を表示する
         Me.listView1.BeginUpdate()
         Try
-        Me.listView1.Items.Clear()
+            Me.listView1.Items.Clear()
 
-        ' Paths that are not existing directories leave the file list empty.
-        If System.IO.Directory.Exists(_selectedPath) = True Then
-            Dim stFiles() As String = System.IO.Directory.GetFiles(_selectedPath)
-            Dim comparer As System.StringComparer = System.StringComparer.OrdinalIgnoreCase
-            System.Array.Sort(stFiles, CType(comparer, IComparer(Of String)))
+            ' Paths that are not existing directories leave the file list empty.
+            If System.IO.Directory.Exists(_selectedPath) = True Then
+                Dim stFiles() As String = System.IO.Directory.GetFiles(_selectedPath)
+                Dim comparer As System.StringComparer = System.StringComparer.OrdinalIgnoreCase
+                System.Array.Sort(stFiles, CType(comparer, IComparer(Of String)))
 
-            Dim stFile As String
-            For Each stFile In stFiles
+                Dim stFile As String
+                For Each stFile In stFiles
 
-                Me.listView1.Items.Add(System.IO.Path.GetFileName(stFile))
-            Next stFile
+                    Me.listView1.Items.Add(System.IO.Path.GetFileName(stFile))
+                Next stFile
 
-        End If
+            End If
 
         Catch ex As UnauthorizedAccessException
             ' Folders whose contents cannot be read leave the file list empty.

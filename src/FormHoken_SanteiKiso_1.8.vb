@@ -77,89 +77,89 @@ Partial Public Class FormHoken_SanteiKiso_1
             rec.Open(sql.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
 
             Try
-            While rec.EOF = False
+                While rec.EOF = False
 
-                Dim SyokuinID As Integer = rec.Fields("職員ID").Value
+                    Dim SyokuinID As Integer = rec.Fields("職員ID").Value
 
-                'まず修正平均を総計に反映、新しい修正平均はゼロではじめる
-                Dim Cleared As Boolean = False
-                If Not IsDBNull(rec.Fields("3月平均").Value) AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("3月平均").Value) = CInt(rec.Fields("修正平均").Value) Then
-                    cmm1.Parameters("@職員ID").Value = SyokuinID
-                    cmm1.Parameters("@修正平均").Value = 0
-                    cmm1.Execute()
-                    Cleared = True
-                End If
-
-                ' An employee without an M_職員 row gets part category 0.
-                Dim PartKbn As Integer = If(IsDBNull(rec.Fields("パート区分").Value), 0, CInt(rec.Fields("パート区分").Value))
-
-                Dim YM(2) As Integer
-                YM(0) = rec.Fields("変更届月_1").Value
-                YM(1) = rec.Fields("変更届月_2").Value
-                YM(2) = rec.Fields("変更届月_3").Value
-
-                Dim GK(2) As Integer
-                GK(0) = rec.Fields("変更届額_1").Value
-                GK(1) = rec.Fields("変更届額_2").Value
-                GK(2) = rec.Fields("変更届額_3").Value
-
-                Dim GP(2) As Integer
-                GP(0) = If(IsDBNull(rec.Fields("変更届現物_1").Value), 0, CInt(rec.Fields("変更届現物_1").Value))
-                GP(1) = If(IsDBNull(rec.Fields("変更届現物_2").Value), 0, CInt(rec.Fields("変更届現物_2").Value))
-                GP(2) = If(IsDBNull(rec.Fields("変更届現物_3").Value), 0, CInt(rec.Fields("変更届現物_3").Value))
-
-                ' Soukei and Month3 come from the three months of 変更届額 and 変更届現物, with the
-                ' part-time category passed along.
-                Dim Syahogaku As ClassSyakaiHoken.stSyahoTaisyouKingaku = ClassSyakaiHoken.SyahoTaisyouKingaku(PartKbn, YM, GK, GP)
-
-                cmm2.Parameters("@職員ID").Value = SyokuinID
-                cmm2.Parameters("@総計").Value = Syahogaku.Soukei
-                cmm2.Parameters("@3月平均").Value = Syahogaku.Month3
-                ' A total of zero or less leaves nothing to average, so the previous (従前) amounts
-                ' and grades are copied into the decided ones instead of looked up.
-                If Syahogaku.Soukei > 0 Then
-
-                    Dim syahoCalc As New ClassSyakaiHoken
-
-
-                    ' These come from a left join, so a missing LINK_計算区分 row gives null, which is
-                    ' treated as 0.
-                    Dim nenkin_kbn As Integer = If(IsDBNull(rec.Fields("年金").Value), 0, CInt(rec.Fields("年金").Value))
-                    Dim iryo_kbn As Integer = If(IsDBNull(rec.Fields("医療保険").Value), 0, CInt(rec.Fields("医療保険").Value))
-
-                    Dim keisan_gaku As Integer = Syahogaku.Month3
-                    ' A positive 修正平均 replaces the three-month average as the basis for both
-                    ' grades. Zero or null means there is no override.
-                    If Not Cleared AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("修正平均").Value) > 0 Then
-                        keisan_gaku = rec.Fields("修正平均").Value
+                    'まず修正平均を総計に反映、新しい修正平均はゼロではじめる
+                    Dim Cleared As Boolean = False
+                    If Not IsDBNull(rec.Fields("3月平均").Value) AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("3月平均").Value) = CInt(rec.Fields("修正平均").Value) Then
+                        cmm1.Parameters("@職員ID").Value = SyokuinID
+                        cmm1.Parameters("@修正平均").Value = 0
+                        cmm1.Execute()
+                        Cleared = True
                     End If
-                    '報酬額計算に計算区分追加 2018/02/19
-                    Dim HS As ClassSyakaiHoken.stHousyuGetugaku = syahoCalc.GetHousyuGetugaku(nenkin_kbn, iryo_kbn, keisan_gaku, SanteiMonth)
 
-                    cmm2.Parameters("@決定報酬月額（健保）").Value = HS.KenpoGetugaku
-                    cmm2.Parameters("@決定等級（健保）").Value = HS.KenpoToukyu
-                    cmm2.Parameters("@決定報酬月額（厚年）").Value = HS.NenkinGetugaku
-                    cmm2.Parameters("@決定等級（厚年）").Value = HS.NenkinToukyu
+                    ' An employee without an M_職員 row gets part category 0.
+                    Dim PartKbn As Integer = If(IsDBNull(rec.Fields("パート区分").Value), 0, CInt(rec.Fields("パート区分").Value))
 
-                    ' データベースの更新
-                    cmm2.Execute()
+                    Dim YM(2) As Integer
+                    YM(0) = rec.Fields("変更届月_1").Value
+                    YM(1) = rec.Fields("変更届月_2").Value
+                    YM(2) = rec.Fields("変更届月_3").Value
 
-                Else
+                    Dim GK(2) As Integer
+                    GK(0) = rec.Fields("変更届額_1").Value
+                    GK(1) = rec.Fields("変更届額_2").Value
+                    GK(2) = rec.Fields("変更届額_3").Value
 
-                    'データベースに従前のデータを入れる
-                    cmm2.Parameters("@決定報酬月額（健保）").Value = rec.Fields("従前報酬月額（健保）").Value
-                    cmm2.Parameters("@決定等級（健保）").Value = rec.Fields("従前等級（健保）").Value
-                    cmm2.Parameters("@決定報酬月額（厚年）").Value = rec.Fields("従前報酬月額（厚年）").Value
-                    cmm2.Parameters("@決定等級（厚年）").Value = rec.Fields("従前等級（厚年）").Value
+                    Dim GP(2) As Integer
+                    GP(0) = If(IsDBNull(rec.Fields("変更届現物_1").Value), 0, CInt(rec.Fields("変更届現物_1").Value))
+                    GP(1) = If(IsDBNull(rec.Fields("変更届現物_2").Value), 0, CInt(rec.Fields("変更届現物_2").Value))
+                    GP(2) = If(IsDBNull(rec.Fields("変更届現物_3").Value), 0, CInt(rec.Fields("変更届現物_3").Value))
 
-                    ' データベースの更新
-                    cmm2.Execute()
+                    ' Soukei and Month3 come from the three months of 変更届額 and 変更届現物, with the
+                    ' part-time category passed along.
+                    Dim Syahogaku As ClassSyakaiHoken.stSyahoTaisyouKingaku = ClassSyakaiHoken.SyahoTaisyouKingaku(PartKbn, YM, GK, GP)
 
-                End If
+                    cmm2.Parameters("@職員ID").Value = SyokuinID
+                    cmm2.Parameters("@総計").Value = Syahogaku.Soukei
+                    cmm2.Parameters("@3月平均").Value = Syahogaku.Month3
+                    ' A total of zero or less leaves nothing to average, so the previous (従前) amounts
+                    ' and grades are copied into the decided ones instead of looked up.
+                    If Syahogaku.Soukei > 0 Then
 
-                rec.MoveNext()
+                        Dim syahoCalc As New ClassSyakaiHoken
 
-            End While
+
+                        ' These come from a left join, so a missing LINK_計算区分 row gives null, which is
+                        ' treated as 0.
+                        Dim nenkin_kbn As Integer = If(IsDBNull(rec.Fields("年金").Value), 0, CInt(rec.Fields("年金").Value))
+                        Dim iryo_kbn As Integer = If(IsDBNull(rec.Fields("医療保険").Value), 0, CInt(rec.Fields("医療保険").Value))
+
+                        Dim keisan_gaku As Integer = Syahogaku.Month3
+                        ' A positive 修正平均 replaces the three-month average as the basis for both
+                        ' grades. Zero or null means there is no override.
+                        If Not Cleared AndAlso Not IsDBNull(rec.Fields("修正平均").Value) AndAlso CInt(rec.Fields("修正平均").Value) > 0 Then
+                            keisan_gaku = rec.Fields("修正平均").Value
+                        End If
+                        '報酬額計算に計算区分追加 2018/02/19
+                        Dim HS As ClassSyakaiHoken.stHousyuGetugaku = syahoCalc.GetHousyuGetugaku(nenkin_kbn, iryo_kbn, keisan_gaku, SanteiMonth)
+
+                        cmm2.Parameters("@決定報酬月額（健保）").Value = HS.KenpoGetugaku
+                        cmm2.Parameters("@決定等級（健保）").Value = HS.KenpoToukyu
+                        cmm2.Parameters("@決定報酬月額（厚年）").Value = HS.NenkinGetugaku
+                        cmm2.Parameters("@決定等級（厚年）").Value = HS.NenkinToukyu
+
+                        ' データベースの更新
+                        cmm2.Execute()
+
+                    Else
+
+                        'データベースに従前のデータを入れる
+                        cmm2.Parameters("@決定報酬月額（健保）").Value = rec.Fields("従前報酬月額（健保）").Value
+                        cmm2.Parameters("@決定等級（健保）").Value = rec.Fields("従前等級（健保）").Value
+                        cmm2.Parameters("@決定報酬月額（厚年）").Value = rec.Fields("従前報酬月額（厚年）").Value
+                        cmm2.Parameters("@決定等級（厚年）").Value = rec.Fields("従前等級（厚年）").Value
+
+                        ' データベースの更新
+                        cmm2.Execute()
+
+                    End If
+
+                    rec.MoveNext()
+
+                End While
             Finally
                 rec.Close()
             End Try

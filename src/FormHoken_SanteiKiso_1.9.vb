@@ -126,15 +126,15 @@ Partial Public Class FormHoken_SanteiKiso_1
             Dim rs As New ADODB.Recordset
             rs.Open(sql.ToString, ClassDatabase.DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockPessimistic)
             Try
-            ' If no employee row exists, one is added holding only the ID and this number.
-            If rs.EOF Then
-                rs.AddNew()
-                rs.Fields("職員ID").Value = SyokuinID
-            End If
-            ' Unlike the remark save, an empty value is written as an empty string, and there is
-            ' no transaction or Catch, so errors reach the caller.
-            rs.Fields("被保険者整理番号").Value = Value
-            rs.Update()
+                ' If no employee row exists, one is added holding only the ID and this number.
+                If rs.EOF Then
+                    rs.AddNew()
+                    rs.Fields("職員ID").Value = SyokuinID
+                End If
+                ' Unlike the remark save, an empty value is written as an empty string, and there is
+                ' no transaction or Catch, so errors reach the caller.
+                rs.Fields("被保険者整理番号").Value = Value
+                rs.Update()
             Finally
                 rs.Close()
             End Try

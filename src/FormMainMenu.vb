@@ -693,13 +693,13 @@ Public Class FormMainMenu
                     e.Graphics.FillRectangle(br, r)
                 End Using
                 Using pn As New Pen(c, 1.0!)
-                ' Only the last shaded row gets a bottom edge, which closes each column into one
-                ' box. The side edges are drawn on every row.
-                If (e.Column <> 5 AndAlso (e.Row = 14)) OrElse (e.Column = 5 AndAlso (e.Row = 11)) Then
-                    e.Graphics.DrawLine(pn, r.Left, r.Bottom, r.Right, r.Bottom)
-                End If
-                e.Graphics.DrawLine(pn, r.Left, r.Top, r.Left, r.Bottom)
-                e.Graphics.DrawLine(pn, r.Right, r.Top, r.Right, r.Bottom)
+                    ' Only the last shaded row gets a bottom edge, which closes each column into one
+                    ' box. The side edges are drawn on every row.
+                    If (e.Column <> 5 AndAlso (e.Row = 14)) OrElse (e.Column = 5 AndAlso (e.Row = 11)) Then
+                        e.Graphics.DrawLine(pn, r.Left, r.Bottom, r.Right, r.Bottom)
+                    End If
+                    e.Graphics.DrawLine(pn, r.Left, r.Top, r.Left, r.Bottom)
+                    e.Graphics.DrawLine(pn, r.Right, r.Top, r.Right, r.Bottom)
                 End Using
             End If
         End If

@@ -24,33 +24,33 @@ Public Class FormMentenance
 
         Try
 
-        While Not rs.EOF
-            If rs Is Nothing Then Return
+            While Not rs.EOF
+                If rs Is Nothing Then Return
 
-            Dim tableName As String = StrConv(rs.Fields("TABLE_NAME").Value.ToString, vbUpperCase)
+                Dim tableName As String = StrConv(rs.Fields("TABLE_NAME").Value.ToString, vbUpperCase)
 
-            Dim dele As Boolean = True
+                Dim dele As Boolean = True
 
-            For Each t As String In tableNoDeletes
-                ' Only plain tables are emptied; views and system tables are skipped.
-                If rs.Fields("TABLE_TYPE").Value.ToString <> "TABLE" Then
-                    dele = False
-                    Exit For
+                For Each t As String In tableNoDeletes
+                    ' Only plain tables are emptied; views and system tables are skipped.
+                    If rs.Fields("TABLE_TYPE").Value.ToString <> "TABLE" Then
+                        dele = False
+                        Exit For
+                    End If
+
+                    If tableName.IndexOf(t) >= 0 Then
+                        dele = False
+                        Exit For
+                    End If
+                Next t
+
+                If dele Then
+                    ' Each DELETE takes effect alone; if one fails, tables emptied earlier stay empty.
+                    ClassDatabase.DB.Execute("DELETE FROM [" & tableName & "]")
                 End If
 
-                If tableName.IndexOf(t) >= 0 Then
-                    dele = False
-                    Exit For
-                End If
-            Next t
-
-            If dele Then
-                ' Each DELETE takes effect alone; if one fails, tables emptied earlier stay empty.
-                ClassDatabase.DB.Execute("DELETE FROM [" & tableName & "]")
-            End If
-
-            rs.MoveNext()
-        End While
+                rs.MoveNext()
+            End While
         Finally
             rs.Close()
         End Try

@@ -576,79 +576,79 @@ Public Class FormNen_HouteiChosyo
             rs.Open(sql.ToString, ClassDatabase.DB_KYUYO(DbSelect).SYOKUIN, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
             Try
 
-            '	年調処理（金額集計）
-            sql = New StringBuilder
-            sql.AppendLine("SELECT")
-            sql.AppendLine("  年調.職員ID,")
-            sql.AppendLine("  年調.前職総支給額,")
-            sql.AppendLine("  年調.総支払額,")
-            sql.AppendLine("  年調.源泉所得税計")
-            sql.AppendLine("FROM")
-            sql.AppendLine("  年調")
+                '	年調処理（金額集計）
+                sql = New StringBuilder
+                sql.AppendLine("SELECT")
+                sql.AppendLine("  年調.職員ID,")
+                sql.AppendLine("  年調.前職総支給額,")
+                sql.AppendLine("  年調.総支払額,")
+                sql.AppendLine("  年調.源泉所得税計")
+                sql.AppendLine("FROM")
+                sql.AppendLine("  年調")
 
-            Dim rs2 As New ADODB.Recordset
-            rs2.Open(sql.ToString, ClassDatabase.DB_KYUYO(DbSelect).KYUYO, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-            Try
+                Dim rs2 As New ADODB.Recordset
+                rs2.Open(sql.ToString, ClassDatabase.DB_KYUYO(DbSelect).KYUYO, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+                Try
 
-            Dim FilterStr As String
-            Do While rs2.EOF = False
-                ' 職員IDで基本情報のレコードを検索
-                FilterStr = "職員ID = " & rs2.Fields("職員ID").Value.ToString
-                rs = ADOFindFirst(rs, FilterStr)
+                    Dim FilterStr As String
+                    Do While rs2.EOF = False
+                        ' 職員IDで基本情報のレコードを検索
+                        FilterStr = "職員ID = " & rs2.Fields("職員ID").Value.ToString
+                        rs = ADOFindFirst(rs, FilterStr)
 
-                '' 処理年に退職した者を支払額で集計する
-                If rs.EOF = False Then
-                    ' 甲欄 employees who did not retire in the processing year had the year-end
-                    ' adjustment; those who did fall through to the 中途退職 group. Each needs a 計算区分
-                    ' row, because the LEFT JOIN otherwise leaves 税金欄 Null and CInt throws.
-                    If CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan AndAlso Not (IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear) Then
+                        '' 処理年に退職した者を支払額で集計する
+                        If rs.EOF = False Then
+                            ' 甲欄 employees who did not retire in the processing year had the year-end
+                            ' adjustment; those who did fall through to the 中途退職 group. Each needs a 計算区分
+                            ' row, because the LEFT JOIN otherwise leaves 税金欄 Null and CInt throws.
+                            If CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan AndAlso Not (IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear) Then
 
-                        '// 甲欄で総支払額が500万円以上の場合
-                        If CLng(rs2.Fields("総支払額").Value) >= 5000000 Then
+                                '// 甲欄で総支払額が500万円以上の場合
+                                If CLng(rs2.Fields("総支払額").Value) >= 5000000 Then
 
-                            Kou500Up.Ninzu = Kou500Up.Ninzu + 1
-                            Kou500Up.SiharaiKingaku = Kou500Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
-                            Kou500Up.ChosyuZeigaku = Kou500Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
+                                    Kou500Up.Ninzu = Kou500Up.Ninzu + 1
+                                    Kou500Up.SiharaiKingaku = Kou500Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
+                                    Kou500Up.ChosyuZeigaku = Kou500Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
+
+                                End If
+
+                            ElseIf CInt(rs.Fields("税金欄").Value) = enumZeikin.OtuRan AndAlso IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
+
+                                '// 乙欄で総支払額が50万円以上の場合
+                                If CLng(rs2.Fields("総支払額").Value) >= 500000 Then
+
+                                    Otu50Up.Ninzu = Otu50Up.Ninzu + 1
+                                    Otu50Up.SiharaiKingaku = Otu50Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
+                                    Otu50Up.ChosyuZeigaku = Otu50Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
+
+                                End If
+
+                            ElseIf IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear AndAlso CLng(rs2.Fields("総支払額").Value) >= 2500000 Then
+
+                                '// 中途退職者で総支払額が250万円以上の場合
+                                Taisyoku250Up.Ninzu = Taisyoku250Up.Ninzu + 1
+                                Taisyoku250Up.SiharaiKingaku = Taisyoku250Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
+                                Taisyoku250Up.ChosyuZeigaku = Taisyoku250Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
+
+                            End If
+
+                            '' 年末調整の人数：源泉徴収のない者、処理年の退職者、甲欄（年末調整をした）、それ以外（しない）
+                            If CLng(rs2.Fields("源泉所得税計").Value) = 0 Then
+                                NenchoNinzu.ZeigakuNasiNinzu = NenchoNinzu.ZeigakuNasiNinzu + 1
+                            ElseIf IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
+                                NenchoNinzu.TaisyokuNinzu = NenchoNinzu.TaisyokuNinzu + 1
+                            ElseIf CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan Then
+                                NenchoNinzu.ChouseiNinzu = NenchoNinzu.ChouseiNinzu + 1
+                            Else
+                                NenchoNinzu.ChouserNasiNinzu = NenchoNinzu.ChouserNasiNinzu + 1
+                            End If
 
                         End If
-
-                    ElseIf CInt(rs.Fields("税金欄").Value) = enumZeikin.OtuRan AndAlso IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
-
-                        '// 乙欄で総支払額が50万円以上の場合
-                        If CLng(rs2.Fields("総支払額").Value) >= 500000 Then
-
-                            Otu50Up.Ninzu = Otu50Up.Ninzu + 1
-                            Otu50Up.SiharaiKingaku = Otu50Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
-                            Otu50Up.ChosyuZeigaku = Otu50Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
-
-                        End If
-
-                    ElseIf IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear AndAlso CLng(rs2.Fields("総支払額").Value) >= 2500000 Then
-
-                        '// 中途退職者で総支払額が250万円以上の場合
-                        Taisyoku250Up.Ninzu = Taisyoku250Up.Ninzu + 1
-                        Taisyoku250Up.SiharaiKingaku = Taisyoku250Up.SiharaiKingaku + CLng(rs2.Fields("総支払額").Value)
-                        Taisyoku250Up.ChosyuZeigaku = Taisyoku250Up.ChosyuZeigaku + CLng(rs2.Fields("源泉所得税計").Value)
-
-                    End If
-
-                    '' 年末調整の人数：源泉徴収のない者、処理年の退職者、甲欄（年末調整をした）、それ以外（しない）
-                    If CLng(rs2.Fields("源泉所得税計").Value) = 0 Then
-                        NenchoNinzu.ZeigakuNasiNinzu = NenchoNinzu.ZeigakuNasiNinzu + 1
-                    ElseIf IsDate(rs.Fields("退職年月日").Value) AndAlso CDate(rs.Fields("退職年月日").Value).Year = SyoriYear Then
-                        NenchoNinzu.TaisyokuNinzu = NenchoNinzu.TaisyokuNinzu + 1
-                    ElseIf CInt(rs.Fields("税金欄").Value) = enumZeikin.KouRan Then
-                        NenchoNinzu.ChouseiNinzu = NenchoNinzu.ChouseiNinzu + 1
-                    Else
-                        NenchoNinzu.ChouserNasiNinzu = NenchoNinzu.ChouserNasiNinzu + 1
-                    End If
-
-                End If
-                rs2.MoveNext()
-            Loop
-            Finally
-                rs2.Close()
-            End Try
+                        rs2.MoveNext()
+                    Loop
+                Finally
+                    rs2.Close()
+                End Try
             Finally
                 rs.Close()
             End Try
