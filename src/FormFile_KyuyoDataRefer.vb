@@ -102,10 +102,10 @@ Public Class FormFile_KyuyoDataRefer
         Catch ex As IOException
             ' Folders whose contents cannot be read leave the file list empty.
         Finally
-        Me.listView1.EndUpdate()
+            Me.listView1.EndUpdate()
 
-        'カーソルを元に戻す
-        Me.Cursor = System.Windows.Forms.Cursors.Default
+            'カーソルを元に戻す
+            Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
 
     End Sub
