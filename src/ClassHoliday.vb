@@ -91,6 +91,16 @@ Public Class ClassHoliday
                             strHdName = "振替休日"
                         End If
 
+                        '2月23日：天皇誕生日 2020年から
+                    Case 23
+                        If intYear >= 2020 Then
+                            strHdName = "天皇誕生日"
+                        End If
+                    Case 24
+                        If intYear >= 2020 And intNowDayOfweek = 1 Then
+                            strHdName = "振替休日"
+                        End If
+
                 End Select
 
             Case 3
@@ -175,7 +185,7 @@ Public Class ClassHoliday
                         End Select
 
                 End Select
-            ' No holiday is recognised in June or August, so these months always return False.
+            ' No holiday is recognised in June, so that month always returns False.
             Case 6
             Case 7
                 ' Select stops at the first match, so the 20th rule covers only 1996 to 2002,
@@ -202,6 +212,17 @@ Public Class ClassHoliday
 
                 End Select
             Case 8
+                '８月11日：山の日 2016年施行
+                If intYear >= 2016 Then
+                    Select Case intDay
+                        Case 11
+                            strHdName = "山の日"
+                        Case 12
+                            If intNowDayOfweek = 1 Then
+                                strHdName = "振替休日"
+                            End If
+                    End Select
+                End If
             Case 9
                 '９月：秋分の日
                 intSyuubunDay = _
@@ -296,12 +317,14 @@ Public Class ClassHoliday
                 End Select
             Case 12
                 Select Case intDay
-                    '12月23 日:天皇誕生日
+                    '12月23 日:天皇誕生日 2018年まで
                     Case 23
-                        strHdName = "天皇誕生日"
+                        If intYear < 2019 Then
+                            strHdName = "天皇誕生日"
+                        End If
                         '月曜日　前日が祝日の為の休日
                     Case 24
-                        If intNowDayOfweek = 1 Then
+                        If intYear < 2019 And intNowDayOfweek = 1 Then
                             strHdName = "振替休日"
                         End If
 

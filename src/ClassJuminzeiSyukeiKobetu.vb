@@ -13,6 +13,7 @@ Public Class ClassJuminzeiSyukeiKobetu
         Dim InsertDB_NO As Integer = SyoriYearMonth
 
         Dim tmp1年前の住民税見出し名 As String
+        Dim Cleared As Boolean = False
 
         ' Exits without setting _Error when the summary connection is closed.
         If DB.State = 0 Then Exit Sub
@@ -27,9 +28,9 @@ Public Class ClassJuminzeiSyukeiKobetu
                 DB.BeginTrans()
                 Try
 
-                    ' Only the first database clears the table, so the second one's rows are added
-                    ' after it. If index 0 is skipped, old rows stay.
-                    If ix = 0 Then
+                    ' Only the first database whose pass commits clears the table, so the next
+                    ' one's rows are added after it.
+                    If Not Cleared Then
                         DB.Execute("DELETE FROM R_住民税_集計")
                     End If
 
@@ -69,6 +70,7 @@ Public Class ClassJuminzeiSyukeiKobetu
                     End While
 
                     DB.CommitTrans()
+                    Cleared = True
                     System.Windows.Forms.Application.DoEvents()
 
                 Catch ex As Exception

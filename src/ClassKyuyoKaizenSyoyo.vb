@@ -159,7 +159,7 @@ Public Class ClassKyuyoKaizenSyoyo
     ''' <summary>
     ''' Fills FieldName from M_明細項目設定 rows of type 2 with IDs 2000 to 4999. Item 2001 sets both
     ''' the base pay and the year-end diligence columns (two counts), and item 2010 sets the
-    ''' allowance column (one count). Returns True only when the count ends at exactly 4.
+    ''' allowance column (one count). Returns True only when the count ends at exactly 3.
     ''' </summary>
     Public Shared Function GetSyouyoKaizenField(ByRef FieldName As ClassShare.stKaizenSyoyoField) As Boolean
         Dim RecCount As Integer = 0
@@ -183,14 +183,14 @@ Public Class ClassKyuyoKaizenSyoyo
                 End Select
 
                 s.MoveNext()
-                ' The scan stops as soon as four assignments have been counted.
-                If RecCount >= 4 Then Exit While
+                ' The scan stops as soon as three assignments have been counted.
+                If RecCount >= 3 Then Exit While
             End While
         Finally
             s.Close()
         End Try
 
-        Return (RecCount = 4)
+        Return (RecCount = 3)
 
     End Function
 

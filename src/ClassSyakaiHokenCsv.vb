@@ -262,7 +262,7 @@ Public Class ClassSyakaiHokenCsv
             '⑲　遡及支払額
             '国保でいう過年度金額
             If IsDBNull(RS("遡及支払額").Value) OrElse CType(RS("遡及支払額").Value, Integer) = 0 Then
-                Buff += ","
+                Buff += ",,"
             Else
                 ' The magnitude is written first, followed by a sign flag of 1 for negative or 0
                 ' for positive.
@@ -458,6 +458,7 @@ Public Class ClassSyakaiHokenCsv
             RS.Close()
         End Try
 
+        Return Rtn
     End Function
 
     Private Function CreateKanriRecord(ByVal FDNo As Integer) As Integer

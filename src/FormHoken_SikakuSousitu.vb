@@ -67,8 +67,8 @@ Public Class FormHoken_SikakuSousitu
         End If
 
         If ListMode = enumListMode.PrintMode Then
-            ' Printing selects rows by the flag stored in the table. The grid check boxes are read
-            ' only by CheckPrintSyokuin, to decide whether to start.
+            ' Printing selects rows by the flag stored in the table, which CellValueChanged saves
+            ' from the grid check boxes.
             HikisuList.Add("R_社会保険_喪失.印刷フラグ <> 0")
         End If
 
@@ -559,7 +559,7 @@ Public Class FormHoken_SikakuSousitu
             XlsReport.Cell("**郵便番号_" & Pos.ToString).Value = RS.Fields("郵便番号").Value.ToString
 
             ' 住所
-            XlsReport.Cell("**住所_" & Pos.ToString).Value = RS.Fields("住所１").Value.ToString.Trim + RS.Fields("住所２").Value.ToString.Trim
+            XlsReport.Cell("**住所_" & Pos.ToString).Value = RS.Fields("住所1").Value.ToString.Trim + RS.Fields("住所2").Value.ToString.Trim
 
             ' 基礎年金番号
             Dim KisoNO_1 As String = RS.Fields("基礎年金番号").Value.ToString.PadLeft(10)
@@ -779,6 +779,14 @@ Public Class FormHoken_SikakuSousitu
         Dim grid As DataGridView = CType(sender, DataGridView)
         If Me.Visible = False Then Exit Sub
 
+        If e.ColumnIndex = enumGrid.Print Then
+            Dim cmd As New ADODB.Command
+            cmd.ActiveConnection = ClassDatabase.DB
+            cmd.CommandText = "UPDATE R_社会保険_喪失 SET 印刷フラグ = @印刷フラグ WHERE 職員ID = @職員ID"
+            cmd.Parameters.Append(cmd.CreateParameter("@印刷フラグ", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , If(CBool(grid.Item(e.ColumnIndex, e.RowIndex).Value), 1, 0)))
+            cmd.Parameters.Append(cmd.CreateParameter("@職員ID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , CInt(grid.Item(enumGrid.SyokuinID, e.RowIndex).Value)))
+            cmd.Execute()
+        End If
     End Sub
 
     Private Sub gridSousitu_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridSousitu.CellFormatting

@@ -190,25 +190,25 @@ Public Class FormHoken_SikakuSyutoku
         SQL.AppendLine("  M_職員.被保険者整理番号,")
         SQL.AppendLine("  M_職員.基礎年金番号,")
         SQL.AppendLine("  M_職員.資格取得年月日,")
-        ' Each subquery is used as a single value, so more than one R_社会保険_確定 row for a staff ID
-        ' makes the query fail. A staff member with no row gets Null, and the pay cell stays
-        ' empty.
-        SQL.AppendLine("  (")
+        ' A monthly pay saved on this screen comes first. Without one, each subquery is used as a
+        ' single value, so more than one R_社会保険_確定 row for a staff ID makes the query fail. A
+        ' staff member with no row gets Null, and the pay cell stays empty.
+        SQL.AppendLine("  IIf(IsNull(R_社会保険_資格.標準報酬月額（健保）), (")
         SQL.AppendLine("    SELECT")
         SQL.AppendLine("      決定報酬月額（健保）")
         SQL.AppendLine("    FROM")
         SQL.AppendLine("      R_社会保険_確定")
         SQL.AppendLine("    WHERE")
         SQL.AppendLine("      職員ID = M_職員.職員ID")
-        SQL.AppendLine("  ) AS 標準報酬月額（健保）,")
-        SQL.AppendLine("  (")
+        SQL.AppendLine("  ), R_社会保険_資格.標準報酬月額（健保）) AS 標準報酬月額（健保）,")
+        SQL.AppendLine("  IIf(IsNull(R_社会保険_資格.標準報酬月額（厚年）), (")
         SQL.AppendLine("    SELECT")
         SQL.AppendLine("      決定報酬月額（厚年）")
         SQL.AppendLine("    FROM")
         SQL.AppendLine("      R_社会保険_確定")
         SQL.AppendLine("    WHERE")
         SQL.AppendLine("      職員ID = M_職員.職員ID")
-        SQL.AppendLine("  ) AS 標準報酬月額（厚年）")
+        SQL.AppendLine("  ), R_社会保険_資格.標準報酬月額（厚年）) AS 標準報酬月額（厚年）")
         SQL.AppendLine("FROM")
         SQL.AppendLine("  (((R_社会保険_資格")
         SQL.AppendLine("  LEFT JOIN M_職員 ON R_社会保険_資格.職員ID = M_職員.職員ID)")
@@ -571,7 +571,7 @@ Public Class FormHoken_SikakuSyutoku
                                                                         yoko_top + 5)
 
             XlsReport.Cell("**郵便番号_" & row.ToString).Value = RS.Fields("郵便番号").Value.ToString
-            XlsReport.Cell("**住所_" & row.ToString).Value = RS.Fields("住所１").Value.ToString.Trim & RS.Fields("住所２").Value.ToString.Trim
+            XlsReport.Cell("**住所_" & row.ToString).Value = RS.Fields("住所1").Value.ToString.Trim & RS.Fields("住所2").Value.ToString.Trim
             XlsReport.Cell("**取得区分_" & row.ToString).Value = syutokukubun_top
             Dim KisoNenkinNo As String
             ' Padded with leading spaces to 10 characters, so an empty number becomes ten spaces.

@@ -535,6 +535,9 @@ Public Class FormHoken_SyoyoShiharai
             uSQL.AppendLine("WHERE")
             uSQL.AppendLine("  (LINK_計算区分.年金 = 1 OR LINK_計算区分.医療保険 = 1)")
             uSQL.AppendLine("  AND R_社会保険_賞与.賞与年月 = " & SyouyoMonth.ToString())
+            For Each Search As String In SearchString
+                uSQL.AppendLine("  AND " & Search)
+            Next
             uSQL.AppendLine("ORDER BY")
             Select Case SyahoSort
                 Case enumSyahoSort.Furigana
@@ -1338,7 +1341,9 @@ Public Class FormHoken_SyoyoShiharai
             RS.MoveNext()
         Loop
 
-        If PageCount >= 51 Then
+        ' A last sheet filled to all 52 rows has been ended, so the totals start a sheet of their
+        ' own; 51 rows leave row index 51 free for them.
+        If PageCount = 0 Then
             PrintSyouyo_NextPage(RowCount)
         End If
 

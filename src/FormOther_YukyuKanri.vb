@@ -228,6 +228,7 @@ Public Class FormOther_YukyuKanri
 
     Private Sub ButtonDateConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDateConvert.Click
         Using frm As New FormOther_YukyuKanriDateConvert
+            If gridYukyu.CurrentRow IsNot Nothing Then frm.SyokuinID = CInt(gridYukyu.CurrentRow.Cells(enumGrid.SyokuinID).Value)
             frm.ShowDialog(Me)
         End Using
     End Sub

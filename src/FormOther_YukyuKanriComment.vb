@@ -85,8 +85,9 @@ Public Class FormOther_YukyuKanriComment
             ' values.
             ClearAllModify()
 
-            ' Offers a blank row at the top as soon as the dialog opens.
-            ButtonNew.PerformClick()
+            ' Offers a blank row at the top as soon as the dialog opens. The handler is called
+            ' itself, since a click on a button not yet shown does nothing.
+            ButtonNew_Click(ButtonNew, EventArgs.Empty)
 
         Finally
             Me.Cursor = Cursors.Default

@@ -7,6 +7,9 @@ Imports AldaZo.Common
 
 Public Class FormOther_YukyuKanriDateConvert
 
+    ''' <summary>The staff member shown when the dialog was opened; 表示している職員のみ converts only theirs.</summary>
+    Public SyokuinID As Integer
+
     Private Sub ButtonClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Return
@@ -38,13 +41,20 @@ Public Class FormOther_YukyuKanriDateConvert
                 selSQL.AppendLine("  R_有給事由")
                 selSQL.AppendLine("WHERE")
                 selSQL.AppendLine("  (NOT 年月日 IS NULL OR 年月日 <> 0)")    '1970/1/1自体はありうる。ただ、それはデータ不具合の可能性あり
+                Dim cmd As New Command
+                cmd.ActiveConnection = ClassDatabase.DB
+                If Me.RadioButtonOne.Checked = True Then
+                    selSQL.AppendLine("  AND 職員ID = @職員ID")
+                    cmd.Parameters.Append(cmd.CreateParameter("@職員ID", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, , SyokuinID))
+                End If
+                cmd.CommandText = selSQL.ToString
                 Dim dbreader As Recordset = Nothing
 
                 Try
                     dbreader = New Recordset
                     ' The recordset is opened so that each row is updated in place as the loop
                     ' reads it.
-                    dbreader.Open(selSQL.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
+                    dbreader.Open(cmd, , CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
                     Do Until dbreader.EOF
                         'DBから読み込む
                         Dim iS年月日 = If(IsDBNull(dbreader.Fields("年月日").Value), 0, CInt(dbreader.Fields("年月日").Value))

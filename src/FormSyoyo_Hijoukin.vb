@@ -423,6 +423,8 @@ Public Class FormSyoyo_Hijoukin
         Catch ex As Exception
             ClassDatabase.DB.RollbackTrans()
             MessageBox.Show(Me, "賞与非常勤の作成に失敗しました。" & vbCrLf & ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            SetRedraw(gridSyouyo.Handle, 1)
+            Cursor = Cursors.Default
             Return
         End Try
 
@@ -770,7 +772,8 @@ Public Class FormSyoyo_Hijoukin
 
 #Region "H20.4改正検討中（２）賞与計算単価を賞与計算画面で設定（給与計算方法と同じにする）"
     ''' <summary>
-    ''' Returns 0 when the table has no rows. Callers then leave the rate box empty.
+    ''' Returns the rate of the latest month up to SyoriMonth, or 0 when there is none. Callers
+    ''' then leave the rate box empty.
     ''' </summary>
     Private Function GetHijoukinTanka(ByVal SyoriMonth As Integer) As Integer
         Dim ret As Integer = 0
@@ -781,8 +784,10 @@ Public Class FormSyoyo_Hijoukin
         SQL.AppendLine("  *")
         SQL.AppendLine("FROM")
         SQL.AppendLine("  R_賞与非常勤_単価")
+        SQL.AppendLine("WHERE")
+        SQL.AppendLine("  処理年月 <= " & SyoriMonth.ToString)
         SQL.AppendLine("ORDER BY")
-        SQL.AppendLine("  処理年月 <= " & SyoriMonth.ToString & " DESC")
+        SQL.AppendLine("  処理年月 DESC")
 
         rs = New Recordset
         rs.Open(SQL.ToString, ClassDatabase.DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)

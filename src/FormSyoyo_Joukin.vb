@@ -493,6 +493,8 @@ Public Class FormSyoyo_Joukin
         Catch ex As Exception
             Call ClassDatabase.DB.RollbackTrans()
             MessageBox.Show(Me, "賞与常勤の作成に失敗しました。" & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Call ModuleMessages.SetRedraw(gridSyouyo.Handle, 1)
+            Me.Cursor = Cursors.Default      ' カーソル復元
             Exit Sub
         End Try
 

@@ -29,7 +29,7 @@ Module ModuleDateTime
 
     ''' <summary>
     ''' Keep entries in ascending start order. The lookups scan from the last entry back and take
-    ''' the first one whose start is earlier than the date. start_yyyymmdd also sets the year
+    ''' the first one whose start is on or before the date. start_yyyymmdd also sets the year
     ''' offset, e.g. 19890108 gives 1988 to add or subtract.
     ''' </summary>
     Public Gen_Data() As stWareki = { _
@@ -77,7 +77,7 @@ Module ModuleDateTime
     Public Function SeirekiToWarekiStructure(ByVal yyyymmdd As Integer) As stReturnWareki
         ' A date before every entry's start returns Code -1, with yymmdd left as the input.
         For ii As Integer = Gen_Data.Length - 1 To 0 Step -1
-            If yyyymmdd > Gen_Data(ii).start_yyyymmdd Then
+            If yyyymmdd >= Gen_Data(ii).start_yyyymmdd Then
                 SeirekiToWarekiStructure.Code = Gen_Data(ii).Code
                 SeirekiToWarekiStructure.Kigou = Gen_Data(ii).Kigou
                 SeirekiToWarekiStructure.ShortKanji = Gen_Data(ii).ShortKanji
@@ -100,7 +100,7 @@ Module ModuleDateTime
         If IsDate(seireki) Then
             yyyymmdd = seireki.Year * 10000 + seireki.Month * 100 + seireki.Day
             For ii As Integer = Gen_Data.Length - 1 To 0 Step -1
-                If yyyymmdd > Gen_Data(ii).start_yyyymmdd Then
+                If yyyymmdd >= Gen_Data(ii).start_yyyymmdd Then
                     SeirekiToWarekiStructure.Code = Gen_Data(ii).Code
                     SeirekiToWarekiStructure.Kigou = Gen_Data(ii).Kigou
                     SeirekiToWarekiStructure.ShortKanji = Gen_Data(ii).ShortKanji

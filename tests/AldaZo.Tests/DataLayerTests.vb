@@ -50,6 +50,11 @@ Public Class DataLayerTests
             Assert.Equal(TaxBetween(start, start + 100), CDec(page.Find("**計", 0, 0).Value))
             preview.Dispose()
         End Using
+        ' When this year's payroll cannot be read, last year's rows still replace the old ones.
+        ClassDatabase.DB.Execute("INSERT INTO R_住民税_集計 (職員ID, 処理年月, 金額) VALUES (999, 209901, 1)")
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DROP TABLE 給与（月次）")
+        Assert.True(New ClassJuminzeiSyukeiKobetu(ClassApplication.SyoriYear)._Error)
+        Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_住民税_集計 WHERE 職員ID = 999")))
     End Sub
 
     ' 賞与常勤 (winter, processing month July): opening the screen makes one R_賞与常勤 row per
@@ -95,6 +100,13 @@ Public Class DataLayerTests
         End Using
         Assert.Equal(1, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
         Assert.Equal(41, CInt(TestData.Scalar("SELECT 固定勤怠1 FROM R_賞与常勤 WHERE 職員ID = 101 AND 処理年月 = 202412")))
+        ' A data step that fails on a change of 所属 is reported, and the wait cursor goes back.
+        Using form As New FormSyoyo_Joukin
+            form.Show()
+            ClassDatabase.DB.Execute("DROP TABLE R_賞与常勤")
+            Assert.StartsWith("賞与常勤の作成に失敗しました。", FileFormTests.Answering(DialogResult.OK, Sub() form.ComboBoxSyozoku.SelectedIndex = 1).Single)
+            Assert.Equal(Cursors.Default, form.Cursor)
+        End Using
     End Sub
 
     Private Shared Sub AddAttendance(ByVal id As Integer, ByVal yyyymm As Integer, ByVal days As Double)

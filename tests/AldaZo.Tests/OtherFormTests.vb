@@ -59,6 +59,15 @@ Public Class OtherFormTests
             Assert.Equal(1.5, page.Find("**勤怠", 1, 2).Value)
             Assert.Equal("出勤日数", page.Find("**勤怠項目名", 11, 0).Value)
             Assert.Equal("通院", page.Find("**有給コメント").Value)
+            ' 年月日の変換 for the staff member shown (山田) leaves the others' dates.
+            ClassDatabase.DB.Execute("INSERT INTO R_有給事由 (職員ID, 処理年度, 番号, 年月日) VALUES (102, 2024, 1, 20240701)")
+            f.gridYukyu.CurrentCell = f.gridYukyu.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = 101).Cells(1)
+            MenuDialogTests.WhenOpen(Of FormOther_YukyuKanriDateConvert)(Sub(d)
+                                                                              FileFormTests.Answering(DialogResult.Yes, Sub() d.ButtonOk.PerformClick())
+                                                                              d.Close()
+                                                                          End Sub, Sub() f.ButtonDateConvert.PerformClick())
+            Assert.Equal("6/10", TestData.Scalar("SELECT 年月日コメント FROM R_有給事由 WHERE 職員ID = 101"))
+            Assert.Equal(20240701, CInt(TestData.Scalar("SELECT 年月日 FROM R_有給事由 WHERE 職員ID = 102")))
         End Using
     End Sub
 

@@ -29,5 +29,17 @@ Public Class RoundTests
         ' An era date or month left unfinished is not a date either.
         Assert.Equal(-1, InputDateToInteger("R.."))
         Assert.Equal(-1, InputMonthToInteger("R."))
+        ' The first day of an era is that era's year 1: 1989/1/8 is 平成 1.1.8.
+        Assert.Equal("H", SeirekiToWarekiStructure(19890108).Kigou)
+        Assert.Equal(10108, SeirekiToWarekiStructure(New Date(1989, 1, 8)).yymmdd)
+    End Sub
+
+    ' A pay day on a holiday moves to the business day before: 山の日's substitute Monday and
+    ' 天皇誕生日 in February; 23 December is a working day again.
+    <Fact>
+    Public Sub PayDayOnAHolidayMovesToTheDayBefore()
+        Assert.Equal(New Date(2024, 8, 9), SikyuFurikaeDay(New Date(2024, 8, 12)))
+        Assert.Equal(New Date(2024, 2, 22), SikyuFurikaeDay(New Date(2024, 2, 23)))
+        Assert.Equal(New Date(2022, 12, 23), SikyuFurikaeDay(New Date(2022, 12, 23)))
     End Sub
 End Class

@@ -56,6 +56,11 @@ Public Class ScreenTests
         Assert.True(ClassKyuyoKaizen.GetKyuyoKaizenField(field))
         Assert.Equal("支給1", field.Honpou)
         Assert.Equal("支給2", field.KyuyoKaizen)
+        ' The bonus items: 2001 gives 本俸 and 期末勤勉手当, 2010 the allowance.
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 給与明細ID) VALUES (2, 2001, 1)")
+        ClassDatabase.DB.Execute("INSERT INTO M_明細項目設定 (明細項目種類, 項目ID, 給与明細ID) VALUES (2, 2010, 2)")
+        Dim bonus As New ClassShare.stKaizenSyoyoField
+        Assert.True(ClassKyuyoKaizenSyoyo.GetSyouyoKaizenField(bonus))
     End Sub
 
     <Fact>
@@ -122,7 +127,12 @@ Public Class ScreenTests
                 ClassDatabase.DB.Execute("INSERT INTO R_勤怠① (職員ID, 処理年月, 固定勤怠17, 固定勤怠18) VALUES (" & id & ", " & ym & ", 80, 5)")
             Next
         Next
+        ' Rates kept for earlier and later bonuses: the screen offers the latest up to its month.
+        For Each r As Integer() In {New Integer() {y - 1, 700}, New Integer() {y, 900}, New Integer() {y + 1, 1200}}
+            ClassDatabase.DB.Execute("INSERT INTO R_賞与非常勤_単価 (処理年月, 単価) VALUES (" & (r(0) * 100 + 6) & ", " & r(1) & ")")
+        Next
         Using f As New FormSyoyo_Hijoukin, main As Form = ShowChild(f)
+            Assert.Equal("900", f.TextBoxTanka.Text)
             Dim rows = f.gridSyouyo.Rows.Cast(Of DataGridViewRow).ToList
             Assert.Equal({105}, rows.Select(Function(r) CInt(r.Cells(0).Value)).ToArray)
             Assert.Equal("非常勤", rows(0).Cells(4).Value)
@@ -318,8 +328,8 @@ Public Class ScreenTests
         ' print fills the notice.
         Dim syutoku As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}
         Dim sousitu As New FormHoken_SikakuSousitu With {.StartDate = 20231001, .EndDate = 20231031}
-        For Each c In {New With {.Form = CType(syutoku, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sikaku, .Grid = "gridSyutoku", .Sheet = "被保険者資格取得届", .Name = "高橋 美咲"},
-                       New With {.Form = CType(sousitu, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sousitu, .Grid = "gridSousitu", .Sheet = "被保険者資格喪失届", .Name = "伊藤 健"}}
+        For Each c In {New With {.Form = CType(syutoku, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sikaku, .Grid = "gridSyutoku", .Sheet = "被保険者資格取得届", .Name = "高橋 美咲", .Table = "R_社会保険_資格"},
+                       New With {.Form = CType(sousitu, Form), .Mode = ClassDatabase.enumHokenSikakuSousitu.Sousitu, .Grid = "gridSousitu", .Sheet = "被保険者資格喪失届", .Name = "伊藤 健", .Table = "R_社会保険_喪失"}}
             Dim f As Form = c.Form
             Assert.True(ClassDatabase.SetSikakuSyutokuSousituSyokuin(c.Mode, CInt(CallByName(f, "StartDate", CallType.Get)), CInt(CallByName(f, "EndDate", CallType.Get)), False))
             Using main As Form = ShowChild(f)
@@ -334,8 +344,18 @@ Public Class ScreenTests
                 Assert.Equal("さくら会", page.Find("**事業所名称").Value)
                 Assert.Equal(c.Name, page.Find("**被保険者氏名_1").Value)
                 preview.Dispose()
+                ' A print box unticked on screen is kept in the table that the print reads.
+                CType(f.Controls.Find(c.Grid, True)(0), DataGridView).Rows(0).Cells(0).Value = False
+                Assert.Equal(0, CInt(TestData.Scalar("SELECT 印刷フラグ FROM " & c.Table)))
             End Using
         Next
+        ' A monthly pay entered (in thousands) on 資格取得届 shows again when the list is read anew.
+        Using f As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}, main As Form = ShowChild(f)
+            f.gridSyutoku.Rows(0).Cells(9).Value = 300
+        End Using
+        Using f As New FormHoken_SikakuSyutoku With {.StartDate = 20240401, .EndDate = 20240430}, main As Form = ShowChild(f)
+            Assert.Equal(300, CInt(f.gridSyutoku.Rows(0).Cells(9).Value))
+        End Using
     End Sub
 
     <Fact>
@@ -352,10 +372,18 @@ Public Class ScreenTests
                                                                                                                                               d.Button1.PerformClick()
                                                                                                                                           End Sub, Sub() f.ButtonPrint.PerformClick()).Pages(0)
             Assert.Equal({"0", "6"}, {page.Find("**年11").Value, page.Find("**年21").Value})
+            ' The staff search leaves only the staff found.
+            f.ButtonSearch.PerformClick()
+            Dim search As FormSyokuin_Search = CType(ModuleSearch.FormFindSearch(), FormSyokuin_Search)
+            search.TextBoxSearch.Text = "ﾀｶﾊｼ"
+            search.ButtonExec.PerformClick()
+            Assert.Equal({"高橋 美咲"}, f.gridSantei.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(2).Value)).ToArray)
+            search.Close()
         End Using
         Assert.Equal(4, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_社会保険_賞与")))
         ' The e-filing file: a name with a character outside JIS X 0208 (髙) goes without its kanji.
         ClassDatabase.DB_KYUYO(0).SYOKUIN.Execute("UPDATE 基本情報 SET 名字 = '髙橋' WHERE 職員ID = 104")
+        ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 厚生年金_整理記号_1, 厚生年金_整理記号_2) VALUES (1, 'さくら会', '01', 'ｲﾛﾊ')")
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(folder)
         Using f As New FormHoken_SyoyoShiharai, main As Form = ShowChild(f)
@@ -373,6 +401,21 @@ Public Class ScreenTests
         Assert.Contains(",ﾀｶﾊｼ ﾐｻｷ,,2,0420000,", csv)
         ' Born in 昭和 (5), paid on 30 June 2024 in 令和 (9).
         Assert.Contains(",5,450415,9,060630,", csv)
+        ' The list's sheet holds 52 rows: 51 leave its last row for the totals, 52 send them to a
+        ' sheet of their own.
+        For i As Integer = 1 To 48
+            ClassDatabase.DB.Execute("INSERT INTO R_社会保険_賞与 (職員ID, 賞与年月, 現金支給額) SELECT " & (1000 + i) & ", 賞与年月, 現金支給額 FROM R_社会保険_賞与 WHERE 職員ID = 101")
+            ClassDatabase.DB_KYUYO(0).SYOKUIN.Execute("INSERT INTO 計算区分 (職員ID, 年金, 医療保険) VALUES (" & (1000 + i) & ", 1, 1)")
+            If i < 47 Then Continue For
+            Using f As New FormHoken_SyoyoShiharai, main As Form = ShowChild(f)
+                Dim doc As AdvanceSoftware.VBReport7.Xls.XlsDocument = MenuDialogTests.PrintWith(Of FormHoken_SyoyoShiharai_PrintSelect)(Sub(d)
+                                                                                                                                           d.RadioButtonList.Checked = True
+                                                                                                                                           d.Button1.PerformClick()
+                                                                                                                                       End Sub, Sub() f.ButtonPrint.PerformClick())
+                Assert.Equal(i - 46, doc.Pages.Count)
+                Assert.Equal((4 + i) & "名", doc.Pages.Last.Find("**氏名", 0, 51).Value)
+            End Using
+        Next
     End Sub
 
     <Fact>
@@ -389,13 +432,21 @@ Public Class ScreenTests
             Assert.Equal("合計 5名", f.LabelSanteiCount.Text)
             Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
             Directory.CreateDirectory(folder)
-            Assert.Contains("5件作成しました。", FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
-                                                                       Sub(d)
-                                                                           Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
-                                                                           c.ComboBoxType.SelectedIndex = 0
-                                                                           c.TextBoxFolder.Text = folder
-                                                                           c.ButtonOk.PerformClick()
-                                                                       End Sub))
+            Dim csv As Func(Of List(Of String)) = Function() FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
+                                                                               Sub(d)
+                                                                                   Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
+                                                                                   c.ComboBoxType.SelectedIndex = 0
+                                                                                   c.TextBoxFolder.Text = folder
+                                                                                   c.ButtonOk.PerformClick()
+                                                                               End Sub)
+            ' Without the office's row there is no employer line, and no file.
+            Assert.Contains("算定基礎データの作成に失敗しました。", csv())
+            ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 厚生年金_整理記号_1, 厚生年金_整理記号_2, 厚生年金_事業所番号) VALUES (1, 'さくら会', '01', 'ｲﾛﾊ', '12345')")
+            ' A back payment takes two fields (amount, sign), and none takes two empty ones.
+            ClassDatabase.DB.Execute("UPDATE R_社会保険_月額変更届 SET 遡及支払額 = -1500 WHERE 職員ID = 101")
+            Assert.Contains("5件作成しました。", csv())
+            Dim lines As String() = File.ReadAllLines(Directory.GetFiles(folder)(0))
+            Assert.Single(lines.Skip(lines.Length - 5).Select(Function(l) l.Count(Function(ch) ch = ","c)).Distinct)
             Directory.Delete(folder, True)
             ' A click that unticks 山田's 改定 box, then a click on another cell: one tick, one less.
             For Each c As Drawing.Rectangle In {f.gridSantei.GetCellDisplayRectangle(0, r.Index, False), f.gridSantei.GetCellDisplayRectangle(2, 0, False)}
