@@ -20,13 +20,13 @@ Public Class ClassJuminzeiSyukeiKobetu
         For ix As Integer = 0 To DBは.Length - 1
             If DBは(ix) IsNot Nothing AndAlso DBは(ix).State <> 0 Then
 
-                ' Called outside the Try, so an exception here leaves New and sets no _Error.
-                tmp1年前の住民税見出し名 = GetJuminZeiMeisaiNo(DBは(ix))
-
                 ' One transaction per source database. A failure rolls back only that database's
                 ' delete and inserts, and earlier commits stay.
                 DB.BeginTrans()
                 Try
+
+                    ' Inside the Try, so an item with no detail row (a null 明細項目) sets _Error.
+                    tmp1年前の住民税見出し名 = GetJuminZeiMeisaiNo(DBは(ix))
 
                     ' Only the first database whose pass commits clears the table, so the next
                     ' one's rows are added after it.

@@ -501,18 +501,20 @@ Module ModuleDateTime
         If IsNumeric(tStr) Then
             ' One or two digits are an hour only ("9" gives 900). Longer digit strings are hhmm
             ' ("930" gives 930, "1745" gives 1745).
-            If tStr.Length <= 2 Then
-                Dim tmpHour As Date = Date.Parse(CType(tStr, Integer).ToString & ":00")
-                rValue = tmpHour.Hour * 100 + tmpHour.Minute
-                Return rValue
-            Else
-                Dim tmp As Integer = CType(tStr, Integer)
-                ' Digits that do not form a valid time, e.g. "2560", make Date.Parse throw out of
-                ' this function. Only the non-numeric branch tests with IsDate first.
-                Dim tmpHour As Date = Date.Parse((tmp \ 100).ToString & ":" & (tmp Mod 100).ToString)
-                rValue = tmpHour.Hour * 100 + tmpHour.Minute
-                Return rValue
-            End If
+            ' Digits that do not form a valid time, e.g. "25" or "2560", give -1.
+            Try
+                If tStr.Length <= 2 Then
+                    Dim tmpHour As Date = Date.Parse(CType(tStr, Integer).ToString & ":00")
+                    rValue = tmpHour.Hour * 100 + tmpHour.Minute
+                    Return rValue
+                Else
+                    Dim tmp As Integer = CType(tStr, Integer)
+                    Dim tmpHour As Date = Date.Parse((tmp \ 100).ToString & ":" & (tmp Mod 100).ToString)
+                    rValue = tmpHour.Hour * 100 + tmpHour.Minute
+                    Return rValue
+                End If
+            Catch ex As Exception
+            End Try
         Else
             tStr = tStr.Replace(".", ":")
             If IsDate(tStr) Then
@@ -521,6 +523,8 @@ Module ModuleDateTime
                 Return rValue
             End If
         End If
+        ' Text that is not a time gives -1.
+        Return rValue
     End Function
 
     ''' <summary>

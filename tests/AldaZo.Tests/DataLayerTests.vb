@@ -55,6 +55,9 @@ Public Class DataLayerTests
         ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DROP TABLE 給与（月次）")
         Assert.True(New ClassJuminzeiSyukeiKobetu(ClassApplication.SyoriYear)._Error)
         Assert.Equal(0, CInt(TestData.Scalar("SELECT COUNT(*) FROM R_住民税_集計 WHERE 職員ID = 999")))
+        ' So does a resident-tax item with no detail row (a null 明細項目).
+        ClassDatabase.DB_KYUYO(0).KYUYO.Execute("DELETE FROM 給与明細テーブル WHERE 計算区分 = 29")
+        Assert.True(New ClassJuminzeiSyukeiKobetu(ClassApplication.SyoriYear)._Error)
     End Sub
 
     ' 賞与常勤 (winter, processing month July): opening the screen makes one R_賞与常勤 row per

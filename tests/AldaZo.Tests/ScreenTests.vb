@@ -490,6 +490,13 @@ Public Class ScreenTests
                                          f.TextBoxBiko.Text = New String("あ"c, 200)
                                          f.TextBoxBiko.Modified = True
                                          GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TextBoxBiko, New Object() {EventArgs.Empty})
+                                         ' A start time that is no time keeps the focus (and the form open): text, or digits past 23:59.
+                                         For Each typed As String In {"abc", "2560", ""}
+                                             f.TextBoxStartTime_1.Text = typed
+                                             Dim validating As New System.ComponentModel.CancelEventArgs
+                                             GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TextBoxStartTime_1, New Object() {validating})
+                                             Assert.Equal(typed <> "", validating.Cancel)
+                                         Next
                                          ' 削除 on the blank row offered at the top (no 年月日 yet) removes it.
                                          Assert.Equal({"を削除してもよろしいですか？"}, FileFormTests.Answering(DialogResult.Yes, Sub() Raise(f.gridComment, "OnCellContentClick", New DataGridViewCellEventArgs(5, 0))))
                                          Assert.Equal(0, f.gridComment.Rows.Count)
