@@ -387,13 +387,7 @@ Public Class ScreenTests
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(folder)
         Using f As New FormHoken_SyoyoShiharai, main As Form = ShowChild(f)
-            FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
-                                    Sub(d)
-                                        Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
-                                        c.ComboBoxType.SelectedIndex = 0
-                                        c.TextBoxFolder.Text = folder
-                                        c.ButtonOk.PerformClick()
-                                    End Sub)
+            CsvInto(folder, f.ButtonCsv)
         End Using
         Dim csv As String = File.ReadAllText(Path.Combine(folder, "SHFD0006.csv"), System.Text.Encoding.GetEncoding("Shift_JIS"))
         Directory.Delete(folder, True)
@@ -418,6 +412,17 @@ Public Class ScreenTests
         Next
     End Sub
 
+    ''' <summary>Presses a CSV button and answers its dialog with the first type and the folder; gives the messages shown.</summary>
+    Private Shared Function CsvInto(ByVal folder As String, ByVal button As Button) As List(Of String)
+        Return FileFormTests.Answering(DialogResult.Yes, Sub() button.PerformClick(),
+                                       Sub(d)
+                                           Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
+                                           c.ComboBoxType.SelectedIndex = 0
+                                           c.TextBoxFolder.Text = folder
+                                           c.ButtonOk.PerformClick()
+                                       End Sub)
+    End Function
+
     <Fact>
     Public Sub SanteiKisoAveragesAprilToJunePay()
         TestData.OpenSample()
@@ -432,19 +437,12 @@ Public Class ScreenTests
             Assert.Equal("合計 5名", f.LabelSanteiCount.Text)
             Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
             Directory.CreateDirectory(folder)
-            Dim csv As Func(Of List(Of String)) = Function() FileFormTests.Answering(DialogResult.Yes, Sub() f.ButtonCsv.PerformClick(),
-                                                                               Sub(d)
-                                                                                   Dim c As FormHoken_SanteiKiso_CsvSelect = CType(d, FormHoken_SanteiKiso_CsvSelect)
-                                                                                   c.ComboBoxType.SelectedIndex = 0
-                                                                                   c.TextBoxFolder.Text = folder
-                                                                                   c.ButtonOk.PerformClick()
-                                                                               End Sub)
             ' Without the office's row there is no employer line, and no file.
-            Assert.Contains("算定基礎データの作成に失敗しました。", csv())
+            Assert.Contains("算定基礎データの作成に失敗しました。", CsvInto(folder, f.ButtonCsv))
             ClassDatabase.DB.Execute("INSERT INTO M_事業所 (ID, 事業所名, 厚生年金_整理記号_1, 厚生年金_整理記号_2, 厚生年金_事業所番号) VALUES (1, 'さくら会', '01', 'ｲﾛﾊ', '12345')")
             ' A back payment takes two fields (amount, sign), and none takes two empty ones.
             ClassDatabase.DB.Execute("UPDATE R_社会保険_月額変更届 SET 遡及支払額 = -1500 WHERE 職員ID = 101")
-            Assert.Contains("5件作成しました。", csv())
+            Assert.Contains("5件作成しました。", CsvInto(folder, f.ButtonCsv))
             Dim lines As String() = File.ReadAllLines(Directory.GetFiles(folder)(0))
             Assert.Single(lines.Skip(lines.Length - 5).Select(Function(l) l.Count(Function(ch) ch = ","c)).Distinct)
             Directory.Delete(folder, True)
